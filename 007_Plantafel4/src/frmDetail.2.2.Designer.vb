@@ -1,0 +1,3 @@
+Partial Class frmDetail
+    Inherits DevExpress.XtraEditors.XtraForm
+End Class

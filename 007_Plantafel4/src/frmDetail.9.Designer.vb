@@ -1,0 +1,55 @@
+Partial Class frmDetail
+    Inherits DevExpress.XtraEditors.XtraForm
+
+    Friend WithEvents btnResetLayout As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents icStatus As DevExpress.Utils.ImageCollection
+    Friend WithEvents gcolFehlteile_Fertigungsstatus As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents repFertigungsstatus As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+    Friend WithEvents gbArtikel_Auftragsdaten As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbArtikel_Artikeldaten As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbArtikel_Mengen As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbArtikel_Fertigung As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gcolArtikel_Fertigungsstatus As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents lcgTermine As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents gTermine As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvTermine As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents gcol_Bezeichnung As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents gcol_Basis As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents repBasis As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+    Friend WithEvents gcol_BasisDatum As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents gcol_ErgebnisDatum As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents gcol_PlusMinusTage As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents gcol_Relevanz As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents repRelevanz As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+    Friend WithEvents gcol_Sortierung As DevExpress.XtraGrid.Columns.GridColumn
+    Friend WithEvents lciTermine As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents SplitterItem1 As DevExpress.XtraLayout.SplitterItem
+    Friend WithEvents gcolFehlteile_HatBestellungen As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents repHatBestellungen As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+    Friend WithEvents icBestellungen As DevExpress.Utils.ImageCollection
+    Friend WithEvents gcolFehlteile_HatProduktionsaufträge As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents repHatProduktionsaufträge As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+    Friend WithEvents icProduktionsaufträge As DevExpress.Utils.ImageCollection
+    Friend WithEvents gcolFehlteile_HatLagerbestand As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents repHatLagerbestand As DevExpress.XtraEditors.Repository.RepositoryItemImageComboBox
+    Friend WithEvents icLagerbestand As DevExpress.Utils.ImageCollection
+    Friend WithEvents btnEinstellungen As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents ckKANBAN As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents ckAUFTRAGSMENGENULL As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents btnPrint As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents gbFehlteile_Ebene As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbFehlteile_Auftragsdaten As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbFehlteile_Artikeldaten As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbFehlteile_Mengen As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbFehlteile_Fertigung As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gcolFehlteile_SummeLagerbestand As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents gbProdAuftr_Auftragsdaten As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gcolProdAuft_WunschKW As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents gcolProdAuft_LieferKW As DevExpress.XtraGrid.Views.BandedGrid.BandedGridColumn
+    Friend WithEvents gbProdAuftr_Artikeldaten As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbProdAuftr_Menge As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents gbProdAuftr_Bemerkungen As DevExpress.XtraGrid.Views.BandedGrid.GridBand
+    Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents beiBasiswert As DevExpress.XtraBars.BarEditItem
+    Friend WithEvents repBasiswert As DevExpress.XtraEditors.Repository.RepositoryItemRadioGroup
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmFehlteilliste
+    Inherits DevExpress.XtraEditors.XtraForm
+
+End Class
