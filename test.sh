@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# The README's test command: installs what is missing, builds, starts MariaDB and the SQL Server
+# stand-in, runs the tests under Xvfb, stops the services, prints "N passed, N failed".
+set -uo pipefail
+ROOT=$(cd "$(dirname "$0")" && pwd); cd "$ROOT"
+source scripts/services.sh
+services_install || exit 1
+export MONO_IOMAP=all LANG=${LANG:-de_DE.UTF-8}
+dotnet build Plantafel4.sln -nologo -v q 2>&1 | tee "$RUN.build.log" | grep -E ' error |Warn|Error' | grep -v warning | tail -40
+rc=${PIPESTATUS[0]}
+[ "$rc" = 0 ] || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
+services_start || { echo "services failed"; services_stop; echo "0 passed, 1 failed"; exit 1; }
+trap services_stop EXIT
+mkdir -p "$RUN"
+xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test Plantafel4.sln --no-build -nologo "$@" 2>&1 | tee "$RUN/test.log"
+rc=${PIPESTATUS[0]}
+awk -F'[:,]' '/(Passed|Failed)! +- Failed:/{f+=$2; p+=$4} END{printf "%d passed, %d failed\n", p, f}' "$RUN/test.log"
+exit $rc
