@@ -18,23 +18,6 @@ Imports ValbeRix.BAU_Lizenz
 
 Partial Public Class frmDetail
 
-    Private ReadOnly Property _Setting_KanbanAnzeigen() As Boolean
-        Get
-            ' The stored option's ID is converted implicitly to Boolean to give the check state.
-            _Setting_KanbanAnzeigen = lgnSqlConn.BenutzerOption("Frm_Detail", "ckKANBAN", "").ID
-        End Get
-    End Property
-    Private ReadOnly Property _Setting_AuftragsmengeNullAnzeigen() As Boolean
-        Get
-            _Setting_AuftragsmengeNullAnzeigen = lgnSqlConn.BenutzerOption("Frm_Detail", "ckAUFTRAGSMENGENULL", "").ID
-        End Get
-    End Property
-    Private ReadOnly Property _Setting_BasiswertProduktion() As Int32
-        Get
-            ' Without a stored value, the base falls back to the calendar-date base as an integer.
-            _Setting_BasiswertProduktion = lgnSqlConn.BenutzerOption("Frm_Detail", "beiBasiswert", CInt(clVariablerTermin.Basistermin.KalenderDatum)).Wert
-        End Get
-    End Property
 
     Private pTermine As New clVariablerTermin
     Public Property Termine() As clVariablerTermin

@@ -135,5 +135,4 @@ Partial Public Class frmFehlteilliste
     Friend WithEvents chkDruckModal As DevExpress.XtraBars.BarCheckItem
 
     Dim dtExport As DataTable
-    Dim slZukunft_Reservierungen As SortedList(Of String, SortedList(Of Date, SortedList(Of String, List(Of DataRow))))
 End Class

@@ -8,12 +8,6 @@ Partial Public Class frmKommissionierplan
 
 #Region " Properties "
 
-	Public Property _Auftragsnummer As String
-	Public Property _Auftragsposition As Integer
-	Public Property _Kommissionsplan_Nr As String
-	Public Property _Kommissionsplan_Version As Integer
-	Public Property _Buchungen As DataTable
-	Public Property _Kommissionsplan As DataSet
 
 #End Region	' Properties
 

@@ -8,12 +8,6 @@ Partial Public Class frmKommissionierplan
     Inherits DevExpress.XtraEditors.XtraForm
 
 #Region "Member(n)"
-    Public Property _Auftragsnummer As String
-    Public Property _Auftragsposition As Integer
-    Public Property _Kommissionsplan_Nr As String
-    Public Property _Kommissionsplan_Version As Integer
-    Public Property _Buchungen As DataTable
-    Public Property _Kommissionsplan As DataSet
     Private Enum enArtikelstatus As Integer
         Kanban = 1
         Oberbaugruppe = 2

@@ -64,7 +64,7 @@ Partial Public Class frmPlantafel
             GetExpanded()
 
 
-            ProgressBarSet(LoadStates.LoadData)
+            ProgressBarSet(LoadStates(0))
 
             ProduktionsplanPflegen()
 
@@ -330,7 +330,7 @@ Partial Public Class frmPlantafel
                     iRowsUmsatz = 0
                     ' alte Zeilen entfernen
                     dtSheme.Rows.Clear()
-                    ProgressBarSet(LoadStates.PopulateData, 0, 1, dtPlantafel.Rows.Count)
+                    ProgressBarSet(LoadStates(1), 0, 1, dtPlantafel.Rows.Count)
 
                     Zeitmessung("AddDataRows", "Start")
                     For Each rPlantafelZeile As DataRow In dtPlantafel.Rows

@@ -41,10 +41,10 @@ Partial Class frmPlantafel
             ' e.Value is the edited value before it reaches the row, so the remark comes from the
             ' event and the key fields come from the focused row.
             Dim SaveBemerkung As New SaveBemerkung With {
-                .Auftragsnummer = NINS(.GetFocusedRowCellValue("Auftrag-Nr")).Trim,
-                .Auftragsposition = NINI(.GetFocusedRowCellValue("Auftragsposition")),
-                .Artikelnummer = NINS(.GetFocusedRowCellValue("Artikel-Nr")).Trim,
-                .Kundennummer = NINS(.GetFocusedRowCellValue("Kunde-Nr")).Trim,
+                .Auftragsnummer = NINS(gvPlantafel.GetFocusedRowCellValue("Auftrag-Nr")).Trim,
+                .Auftragsposition = NINI(gvPlantafel.GetFocusedRowCellValue("Auftragsposition")),
+                .Artikelnummer = NINS(gvPlantafel.GetFocusedRowCellValue("Artikel-Nr")).Trim,
+                .Kundennummer = NINS(gvPlantafel.GetFocusedRowCellValue("Kunde-Nr")).Trim,
                 .Bemerkung = NINS(e.Value)
             }
 
@@ -383,13 +383,13 @@ Partial Class frmPlantafel
       If ceVerwenden.Checked Then
         Zeitmessung("OnlineExport", "Start")
         Dim sb As New StringBuilder
-        For c = 0 To dtSheme.Columns.Count - 1
+        For c As Integer = 0 To dtSheme.Columns.Count - 1
           sb.Append(NINS(dtSheme.Columns(c).ColumnName))
           If Not c = dtSheme.Columns.Count - 1 Then sb.Append("|")
         Next
         sb.Append(vbNewLine)
         For r = 0 To dtSheme.Rows.Count - 1
-          For c = 0 To dtSheme.Columns.Count - 1
+          For c As Integer = 0 To dtSheme.Columns.Count - 1
             sb.Append(NINS(dtSheme.Rows(r).Item(c)))
             If Not c = dtSheme.Columns.Count - 1 Then sb.Append("|")
           Next
