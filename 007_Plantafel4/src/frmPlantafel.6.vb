@@ -26,7 +26,7 @@ Imports BAU_VB4.MyText
 Partial Class frmPlantafel
   Inherits XtraForm
 
-  Private WithEvents rFTP As Rebex.Net.Sftp
+  Private WithEvents rFTP As New Rebex.Net.Sftp
 
   Private Sub gvPlantafel_ValidatingEditor(sender As Object, e As BaseContainerValidateEditorEventArgs) Handles gvPlantafel.ValidatingEditor
     Try
