@@ -1,0 +1,23 @@
+' Stand-in for DevExpress DevExpress.Utils (the control suite cannot be had here): common base of the DevExpress item collections.
+Imports System.Collections.ObjectModel
+
+Namespace DevExpress.Utils
+
+Public Class DXCollection(Of T)
+    Inherits Collection(Of T)
+
+    Public Shadows Function Add(item As T) As Integer
+        MyBase.Add(item)
+        Return Count - 1
+    End Function
+
+    Public Sub AddRange(items As T())
+        If items Is Nothing Then Return
+        For Each item As T In items
+            Add(item)
+        Next
+    End Sub
+
+End Class
+
+End Namespace
