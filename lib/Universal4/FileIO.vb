@@ -30,6 +30,12 @@ Namespace Universal4
             Return AppDomain.CurrentDomain.BaseDirectory
         End Function
 
+        ''' <summary>Pfade mit "\" (wie unter Windows geschrieben) auch unter Mono/Linux.</summary>
+        Private Function Pfad(FileName As String) As String
+            If FileName Is Nothing OrElse Path.DirectorySeparatorChar = "\"c Then Return FileName
+            Return FileName.Replace("\"c, Path.DirectorySeparatorChar)
+        End Function
+
         Private Function Programmname() As String
             Dim asm = If(Reflection.Assembly.GetEntryAssembly(), Reflection.Assembly.GetExecutingAssembly())
             Return Path.GetFileNameWithoutExtension(asm.Location)
@@ -73,6 +79,7 @@ Namespace Universal4
 
         Private Function INIZeilen(FileName As String, Encoding As TextEncodings) As List(Of String)
             Dim Zeilen As New List(Of String)
+            FileName = Pfad(FileName)
             If Not File.Exists(FileName) Then Return Zeilen
             Using sr As New StreamReader(FileName, Zeichensatz(Encoding), True)
                 Do While sr.Peek >= 0
@@ -116,6 +123,7 @@ Namespace Universal4
                     Zeilen.Add("[" & Section & "]")
                     Zeilen.Add(Key & "=" & Wert)
                 End If
+                FileName = Pfad(FileName)
                 Dim Ordner = Path.GetDirectoryName(Path.GetFullPath(FileName))
                 If Not Directory.Exists(Ordner) Then Directory.CreateDirectory(Ordner)
                 File.WriteAllLines(FileName, Zeilen, Zeichensatz(Encoding))
@@ -147,7 +155,7 @@ Namespace Universal4
         ''' <summary>Liest eine Textdatei; Laenge > 0 begrenzt die Zahl der Zeichen, BOMErkennen lässt eine Byte-Order-Mark den Zeichensatz bestimmen.</summary>
         Public Function FileRead(FileName As String, Optional Laenge As Integer = 0, Optional Encoding As TextEncodings = TextEncodings.Default, Optional BOMErkennen As Boolean = True) As String
             Try
-                Using sr As New StreamReader(FileName, Zeichensatz(Encoding), BOMErkennen)
+                Using sr As New StreamReader(Pfad(FileName), Zeichensatz(Encoding), BOMErkennen)
                     If Laenge <= 0 Then Return sr.ReadToEnd
                     Dim buf(Laenge - 1) As Char
                     Return New String(buf, 0, sr.ReadBlock(buf, 0, Laenge))
@@ -173,7 +181,7 @@ Namespace Universal4
 
         Private Sub Protokollieren(Meldung As String, Quelle As String, Info As String, Details As String, ShowError As Boolean, LogFile As String, Ueberschreiben As Boolean)
             Try
-                Dim Datei = If(String.IsNullOrEmpty(LogFile), "ERROR.LOG", LogFile)
+                Dim Datei = Pfad(If(String.IsNullOrEmpty(LogFile), "ERROR.LOG", LogFile))
                 If Not Path.IsPathRooted(Datei) Then Datei = Path.Combine(Programmordner(), Datei)
                 Dim sb As New StringBuilder
                 sb.AppendLine(New String("-"c, 80))

@@ -30,17 +30,27 @@ Public Class Universal4Tests
     <Fact>
     Public Sub INI_schreiben_und_lesen_in_jedem_Zeichensatz()
         For Each enc In {TextEncodings.Default, TextEncodings.ANSI, TextEncodings.UTF8, TextEncodings.Unicode}
-            Dim Datei = Path.Combine(Path.GetTempPath(), "u4_" & Guid.NewGuid.ToString("N") & ".ini")
+            Dim Name = "u4_" & Guid.NewGuid.ToString("N") & ".ini"
+            Dim Datei = Path.Combine(Path.GetTempPath(), Name)
+            ' The program names its INI files as on Windows: folder & "\" & name.
+            Dim WinDatei = Path.GetTempPath().TrimEnd("/"c, "\"c) & "\" & Name
             Try
-                INIWrite(Datei, "FTP", "Server", "Größe ä", enc, True, False)
-                INIWrite(Datei, "FTP", "Port", 21, enc, True, False)
-                INIWrite(Datei, "Anzeige", "Geändert", True, enc, True, False)
-                INIWrite(Datei, "FTP", "Server", "Straße", enc, True, False)
-                Assert.Equal("Straße", INIRead(Datei, "FTP", "Server", "", enc, True, False))
-                Assert.Equal(21, NINI(INIRead(Datei, "ftp", "PORT", 0, enc, True, False)))
-                Assert.True(NINB(INIRead(Datei, "Anzeige", "Geändert", False, enc, True, False)))
-                Assert.Equal("fehlt", INIRead(Datei, "FTP", "Benutzer", "fehlt", enc, True, False))
+                INIWrite(WinDatei, "FTP", "Server", "Größe ä", enc, True, False)
+                INIWrite(WinDatei, "FTP", "Port", 21, enc, True, False)
+                INIWrite(WinDatei, "Anzeige", "Geändert", True, enc, True, False)
+                INIWrite(WinDatei, "FTP", "Server", "Straße", enc, True, False)
+                Assert.Equal("Straße", INIRead(WinDatei, "FTP", "Server", "", enc, True, False))
+                Assert.Equal(21, NINI(INIRead(WinDatei, "ftp", "PORT", 0, enc, True, False)))
+                Assert.True(NINB(INIRead(WinDatei, "Anzeige", "Geändert", False, enc, True, False)))
+                Assert.Equal("fehlt", INIRead(WinDatei, "FTP", "Benutzer", "fehlt", enc, True, False))
                 Assert.Equal(5, File.ReadAllLines(Datei).Count(Function(z) z.Trim.Length > 0))
+                ' The file is in the chosen encoding: BOM for UTF-8/UTF-16, "ß" as the single byte DF in Windows-1252.
+                Dim Bytes = File.ReadAllBytes(Datei)
+                Select Case enc
+                    Case TextEncodings.UTF8 : Assert.Equal(New Byte() {&HEF, &HBB, &HBF}, Bytes.Take(3))
+                    Case TextEncodings.Unicode : Assert.Equal(New Byte() {&HFF, &HFE}, Bytes.Take(2))
+                    Case Else : Assert.Contains(CByte(&HDF), Bytes)
+                End Select
             Finally
                 File.Delete(Datei)
             End Try
