@@ -127,7 +127,7 @@ Public Class DBFile
 			' The selected column names are fixed as ID, FileName and ContentType and do not
 			' follow the configured field names.
 			SQL = "SELECT ID, FileName, ContentType FROM " & STR.TableName & " WHERE " & STR.ChecksumField & " = '" & Checksum & "'"
-			ExecuteSelect(DT, SQL, True)
+			ExecuteSelect.ExecuteSelect(DT, SQL, True)
 			If Not IsNothing(DT) AndAlso DT.Rows.Count > 0 Then
 				For Each dr As DataRow In DT.Rows
 					SF = New StoredFile
@@ -159,7 +159,7 @@ Public Class DBFile
 			DT.Columns.Add(STR.ChecksumField)
 
 			SQL = "SELECT " & STR.DataField & ", " & STR.ChecksumField & ", " & STR.NameField & " FROM " & STR.TableName & " WHERE " & STR.IDField & " = " & ID
-			ExecuteSelect(DT, SQL, True)
+			ExecuteSelect.ExecuteSelect(DT, SQL, True)
 			If Not IsNothing(DT) AndAlso DT.Rows.Count > 0 Then
 				SAD.FileName = DT.Rows.Item(0).Item(STR.NameField)
 				SAD.Title = "Ort zum Speichern wählen"
@@ -225,7 +225,7 @@ Public Class DBTable
 
 			Dim IndexFields As New List(Of String)
 
-			ExecuteSelect(dbc, TestTable, SQL, True)
+			ExecuteSelect.ExecuteSelect(dbc, TestTable, SQL, True)
 			If Not IsNothing(TestTable) Then
 				If TestTable.Rows.Count = 0 Then
 					SQL = "CREATE TABLE " & pName & " (" & vbNewLine
@@ -337,14 +337,14 @@ Public Class DBTable
 
 					SQL &= vbNewLine & ")"
 
-					If Not TestOnly Then Execute(dbc, SQL, Nothing, False, True, Nothing, "")
+					If Not TestOnly Then Execute.ExecuteSQL(dbc, SQL, Nothing, False, True, Nothing, "")
 
 					Erg = SQL
 				Else
 					If IfExistsAddFields Then
 						' TOP 1 is enough, because only the column schema is read, not the rows.
 						SQL = "SELECT TOP 1 * FROM " & pName
-						ExecuteSelect(dbc, TestTable, SQL, True)
+						ExecuteSelect.ExecuteSelect(dbc, TestTable, SQL, True)
 						If Not IsNothing(TestTable) Then
 							SQL = "ALTER TABLE " & pName & " ADD " & vbNewLine
 							For Each Feld As DBTableField In pFields
@@ -449,7 +449,7 @@ Public Class DBTable
 							' skips the execute and makes the result an empty string.
 							If SQL.EndsWith("ADD " & vbNewLine) Then SQL = ""
 
-							If Not TestOnly AndAlso SQL.Length > 0 Then Execute(dbc, SQL, Nothing, False, True, Nothing, "")
+							If Not TestOnly AndAlso SQL.Length > 0 Then Execute.ExecuteSQL(dbc, SQL, Nothing, False, True, Nothing, "")
 
 							Erg = SQL
 						Else
@@ -467,7 +467,7 @@ Public Class DBTable
 				SQL &= "  FROM sys.indexes AS a INNER JOIN  sys.index_columns AS b ON a.object_id = b.object_id AND a.index_id = b.index_id "
 				SQL &= " WHERE a.is_hypothetical = 0 AND OBJECT_NAME(a.object_id) = '" & pName & "'"
 
-				ExecuteSelect(dbc, IndexTable, SQL, True)
+				ExecuteSelect.ExecuteSelect(dbc, IndexTable, SQL, True)
 				If Not IsNothing(IndexTable) Then
 					For Each s As String In IndexFields
 						' A column counts as indexed if it appears in any index on the table,
@@ -475,7 +475,7 @@ Public Class DBTable
 						If IndexTable.Select("Spalte = '" & s & "'").Length = 0 Then
 							' Each new index is named ix_ followed by the column name.
 							SQL = "CREATE INDEX ix_" & s & " ON " & pName & "(" & s & ")"
-							Execute(dbc, SQL, Nothing, False, True, Nothing, "")
+							Execute.ExecuteSQL(dbc, SQL, Nothing, False, True, Nothing, "")
 						End If
 					Next
 				End If

@@ -1,6 +1,7 @@
 Imports Universal4.Database
 
 Public Class DBFields
+    Implements IEnumerable
 
 #Region "Private Class Spalten"
 
@@ -86,7 +87,7 @@ Public Class DBFields
                 Dim dt As New DataTable
                 Dim Spalte As Spalte = Nothing
                 SQL = "SELECT COLUMN_NAME AS Spalte, IS_NULLABLE AS Nullable, DATA_TYPE AS Datentyp, CHARACTER_MAXIMUM_LENGTH AS Maxlänge   FROM INFORMATION_SCHEMA.COLUMNS  WHERE TABLE_NAME = '" & TableName.Replace("'", "''") & "'"
-                ExecuteSelect.SELECT_INTO_DataTable(dt, SQL, True)
+                ExecuteSelect.ExecuteSelect(dt, SQL, True)
                 If Not IsNothing(dt) Then
                     If dt.Rows.Count > 0 Then
                         For Each row As DataRow In dt.Rows
@@ -192,6 +193,25 @@ Public Class DBFields
             Dim err = ex
         End Try
     End Sub
+
+    ''' <summary>Feld ohne Typangabe: der Typ folgt aus dem Wert (Ganzzahl, Dezimalzahl, Datum, Binär, sonst Text).</summary>
+    Public Sub Add(FieldName As String, FieldValue As Object)
+        Select Case Type.GetTypeCode(If(FieldValue Is Nothing, GetType(String), FieldValue.GetType))
+            Case TypeCode.Byte, TypeCode.SByte, TypeCode.Int16, TypeCode.UInt16, TypeCode.Int32, TypeCode.UInt32, TypeCode.Int64, TypeCode.UInt64
+                Add(FieldName, FieldValue, DBFieldArray.DatenTyp.ZahlINT)
+            Case TypeCode.Single, TypeCode.Double, TypeCode.Decimal
+                Add(FieldName, FieldValue, DBFieldArray.DatenTyp.ZahlDBL)
+            Case TypeCode.DateTime
+                Add(FieldName, FieldValue, DBFieldArray.DatenTyp.Datum)
+            Case Else
+                Add(FieldName, FieldValue, If(TypeOf FieldValue Is Byte(), DBFieldArray.DatenTyp.Binary, DBFieldArray.DatenTyp.Text))
+        End Select
+    End Sub
+
+    ''' <summary>Die Felder der Reihe nach (für Initialisierer wie New DBFields From {{Name, Wert, Typ}, ...}).</summary>
+    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+        Return FieldArray.GetEnumerator()
+    End Function
 
     Public Sub Clear()
         Try

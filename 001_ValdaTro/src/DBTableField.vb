@@ -73,6 +73,10 @@ Public Class DBTableField
         sNVarchar = 42
         sNText = 43
         sVarBinary = 91
+        sAutoIncrement = 6
+        sBitArray = 7
+        sMemo = 14
+        sBlob = 92
     End Enum
     Public Class IdentityField
         Private pStart As Integer = 1

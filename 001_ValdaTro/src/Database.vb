@@ -235,6 +235,9 @@ Public Class DBFieldArray
         NText = 101
         NTextMemo = 105
         Subselect = 201
+        [String] = 1
+        Zahl = 2
+        Dezimal = 3
     End Enum
 
     Public Property FieldName As String

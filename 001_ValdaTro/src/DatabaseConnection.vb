@@ -25,7 +25,7 @@ Public Class DatabaseConnection
     End Structure
 
     Public Shared Function CollectServerSQL() As List(Of String)
-        Return CollectServerSQL()
+        Return DatabaseConnectionForm.ServerList()
     End Function
     ''' <summary>Show the Connecion Dialog</summary>
     ''' <param name="Caption">Caption for the dialog</param>

@@ -3,6 +3,7 @@ Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.BandedGrid
 Imports DevExpress.XtraGrid.Views.Card
 Imports DevExpress.XtraGrid.Views.Grid
+Imports DXGridView = DevExpress.XtraGrid.Views.Grid.GridView
 Imports Universal4
 ''' <summary>
 ''' Each layout is an XML file "&lt;name&gt;.lay" in the storage folder. If the view's ViewCaption
@@ -30,7 +31,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="ListBox">Listbox</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function GetLayoutList(ByRef GridView As GridView, ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function GetLayoutList(ByRef GridView As DXGridView, ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
         Try
             ' The list overload catches its own errors and returns an empty list, so this Try only
             ' guards the ListBox updates.
@@ -59,7 +60,7 @@ Friend Class GridLayoutFunctions
     ''' </summary>
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <returns> As List(Of String)</returns>
-    Public Shared Function GetLayoutList(ByRef GridView As GridView, Optional LayoutPath As String = Nothing) As List(Of String)
+    Public Shared Function GetLayoutList(ByRef GridView As DXGridView, Optional LayoutPath As String = Nothing) As List(Of String)
         Try
             Dim lList As New List(Of String)
             Dim sLayoutPath As String = LayoutStoragePath(LayoutPath)
@@ -102,7 +103,7 @@ Friend Class GridLayoutFunctions
     ''' stop the others, and the result is False if any failed. With LayoutName Nothing, the name
     ''' prompt appears once per view.
     ''' </summary>
-    Public Shared Function SaveLayout(ByVal GridViewList As List(Of GridView), ByRef ListBox As ListBoxControl, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function SaveLayout(ByVal GridViewList As List(Of DXGridView), ByRef ListBox As ListBoxControl, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim bReturn As Boolean = True
             For i = 0 To GridViewList.Count - 1
@@ -122,7 +123,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="LayoutName">Name des Layouts</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function SaveLayout(ByRef GridView As GridView, ByRef ListBox As ListBoxControl, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function SaveLayout(ByRef GridView As DXGridView, ByRef ListBox As ListBoxControl, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim sDefaultName As String = Nothing
             ' The selected entry only pre-fills the prompt. It is ignored when LayoutName is
@@ -136,7 +137,7 @@ Friend Class GridLayoutFunctions
         End Try
 
     End Function
-    Public Shared Function SaveLayout(ByVal GridViewList As List(Of GridView), Optional DefaultName As String = Nothing, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function SaveLayout(ByVal GridViewList As List(Of DXGridView), Optional DefaultName As String = Nothing, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim bReturn As Boolean = True
             For i = 0 To GridViewList.Count - 1
@@ -156,7 +157,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="LayoutName">Name des Layouts</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function SaveLayout(ByRef GridView As GridView, Optional DefaultName As String = Nothing, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function SaveLayout(ByRef GridView As DXGridView, Optional DefaultName As String = Nothing, Optional ByVal LayoutName As String = Nothing, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim sSaveLayoutPath As String = LayoutStoragePath(LayoutPath)
             Dim sName As String = String.Empty
@@ -193,7 +194,7 @@ Friend Class GridLayoutFunctions
     ''' <summary>
     ''' SelectedValue is read again for each view, and every view is asked to load the same name.
     ''' </summary>
-    Public Shared Function LoadLayout(ByVal GridViewList As List(Of GridView), ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function LoadLayout(ByVal GridViewList As List(Of DXGridView), ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
         Try
             If ListBox.SelectedIndex >= 0 Then
                 Dim bReturn As Boolean = True
@@ -217,7 +218,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="ListBox">Listbox</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function LoadLayout(ByRef GridView As GridView, ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function LoadLayout(ByRef GridView As DXGridView, ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
         Try
             If ListBox.SelectedIndex >= 0 Then
                 Return LoadLayout(GridView, Database.NINS(ListBox.SelectedValue, "", ""), LayoutPath)
@@ -234,7 +235,7 @@ Friend Class GridLayoutFunctions
     ''' False if any view lacks the file, for example when views with different captions did not all
     ''' get a layout under that name.
     ''' </summary>
-    Public Shared Function LoadLayout(ByVal GridViewList As List(Of GridView), ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function LoadLayout(ByVal GridViewList As List(Of DXGridView), ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
         Try
 
             Dim bReturn As Boolean = True
@@ -256,7 +257,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="LayoutName">Name des Layouts</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function LoadLayout(ByRef GridView As GridView, ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function LoadLayout(ByRef GridView As DXGridView, ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim sSaveLayoutPath As String = LayoutStoragePath(LayoutPath)
             If Database.NINS(GridView.ViewCaption, "", "").Length > 0 Then sSaveLayoutPath &= Database.NINS(GridView.ViewCaption, "", "") & "\"
@@ -287,7 +288,7 @@ Friend Class GridLayoutFunctions
     ''' Deletes the name from every view's folder. The result is False if any view lacked it, but
     ''' the files that exist are still deleted.
     ''' </summary>
-    Public Shared Function DeleteLayout(ByVal GridViewList As List(Of GridView), ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function DeleteLayout(ByVal GridViewList As List(Of DXGridView), ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
         Try
             If ListBox.SelectedIndex >= 0 Then
                 Dim bReturn As Boolean = True
@@ -311,7 +312,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="ListBox">Listbox</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function DeleteLayout(ByRef GridView As GridView, ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function DeleteLayout(ByRef GridView As DXGridView, ByRef ListBox As ListBoxControl, Optional LayoutPath As String = Nothing) As Boolean
         Try
 
             If ListBox.SelectedIndex >= 0 Then
@@ -326,7 +327,7 @@ Friend Class GridLayoutFunctions
 
     End Function
 
-    Public Shared Function DeleteLayout(ByVal GridViewList As List(Of GridView), ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function DeleteLayout(ByVal GridViewList As List(Of DXGridView), ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim bReturn As Boolean = True
             For i = 0 To GridViewList.Count - 1
@@ -347,7 +348,7 @@ Friend Class GridLayoutFunctions
     ''' <param name="GridView">AdvBandedGridView</param>
     ''' <param name="LayoutName">Name des Layouts</param>
     ''' <returns>Boolean</returns>
-    Public Shared Function DeleteLayout(ByRef GridView As GridView, ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
+    Public Shared Function DeleteLayout(ByRef GridView As DXGridView, ByVal LayoutName As String, Optional LayoutPath As String = Nothing) As Boolean
         Try
             Dim sSaveLayoutPath As String = LayoutStoragePath(LayoutPath)
             If Database.NINS(GridView.ViewCaption, "", "").Length > 0 Then sSaveLayoutPath &= Database.NINS(GridView.ViewCaption, "", "") & "\"
@@ -390,7 +391,7 @@ Friend Class GridLayoutFunctions
                 ' views hit Case Else, which makes the result False while the remaining views are
                 ' still reset.
                 Select Case GridControl.Views(i).GetType.Name
-                    Case "GridView" : If Not ResetLayout(CType(GridControl.Views(i), GridView)) Then bReturn = False
+                    Case "GridView" : If Not ResetLayout(CType(GridControl.Views(i), DXGridView)) Then bReturn = False
                     Case "CardView" : If Not ResetLayout(CType(GridControl.Views(i), CardView)) Then bReturn = False
                     Case "BandedGridView" : If Not ResetLayout(CType(GridControl.Views(i), BandedGridView)) Then bReturn = False
                     Case "AdvBandedGridView" : If Not ResetLayout(CType(GridControl.Views(i), AdvBandedGridView)) Then bReturn = False
@@ -455,7 +456,7 @@ Friend Class GridLayoutFunctions
             Return False
         End Try
     End Function
-    Public Shared Function ResetLayout(ByRef GridView As GridView) As Boolean
+    Public Shared Function ResetLayout(ByRef GridView As DXGridView) As Boolean
         Try
             With GridView
                 .ClearColumnsFilter()

@@ -41,7 +41,7 @@ Public Class Insert
 				TerminalCommand = TerminalCommand & ")"
 
 				'Insert Satz in table
-				Execute.Execute(TerminalCommand, RetErrStr, 0, True)
+				Execute.ExecuteNonQuery(TerminalCommand, RetErrStr, 0, True)
 				AffectRows = AffectRows + 1
 			Next intRows
 			SqlAffectedRows = AffectRows
@@ -85,7 +85,7 @@ Public Class Insert
 			Next
 			TerminalCommand = TerminalCommand.Substring(0, TerminalCommand.Length - 2)
 			TerminalCommand = TerminalCommand & ")"
-			Execute.Execute(TerminalCommand, RetErrStr, 0, True)
+			Execute.ExecuteNonQuery(TerminalCommand, RetErrStr, 0, True)
 			SqlAffectedRows = AffectRows ''Keine Datensätz betroffen
 		Catch ex As Exception
 			RetErrStr = RetErrStr & ex.ToString
