@@ -71,14 +71,14 @@ Module modMain
 
             ' ---- Benutzeranmeldung ----
             Zeitmessung("UserLogin", "Start")
-            Select Case Lizenz.User_Anmelden(ID:=LoginData.ID, ProgrammType:=Lizenz.ProgrammType.Plantafel4)
-                Case Lizenz.ErgebnisAnmeldung.AlleVoll
+            Select Case Lizenz.User_Anmelden(MitarbeiterID:=LoginData.ID, Programm:=Lizenz.ProgrammType.Plantafel)
+                Case Lizenz.ErgebnisAnmeldung.Abbruch
                     End
-                Case Lizenz.ErgebnisAnmeldung.ZuvieleSitzungen
-                    ' On too many sessions the login is tried exactly once more, and anything but
-                    ' success ends the program. Other results than AlleVoll fall through and start
+                Case Lizenz.ErgebnisAnmeldung.NochEinmalVersuchen
+                    ' On NochEinmalVersuchen the login is tried exactly once more, and anything but
+                    ' success ends the program. Only Erfolgreich falls through and starts
                     ' normally.
-                    If Lizenz.User_Anmelden(ID:=LoginData.ID, ProgrammType:=Lizenz.ProgrammType.Plantafel4) <> Lizenz.ErgebnisAnmeldung.Erfolgreich Then End
+                    If Lizenz.User_Anmelden(MitarbeiterID:=LoginData.ID, Programm:=Lizenz.ProgrammType.Plantafel) <> Lizenz.ErgebnisAnmeldung.Erfolgreich Then End
             End Select
             Zeitmessung("UserLogin", "Ende")
 
@@ -108,7 +108,7 @@ Module modMain
 
         Try
             ' A failing logoff is only logged so exit is not blocked.
-            Lizenz.User_Abmelden(ID:=LoginData.ID, ProgrammType:=Lizenz.ProgrammType.Plantafel4)
+            Lizenz.User_Abmelden(MitarbeiterID:=LoginData.ID, Programm:=Lizenz.ProgrammType.Plantafel)
         Catch ex As Exception
             WriteErrorLog(ex)
         End Try
