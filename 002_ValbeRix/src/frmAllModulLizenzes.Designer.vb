@@ -66,7 +66,7 @@ Partial Class frmAllModulLizenzes
         Me.GridColumn6.VisibleIndex = 0
         'GridColumn7
         Me.GridColumn7.Caption = "GridColumn7"
-        Me.GridColumn7.FieldName = "ID"
+        Me.GridColumn7.FieldName = "MitarbeiterID"
         Me.GridColumn7.Name = "GridColumn7"
         'gcProgramme
         Me.gcProgramme.Dock = System.Windows.Forms.DockStyle.Fill
