@@ -215,10 +215,10 @@ Public Class Report
         UseBIN = False
       Else
         ' Location of the assembly whose method called this one. The file name is cut off only
-        ' when the path ends in ".dll" (any case) and contains a backslash, so "C:\App\Lib.dll"
+        ' when the path ends in ".dll" (any case) and contains a directory separator, so "C:\App\Lib.dll"
         ' becomes "C:\App". Any other path is kept whole.
         CallDir = Reflection.Assembly.GetCallingAssembly.Location
-        If CallDir.ToLower.EndsWith(".dll") AndAlso CallDir.Contains("\") Then CallDir = CallDir.Substring(0, CallDir.LastIndexOf("\"))
+        If CallDir.ToLower.EndsWith(".dll") AndAlso CallDir.Contains(Path.DirectorySeparatorChar) Then CallDir = CallDir.Substring(0, CallDir.LastIndexOf(Path.DirectorySeparatorChar))
       End If
       ' These are shared fields, so every call replaces the report and tool of the previous call.
       ' Two overlapping calls share one slot.
@@ -348,7 +348,7 @@ Public Class Report
         UseBIN = False
       Else
         CallDir = Reflection.Assembly.GetCallingAssembly.Location
-        If CallDir.ToLower.EndsWith(".dll") AndAlso CallDir.Contains("\") Then CallDir = CallDir.Substring(0, CallDir.LastIndexOf("\"))
+        If CallDir.ToLower.EndsWith(".dll") AndAlso CallDir.Contains(Path.DirectorySeparatorChar) Then CallDir = CallDir.Substring(0, CallDir.LastIndexOf(Path.DirectorySeparatorChar))
       End If
       _Report = New XtraReport
       _ReportPrintTool = New ReportPrintTool(_Report)

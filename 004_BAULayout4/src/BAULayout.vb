@@ -228,6 +228,57 @@ Public Class BAULayout
     End Function
 
     ''' <summary>
+    ''' Speichert das Layout aller Views des Grids unter dem angegebenen Namen in der DB.
+    ''' </summary>
+    ''' <param name="UserID">Die eindeutige ID des Users.</param>
+    ''' <param name="ProgrammName">Der Name des Programms.</param>
+    ''' <param name="FormularName">Der Name des Formulars.</param>
+    ''' <param name="GridControl">Das Grid, dessen Layout gespeichert wird.</param>
+    ''' <param name="LayoutName">Der Name des Layouts.</param>
+    ''' <param name="Overwrite">True: ein vorhandenes Layout gleichen Namens wird ersetzt - False: es bleibt erhalten</param>
+    Public Shared Sub SaveLayoutInDB(ByVal UserID As Integer, ByVal ProgrammName As String, ByVal FormularName As String, ByRef GridControl As GridControl, ByVal LayoutName As String, ByVal Overwrite As Boolean)
+        ' One row per view, keyed like LoadLayoutFromDB reads it; the layout is stored as the
+        ' "|b1|b2|…" text that LoadLayoutIntoGrid decodes.
+        Try
+            If LoadLayoutListFromDB(GridControl, UserID, ProgrammName, FormularName).Contains(LayoutName) Then
+                If Not Overwrite Then Exit Sub
+                DeleteLayoutFromDB(UserID, ProgrammName, FormularName, GridControl.Name, LayoutName)
+            End If
+
+            For iv As Integer = 0 To GridControl.Views.Count - 1
+                Dim ms As New MemoryStream
+                GridControl.Views(iv).SaveLayoutToStream(ms, DevExpress.Utils.OptionsLayoutBase.FullLayout)
+                Dim layoutstream As New StringBuilder
+                For Each b As Byte In ms.ToArray
+                    layoutstream.Append("|")
+                    layoutstream.Append(b)
+                Next
+
+                ' LayoutID is no identity column: the next free number is taken.
+                Dim dbt As New DataTable
+                Dim layoutid As Integer = 1
+                If Database.DBSRead(dbt, "SELECT MAX([LayoutID]) AS [MaxID] FROM [GridLayouts]") AndAlso dbt IsNot Nothing AndAlso dbt.Rows.Count > 0 Then
+                    layoutid = Database.NINI(dbt.Rows(0)("MaxID"), 0, 0) + 1
+                End If
+
+                Dim cmdparams As New ArrayList
+                Database.DBSParameterAdd(cmdparams, layoutid, "[LayoutID]", OleDb.OleDbType.Integer)
+                Database.DBSParameterAdd(cmdparams, UserID, "[UserID]", OleDb.OleDbType.Integer)
+                Database.DBSParameterAdd(cmdparams, ProgrammName, "[ProgrammName]", OleDb.OleDbType.VarChar, 255)
+                Database.DBSParameterAdd(cmdparams, FormularName, "[FormularName]", OleDb.OleDbType.VarChar, 255)
+                Database.DBSParameterAdd(cmdparams, GridControl.Name, "[GridControlName]", OleDb.OleDbType.VarChar, 255)
+                Database.DBSParameterAdd(cmdparams, GridControl.Views(iv).Name, "[GridViewName]", OleDb.OleDbType.VarChar, 255)
+                Database.DBSParameterAdd(cmdparams, LayoutName, "[LayoutName]", OleDb.OleDbType.VarChar, 255)
+                Database.DBSParameterAdd(cmdparams, layoutstream.ToString, "[Layout]", OleDb.OleDbType.LongVarChar)
+                Database.DBSInsert("[GridLayouts]", cmdparams)
+            Next
+
+        Catch ex As Exception
+            FileIO.WriteErrorLog(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Löscht ein Layout aus der DB.
     ''' </summary>
     ''' <param name="UserID">Die eindeutige ID des Users.</param>
