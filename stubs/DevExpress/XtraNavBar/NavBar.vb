@@ -118,6 +118,14 @@ Public Class NavElement
     Public Property Name As String
     Public Property Hint As String
     Public Property Tag As Object
+    Public Property SmallImage As Image
+        Get
+            Return ImageOptions.SmallImage
+        End Get
+        Set(value As Image)
+            ImageOptions.SmallImage = value
+        End Set
+    End Property
 End Class
 
 Public Delegate Sub NavBarLinkEventHandler(sender As Object, e As NavBarLinkEventArgs)
