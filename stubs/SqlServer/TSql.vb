@@ -221,6 +221,7 @@ Public Module TSql
         usesBit = False
         Concat(t, 0, t.Count, isStringColumn)
         For i = 0 To t.Count - 1
+            If t(i).Kind = TokKind.Str Then t(i).Text = t(i).Text.Replace("\", "\\")   ' a backslash is a plain character in T-SQL
             If t(i).Text = "" Then Continue For
             DboPrefix(t, i)
             Catalog(t, i)

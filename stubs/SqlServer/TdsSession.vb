@@ -120,8 +120,8 @@ Friend Class TdsSession
                 .ConvertZeroDateTime = True, .TreatTinyAsBoolean = False, .DefaultCommandTimeout = 0}
             db = New MySqlConnection(cs.ConnectionString)
             db.Open()
-            ' MSSQL mode takes [names], N'…' and @@IDENTITY; backslashes are plain characters as in T-SQL
-            Exec("SET SESSION sql_mode='MSSQL,NO_BACKSLASH_ESCAPES'")
+            ' MSSQL mode takes [names], N'…' and @@IDENTITY
+            Exec("SET SESSION sql_mode='MSSQL'")
         Catch ex As Exception
             Dim unknownDb = TypeOf ex Is MySqlException AndAlso DirectCast(ex, MySqlException).Number = 1049
             w.ErrorToken(If(unknownDb, 4060, 18456), 14, If(unknownDb, "Cannot open database """ & database & """ requested by the login. ", "") &
