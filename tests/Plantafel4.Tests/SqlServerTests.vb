@@ -53,6 +53,7 @@ Public Class SqlServerTests
     Public Sub TSql_Funktionen_geben_das_Ergebnis_von_SQL_Server()
         Assert.Equal("x", TestDb.Scalar("SELECT ISNULL(NULL,'x')"))
         Assert.Equal("ab", TestDb.Scalar("SELECT 'a'+'b'"))
+        Assert.Equal("C:\temp\", TestDb.Scalar("SELECT 'C:\temp\'"))
         Assert.Equal("123", TestDb.Scalar("SELECT CONVERT(varchar(3), 12345)"))
         Assert.Equal("12/3", TestDb.Scalar("SELECT CONVERT(varchar(MAX), 12) + '/' + CONVERT(varchar(250), 3)"))
         Assert.Equal(True, TestDb.Scalar("SELECT CONVERT(bit, 5)"))
