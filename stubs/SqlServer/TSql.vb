@@ -226,6 +226,7 @@ Public Module TSql
             DboPrefix(t, i)
             Catalog(t, i)
             If IsCall(t, i) Then usesBit = Functions(t, i) Or usesBit
+            If t(i).Kind = TokKind.Var AndAlso t(i).Text.Equals("@@IDENTITY", StringComparison.OrdinalIgnoreCase) Then t(i).Text = "CAST(LAST_INSERT_ID() AS DECIMAL(38,0))"
             If t(i).IsWord("TOP") Then Top(t, i)
         Next
         If t.Count > 2 AndAlso t(0).IsWord("CREATE", "ALTER") AndAlso t(1).IsWord("TABLE") Then TableDdl(t)
@@ -378,7 +379,7 @@ Public Module TSql
 
     ''' <summary>CREATE TABLE / ALTER TABLE … ADD: column types and IDENTITY(s,i).</summary>
     Private Sub TableDdl(t As List(Of Tok))
-        Dim create = t(0).IsWord("CREATE"), depth = 0, elementStart = False
+        Dim create = t(0).IsWord("CREATE"), depth = 0, elementStart = False, opened = False
         For j = 2 To t.Count - 1
             If elementStart AndAlso j + 1 < t.Count AndAlso Not t(j).IsWord("CONSTRAINT", "PRIMARY", "UNIQUE", "KEY", "INDEX", "FOREIGN", "CHECK") Then
                 DdlType(t, j + 1)
@@ -387,9 +388,11 @@ Public Module TSql
             If t(j).IsSym("(") Then depth += 1
             If t(j).IsSym(")") Then depth -= 1
             If create Then
-                elementStart = depth = 1 AndAlso (t(j).IsSym(",") OrElse (t(j).IsSym("(") AndAlso Not t.Take(j).Any(Function(x) x.IsSym("("))))
+                elementStart = depth = 1 AndAlso (t(j).IsSym(",") OrElse (t(j).IsSym("(") AndAlso Not opened))
+                opened = opened OrElse t(j).IsSym("(")
             Else
                 elementStart = depth = 0 AndAlso (t(j).IsWord("ADD") OrElse t(j).IsSym(","))
+                If depth = 0 AndAlso t(j).IsSym(",") Then t(j).After = " ADD"     ' ADD a …, b … → ADD a …, ADD b …
             End If
             If t(j).IsWord("IDENTITY") Then
                 t(j).Text = "AUTO_INCREMENT UNIQUE"
