@@ -76,7 +76,7 @@ Friend Class GridLayoutFunctions
                         ' Strips the folder and the last extension, so "C:\App\Layout\Orders\My
                         ' view.lay" becomes "My view", and "a.b.lay" becomes "a.b". Load appends
                         ' ".lay" again, so the name round-trips.
-                        sLayouts(i) = sLayouts(i).Substring(sLayouts(i).LastIndexOf("\") + 1)
+                        sLayouts(i) = sLayouts(i).Substring(sLayouts(i).LastIndexOfAny({"\"c, "/"c}) + 1)
                         sLayouts(i) = sLayouts(i).Substring(0, sLayouts(i).LastIndexOf("."))
                         ' Names starting with "!" are hidden from the list, but Load and Delete
                         ' still accept them by name.
