@@ -15,6 +15,10 @@ Public Class ValdaTroTests
 
     ''' <summary>Test user and firm, then the shared connection as after SP_Connect in Sub Main.</summary>
     Private Shared Function Anmelden() As UserLogin.StructureUserLogin
+        ' The login dialog compares Mitarbeiter.Passwort; db/schema.sql is asked to carry it.
+        If CInt(TestDb.Scalar("SELECT COUNT(*) FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'Mitarbeiter' AND COLUMN_NAME = 'Passwort'")) = 0 Then
+            TestDb.Exec("ALTER TABLE Mitarbeiter ADD Passwort nvarchar(50) NULL")
+        End If
         TestDb.Exec("DELETE FROM Mitarbeiter WHERE ID = @p0", BenutzerID)
         TestDb.Exec("INSERT INTO Mitarbeiter (ID, Name, Passwort) VALUES (@p0, @p1, @p2)", BenutzerID, "Anna Muster", "geheim")
         TestDb.Exec("DELETE FROM Firmenstamm WHERE Nummer = @p0", FirmenNr)
