@@ -68,17 +68,21 @@ Public Class Server
                 End If
                 Using Tls As New SslStream(Netz)
                     Tls.AuthenticateAsServer(Zertifikat, False, SslProtocols.Tls12, False)
-                    Dim Anfrage As String = Kopfzeilen(Tls).Split(New String() {vbCrLf}, StringSplitOptions.None)(0)
-                    Dim Version As String = Nothing
-                    Dim m = RegularExpressions.Regex.Match(Anfrage, "^GET /API/programme/versionsnummer\.php\?id=(\d+) ")
-                    If m.Success Then Version = VersionLesen(m.Groups(1).Value)
-                    If Version Is Nothing Then
-                        Schreiben(Tls, "HTTP/1.1 404 Not Found" & vbCrLf & "Content-Length: 0" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
-                    Else
-                        Dim Teile = Version.Split("."c)
-                        Dim Json As String = String.Format("{{""Major"":{0},""Minor"":{1},""Build"":{2},""Revision"":{3}}}", Teile(0), Teile(1), Teile(2), Teile(3))
-                        Schreiben(Tls, "HTTP/1.1 200 OK" & vbCrLf & "Content-Type: application/json" & vbCrLf & "Content-Length: " & Encoding.UTF8.GetByteCount(Json) & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & Json)
-                    End If
+                    ' Eine Anfrage nach der anderen auf derselben Verbindung, bis der Client sie schließt.
+                    Do
+                        Dim Kopf As String = Kopfzeilen(Tls)
+                        If Not Kopf.EndsWith(vbCrLf & vbCrLf) Then Exit Do
+                        Dim Version As String = Nothing
+                        Dim m = RegularExpressions.Regex.Match(Kopf, "^GET /API/programme/versionsnummer\.php\?id=(\d+) ")
+                        If m.Success Then Version = VersionLesen(m.Groups(1).Value)
+                        If Version Is Nothing Then
+                            Schreiben(Tls, "HTTP/1.1 404 Not Found" & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf)
+                        Else
+                            Dim Teile = Version.Split("."c)
+                            Dim Json As String = String.Format("{{""Major"":{0},""Minor"":{1},""Build"":{2},""Revision"":{3}}}", Teile(0), Teile(1), Teile(2), Teile(3))
+                            Schreiben(Tls, "HTTP/1.1 200 OK" & vbCrLf & "Content-Type: application/json" & vbCrLf & "Content-Length: " & Encoding.UTF8.GetByteCount(Json) & vbCrLf & vbCrLf & Json)
+                        End If
+                    Loop
                 End Using
             End Using
         Catch ex As Exception
