@@ -1,65 +1,198 @@
 ' Stand-in for DevExpress DevExpress.XtraNavBar (the control suite cannot be had here): navigation bar.
-Imports System.ComponentModel
-Imports System.Drawing.Printing
-Imports System.Collections.Specialized
-Imports System.IO
-Imports DevExpress.Data
-Imports DevExpress.LookAndFeel
-Imports DevExpress.Skins
-Imports DevExpress.UserSkins
+' A plain panel: expanded, each group is a header button with one LinkLabel per link below it;
+' collapsed (navigation pane), each group is a narrow button that pops up its links as a menu.
+' Clicking a link, or NavBarItemLink.PerformClick(), raises LinkClicked with the link.
 Imports DevExpress.Utils
-Imports DevExpress.Utils.Menu
-Imports DevExpress.XtraBars
-Imports DevExpress.XtraEditors
-Imports DevExpress.XtraEditors.Controls
-Imports DevExpress.XtraEditors.Mask
-Imports DevExpress.XtraEditors.Repository
-Imports DevExpress.XtraGrid
-Imports DevExpress.XtraGrid.Columns
-Imports DevExpress.XtraGrid.Views.BandedGrid
-Imports DevExpress.XtraGrid.Views.Base
-Imports DevExpress.XtraGrid.Views.Card
-Imports DevExpress.XtraGrid.Views.Grid
-Imports DevExpress.XtraLayout
-Imports DevExpress.XtraNavBar
-Imports DevExpress.XtraPrinting
-Imports DevExpress.XtraReports.UI
-Imports DevExpress.XtraTab
-Imports DevExpress.XtraTreeList
-Imports DevExpress.XtraTreeList.Columns
-Imports DevExpress.XtraTreeList.Nodes
-Imports DevExpress.XtraTreeList.StyleFormatConditions
 
 Namespace DevExpress.XtraNavBar
 
 Public Class NavBarControl
-    Inherits System.Windows.Forms.Control
+    Inherits System.Windows.Forms.Panel
     Implements System.ComponentModel.ISupportInitialize
+
+    Private _Init As Integer
+    Private _SchmaleBreite As Integer
+    Friend ReadOnly Tipp As New ToolTip()
+
     Public Sub New()
+        Groups = New NavGroupCollection(Me)
+        AutoScroll = True
+        BorderStyle = BorderStyle.FixedSingle
     End Sub
-    Public ReadOnly Property OptionsNavPane As New OptionsNavPane
+
+    Public ReadOnly Property OptionsNavPane As New OptionsNavPane(Me)
     Public Property ActiveGroup As NavBarGroup
-    Public ReadOnly Property Groups As New NavGroupCollection
+    Public ReadOnly Property Groups As NavGroupCollection
     Public ReadOnly Property Items As New NavItemCollection
     Public Event LinkClicked As NavBarLinkEventHandler
     Public Property PaintStyleKind As NavBarViewKind
+
     Public Overridable Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        _Init += 1
     End Sub
     Public Overridable Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        If _Init > 0 Then _Init -= 1
+        If _Init = 0 Then
+            If ActiveGroup IsNot Nothing Then ActiveGroup.Expanded = True
+            Aufbauen()
+        End If
+    End Sub
+
+    Friend Sub OnLinkClicked(link As NavBarItemLink)
+        RaiseEvent LinkClicked(Me, New NavBarLinkEventArgs(link))
+    End Sub
+
+    Private ReadOnly Property Eingeklappt As Boolean
+        Get
+            Return PaintStyleKind = NavBarViewKind.NavigationPane AndAlso OptionsNavPane.NavPaneState = NavPaneState.Collapsed
+        End Get
+    End Property
+
+#Region "Anzeige"
+    ''' <summary>Rebuilds the buttons and links from the groups (after init, on state changes).</summary>
+    Friend Sub Aufbauen()
+        If _Init > 0 Then Return
+        SuspendLayout()
+        For Each g As NavBarGroup In Groups
+            g.Ansichten.Clear()
+            For Each l As NavBarItemLink In g.ItemLinks
+                If l.Item IsNot Nothing Then l.Item.Ansichten.Clear()
+            Next
+        Next
+        Dim alt As Control() = Controls.Cast(Of Control)().ToArray()
+        Controls.Clear()
+        For Each c As Control In alt
+            c.Dispose()
+        Next
+        Dim y As Integer = 0
+        Dim umschalten As New Button() With {.Text = If(Eingeklappt, ">>", "<<"), .Height = 22, .FlatStyle = FlatStyle.Flat}
+        AddHandler umschalten.Click, Sub() OptionsNavPane.NavPaneState = If(Eingeklappt, NavPaneState.Expanded, NavPaneState.Collapsed)
+        Platzieren(umschalten, y)
+        If Eingeklappt Then
+            If _SchmaleBreite = 0 Then _SchmaleBreite = Math.Max(Width, 40)
+            Width = _SchmaleBreite
+        ElseIf PaintStyleKind = NavBarViewKind.NavigationPane Then
+            If _SchmaleBreite = 0 Then _SchmaleBreite = Math.Max(Width, 40)
+            If OptionsNavPane.ExpandedWidth > 0 Then Width = OptionsNavPane.ExpandedWidth
+        End If
+        For Each g As NavBarGroup In Groups
+            Dim gruppe As NavBarGroup = g
+            Dim kopf As New Button() With {.Height = 26, .TextAlign = ContentAlignment.MiddleLeft, .ImageAlign = ContentAlignment.MiddleLeft, .TextImageRelation = TextImageRelation.ImageBeforeText}
+            kopf.Image = g.ImageOptions.SmallImage
+            g.Melde(kopf, Tipp)
+            If Eingeklappt Then
+                AddHandler kopf.Click, Sub() ZeigeMenue(gruppe, kopf)
+            Else
+                AddHandler kopf.Click, Sub()
+                                           ActiveGroup = gruppe
+                                           gruppe.Expanded = Not gruppe.Expanded
+                                       End Sub
+            End If
+            Platzieren(kopf, y)
+            If Eingeklappt OrElse Not g.Expanded Then Continue For
+            For Each l As NavBarItemLink In g.ItemLinks
+                If l.Item Is Nothing Then Continue For
+                Dim link As NavBarItemLink = l
+                Dim ll As New LinkLabel() With {.Height = 20, .Padding = New Padding(8, 2, 0, 0), .AutoEllipsis = True}
+                AddHandler ll.LinkClicked, Sub() link.PerformClick()
+                l.Item.Melde(ll, Tipp)
+                Platzieren(ll, y)
+            Next
+        Next
+        ResumeLayout()
+    End Sub
+
+    Private Sub Platzieren(c As Control, ByRef y As Integer)
+        c.SetBounds(0, y, Math.Max(ClientSize.Width, 20), c.Height)
+        c.Anchor = AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
+        Controls.Add(c)
+        y += c.Height
+    End Sub
+
+    ''' <summary>Collapsed pane: the group's links as a pop-up menu beside its button.</summary>
+    Private Sub ZeigeMenue(g As NavBarGroup, neben As Control)
+        Dim m As New ContextMenuStrip() With {.ShowItemToolTips = True}
+        For Each l As NavBarItemLink In g.ItemLinks
+            If l.Item Is Nothing Then Continue For
+            Dim link As NavBarItemLink = l
+            Dim mi As New ToolStripMenuItem(l.Item.Caption, l.Item.ImageOptions.SmallImage) With {.ToolTipText = l.Item.Hint}
+            AddHandler mi.Click, Sub() link.PerformClick()
+            m.Items.Add(mi)
+        Next
+        m.Show(neben, New Point(neben.Width, 0))
+    End Sub
+#End Region
+
+End Class
+
+Public Class NavElement
+    Inherits System.ComponentModel.Component
+    Private _Caption As String
+    Private _Hint As String
+    Friend ReadOnly Ansichten As New List(Of Control)
+
+    Public ReadOnly Property ImageOptions As New NavElementImageOptions
+    Public Property Name As String
+    Public Property Tag As Object
+
+    Public Property Caption As String
+        Get
+            Return _Caption
+        End Get
+        Set(value As String)
+            _Caption = value
+            For Each c As Control In Ansichten
+                c.Text = value
+            Next
+        End Set
+    End Property
+    Public Property Hint As String
+        Get
+            Return _Hint
+        End Get
+        Set(value As String)
+            _Hint = value
+            For Each c As Control In Ansichten
+                If TypeOf c.Parent Is NavBarControl Then DirectCast(c.Parent, NavBarControl).Tipp.SetToolTip(c, value)
+            Next
+        End Set
+    End Property
+
+    Friend Sub Melde(c As Control, tipp As ToolTip)
+        c.Text = Caption
+        tipp.SetToolTip(c, If(String.IsNullOrEmpty(Hint), Caption, Hint))
+        Ansichten.Add(c)
     End Sub
 End Class
 
 Public Class NavBarGroup
     Inherits NavElement
+    Private _Expanded As Boolean
     Public Sub New()
+        ItemLinks = New NavLinkCollection(Me)
     End Sub
-    Public ReadOnly Property ItemLinks As New NavLinkCollection
+    Public ReadOnly Property ItemLinks As NavLinkCollection
+    Public Property NavBar As NavBarControl
     Public Property Expanded As Boolean
+        Get
+            Return _Expanded
+        End Get
+        Set(value As Boolean)
+            If _Expanded = value Then Return
+            _Expanded = value
+            If NavBar IsNot Nothing Then NavBar.Aufbauen()
+        End Set
+    End Property
 End Class
 
 Public Class NavBarItem
     Inherits NavElement
     Public Sub New()
+    End Sub
+    Public ReadOnly Property Links As New List(Of NavBarItemLink)
+    ''' <summary>Clicks the item's first link.</summary>
+    Public Sub PerformClick()
+        If Links.Count > 0 Then Links(0).PerformClick()
     End Sub
 End Class
 
@@ -68,6 +201,16 @@ Public Class NavBarItemLink
         _Item = item
     End Sub
     Public ReadOnly Property Item As NavBarItem
+    Public Property Group As NavBarGroup
+    Public ReadOnly Property Caption As String
+        Get
+            Return If(Item Is Nothing, Nothing, Item.Caption)
+        End Get
+    End Property
+    ''' <summary>Clicks the link as a user would: raises LinkClicked on the group's NavBarControl.</summary>
+    Public Sub PerformClick()
+        If Group IsNot Nothing AndAlso Group.NavBar IsNot Nothing Then Group.NavBar.OnLinkClicked(Me)
+    End Sub
 End Class
 
 Public Class NavBarLinkEventArgs
@@ -84,6 +227,14 @@ End Class
 
 Public Class NavGroupCollection
     Inherits DXCollection(Of NavBarGroup)
+    Private ReadOnly _NavBar As NavBarControl
+    Friend Sub New(navBar As NavBarControl)
+        _NavBar = navBar
+    End Sub
+    Protected Overrides Sub InsertItem(index As Integer, item As NavBarGroup)
+        MyBase.InsertItem(index, item)
+        If item IsNot Nothing Then item.NavBar = _NavBar
+    End Sub
 End Class
 
 Public Class NavItemCollection
@@ -92,10 +243,34 @@ End Class
 
 Public Class NavLinkCollection
     Inherits DXCollection(Of NavBarItemLink)
+    Private ReadOnly _Group As NavBarGroup
+    Friend Sub New(group As NavBarGroup)
+        _Group = group
+    End Sub
+    Protected Overrides Sub InsertItem(index As Integer, item As NavBarItemLink)
+        MyBase.InsertItem(index, item)
+        If item Is Nothing Then Return
+        item.Group = _Group
+        If item.Item IsNot Nothing Then item.Item.Links.Add(item)
+    End Sub
 End Class
 
 Public Class OptionsNavPane
+    Private ReadOnly _NavBar As NavBarControl
+    Private _State As NavPaneState
+    Friend Sub New(navBar As NavBarControl)
+        _NavBar = navBar
+    End Sub
     Public Property NavPaneState As NavPaneState
+        Get
+            Return _State
+        End Get
+        Set(value As NavPaneState)
+            If _State = value Then Return
+            _State = value
+            _NavBar.Aufbauen()
+        End Set
+    End Property
     Public Property ExpandedWidth As Integer
     Public Property PopupFormSize As Size
     Public Property ShowOverflowButton As Boolean
@@ -110,15 +285,6 @@ Public Enum NavPaneState
     Expanded
     Collapsed
 End Enum
-
-Public Class NavElement
-    Inherits System.ComponentModel.Component
-    Public Property Caption As String
-    Public ReadOnly Property ImageOptions As New NavElementImageOptions
-    Public Property Name As String
-    Public Property Hint As String
-    Public Property Tag As Object
-End Class
 
 Public Delegate Sub NavBarLinkEventHandler(sender As Object, e As NavBarLinkEventArgs)
 
