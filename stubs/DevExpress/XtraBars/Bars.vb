@@ -1,5 +1,5 @@
 ' Stand-in for DevExpress DevExpress.XtraBars (the control suite cannot be had here): bar manager and bars.
-' Each bar is shown as a WinForms MenuStrip (main menu), StatusStrip (status bar) or ToolStrip inside
+' Each bar is shown as a WinForms MenuStrip (main menu) or ToolStrip (other bars, status bar) inside
 ' the manager's BarDockControl of its side; built when the manager's initialisation ends.
 Imports System.ComponentModel
 Imports DevExpress.Utils
@@ -117,8 +117,6 @@ Public Class BarManager
             Dim s As ToolStrip
             If b Is MainMenu Then
                 s = New MenuStrip()
-            ElseIf b Is StatusBar Then
-                s = New StatusStrip() With {.SizingGrip = False}
             Else
                 s = New ToolStrip() With {.GripStyle = ToolStripGripStyle.Hidden}
             End If

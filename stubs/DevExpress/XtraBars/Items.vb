@@ -231,22 +231,25 @@ Public Class BarEditItem
 
 #Region "Editor"
     Friend Overrides Function NeueAnsichten(imMenue As Boolean) As ToolStripItem()
-        Dim host As New ToolStripControlHost(NeuerEditor())
-        If Not TypeOf Edit Is RepositoryItemRadioGroup Then
-            host.AutoSize = False
-            host.Size = New Size(If(EditWidth > 0, EditWidth, 100), host.Control.Height)
-        End If
+        Dim c As Control = NeuerEditor()
+        ' The width is also the editor's minimum, as Mono's strip layout asks the control for its size.
+        c.MinimumSize = New Size(If(TypeOf c Is FlowLayoutPanel, c.Width, If(EditWidth > 0, EditWidth, 100)), 0)
+        Dim host As New ToolStripControlHost(c) With {.AutoSize = False, .Size = New Size(c.MinimumSize.Width, c.Height)}
+        ' Mono disposes the hosted control from the host's finalizer, off the UI thread: no finalizer.
+        GC.SuppressFinalize(host)
         Return {Melde(New ToolStripLabel()), Melde(host)}
     End Function
 
     Private Function NeuerEditor() As Control
         Dim c As Control
         If TypeOf Edit Is RepositoryItemRadioGroup Then
-            Dim p As New FlowLayoutPanel() With {.AutoSize = True, .WrapContents = False, .BackColor = Color.Transparent}
+            Dim p As New FlowLayoutPanel() With {.WrapContents = False, .Padding = Padding.Empty, .Size = New Size(4, 22)}
             For Each ri As RadioGroupItem In DirectCast(Edit, RepositoryItemRadioGroup).Items
                 Dim rb As New RadioButton() With {.Text = ri.Description, .Tag = ri.Value, .AutoSize = True}
                 AddHandler rb.CheckedChanged, Sub() If rb.Checked AndAlso Not _Zeigt Then EditValue = rb.Tag
                 p.Controls.Add(rb)
+                rb.Margin = New Padding(2, 0, 2, 0)
+                p.Width += rb.PreferredSize.Width + 16
             Next
             c = p
         ElseIf TypeOf Edit Is RepositoryItemDateEdit Then

@@ -93,17 +93,17 @@ Public Class NavBarControl
             For Each l As NavBarItemLink In g.ItemLinks
                 If l.Item Is Nothing Then Continue For
                 Dim link As NavBarItemLink = l
-                Dim ll As New LinkLabel() With {.Height = 20, .Padding = New Padding(8, 2, 0, 0), .AutoEllipsis = True}
+                Dim ll As New LinkLabel() With {.Height = 20, .AutoEllipsis = True, .TextAlign = ContentAlignment.MiddleLeft}
                 AddHandler ll.LinkClicked, Sub() link.PerformClick()
                 l.Item.Melde(ll, Tipp)
-                Platzieren(ll, y)
+                Platzieren(ll, y, 10)
             Next
         Next
         ResumeLayout()
     End Sub
 
-    Private Sub Platzieren(c As Control, ByRef y As Integer)
-        c.SetBounds(0, y, Math.Max(ClientSize.Width, 20), c.Height)
+    Private Sub Platzieren(c As Control, ByRef y As Integer, Optional x As Integer = 0)
+        c.SetBounds(x, y, Math.Max(ClientSize.Width - x, 20), c.Height)
         c.Anchor = AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
         Controls.Add(c)
         y += c.Height

@@ -1,34 +1,6 @@
-' Stand-in for DevExpress DevExpress.XtraTreeList.Columns (the control suite cannot be had here): tree list.
-Imports System.ComponentModel
-Imports System.Drawing.Printing
-Imports System.Collections.Specialized
-Imports System.IO
-Imports DevExpress.Data
-Imports DevExpress.LookAndFeel
-Imports DevExpress.Skins
-Imports DevExpress.UserSkins
+' Stand-in for DevExpress DevExpress.XtraTreeList.Columns (the control suite cannot be had here): tree list columns.
 Imports DevExpress.Utils
-Imports DevExpress.Utils.Menu
-Imports DevExpress.XtraBars
-Imports DevExpress.XtraEditors
-Imports DevExpress.XtraEditors.Controls
-Imports DevExpress.XtraEditors.Mask
 Imports DevExpress.XtraEditors.Repository
-Imports DevExpress.XtraGrid
-Imports DevExpress.XtraGrid.Columns
-Imports DevExpress.XtraGrid.Views.BandedGrid
-Imports DevExpress.XtraGrid.Views.Base
-Imports DevExpress.XtraGrid.Views.Card
-Imports DevExpress.XtraGrid.Views.Grid
-Imports DevExpress.XtraLayout
-Imports DevExpress.XtraNavBar
-Imports DevExpress.XtraPrinting
-Imports DevExpress.XtraReports.UI
-Imports DevExpress.XtraTab
-Imports DevExpress.XtraTreeList
-Imports DevExpress.XtraTreeList.Columns
-Imports DevExpress.XtraTreeList.Nodes
-Imports DevExpress.XtraTreeList.StyleFormatConditions
 
 Namespace DevExpress.XtraTreeList.Columns
 
@@ -40,9 +12,44 @@ Public Class TreeListColumn
     Public Property Name As String
     Public Property Caption As String
     Public Property FieldName As String
+    Private _Visible As Boolean
+    Private _VisibleIndex As Integer = -1
+    Private _Width As Integer = 75
+    Public Property TreeList As TreeList
     Public Property Width As Integer
-    Public Property Visible As Boolean = True
-    Public Property VisibleIndex As Integer = -1
+        Get
+            Return _Width
+        End Get
+        Set(value As Integer)
+            _Width = value
+            If TreeList IsNot Nothing Then TreeList.SpaltenNeu()
+        End Set
+    End Property
+    Friend Sub SetzeBreite(w As Integer)
+        _Width = w
+    End Sub
+    ''' <summary>Shown or not; hiding a column clears its VisibleIndex.</summary>
+    Public Property Visible As Boolean
+        Get
+            Return _Visible
+        End Get
+        Set(value As Boolean)
+            _Visible = value
+            If Not value Then _VisibleIndex = -1
+            If TreeList IsNot Nothing Then TreeList.SpaltenNeu()
+        End Set
+    End Property
+    ''' <summary>Position among the shown columns; a value of 0 or more shows the column.</summary>
+    Public Property VisibleIndex As Integer
+        Get
+            Return _VisibleIndex
+        End Get
+        Set(value As Integer)
+            _VisibleIndex = value
+            _Visible = value >= 0
+            If TreeList IsNot Nothing Then TreeList.SpaltenNeu()
+        End Set
+    End Property
     Public ReadOnly Property Format As New FormatInfo
     Public Property Fixed As FixedStyle
     Public Property ColumnEdit As RepositoryItem
@@ -52,6 +59,15 @@ End Class
 
 Public Class TreeListColumnCollection
     Inherits DXCollection(Of TreeListColumn)
+    Private ReadOnly _TreeList As TreeList
+    Friend Sub New(treeList As TreeList)
+        _TreeList = treeList
+    End Sub
+    Protected Overrides Sub InsertItem(index As Integer, item As TreeListColumn)
+        MyBase.InsertItem(index, item)
+        If item IsNot Nothing Then item.TreeList = _TreeList
+        _TreeList.SpaltenNeu()
+    End Sub
     Default Public Overloads ReadOnly Property Item(fieldName As String) As TreeListColumn
         Get
             For Each c As TreeListColumn In Me
