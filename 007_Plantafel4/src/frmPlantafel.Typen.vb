@@ -76,31 +76,6 @@ Partial Public Class frmPlantafel
 
 #Region "Members"
 
-    ' TODO board helper: constructor of the board (called as MyBase.New(5, False) by frmPlantafelInternational)
-    Public Sub New(a1 As Integer, a2 As Boolean)
-        InitializeComponent()
-    End Sub
-
-    ' TODO board helper
-    Public Sub BearbeitungAn(sender As Object, e As EventArgs)
-    End Sub
-
-    ' TODO board helper
-    Public Sub BearbeitungAus()
-    End Sub
-
-    ' TODO board helper
-    Public Sub BestFit()
-    End Sub
-
-    ' TODO board helper
-    Private Sub GetDataSheme()
-    End Sub
-
-    ' TODO board helper
-    Private Sub mFunktionen(FunctionName As String)
-    End Sub
-
     Public Function GetCustomButtonIndexByTag(Tag As String) As Integer
         Return PelveNo.Grid.EmbeddedNavigator.GetCustomButtonIndexByTag(gcPlantafel, Tag)
     End Function
