@@ -1,34 +1,7 @@
-' Stand-in for DevExpress DevExpress.XtraGrid (the control suite cannot be had here): grid control, views, columns, options.
-Imports System.ComponentModel
-Imports System.Drawing.Printing
-Imports System.Collections.Specialized
-Imports System.IO
-Imports DevExpress.Data
-Imports DevExpress.LookAndFeel
-Imports DevExpress.Skins
-Imports DevExpress.UserSkins
-Imports DevExpress.Utils
-Imports DevExpress.Utils.Menu
-Imports DevExpress.XtraBars
+' Stand-in for DevExpress DevExpress.XtraGrid (the control suite cannot be had here): style format conditions and format rules of a view; the view evaluates them for every cell it shows or prints.
 Imports DevExpress.XtraEditors
-Imports DevExpress.XtraEditors.Controls
-Imports DevExpress.XtraEditors.Mask
-Imports DevExpress.XtraEditors.Repository
-Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
-Imports DevExpress.XtraGrid.Views.BandedGrid
 Imports DevExpress.XtraGrid.Views.Base
-Imports DevExpress.XtraGrid.Views.Card
-Imports DevExpress.XtraGrid.Views.Grid
-Imports DevExpress.XtraLayout
-Imports DevExpress.XtraNavBar
-Imports DevExpress.XtraPrinting
-Imports DevExpress.XtraReports.UI
-Imports DevExpress.XtraTab
-Imports DevExpress.XtraTreeList
-Imports DevExpress.XtraTreeList.Columns
-Imports DevExpress.XtraTreeList.Nodes
-Imports DevExpress.XtraTreeList.StyleFormatConditions
 
 Namespace DevExpress.XtraGrid
 
@@ -45,27 +18,74 @@ Public Class GridFormatRule
 End Class
 
 Public Class GridFormatRuleCollection
-    Inherits DXCollection(Of GridFormatRule)
+    Inherits DevExpress.Utils.DXCollection(Of GridFormatRule)
+    Private ReadOnly _view As ColumnView
+    Public Sub New()
+    End Sub
+    Friend Sub New(view As ColumnView)
+        _view = view
+    End Sub
+    Protected Overrides Sub InsertItem(index As Integer, item As GridFormatRule)
+        MyBase.InsertItem(index, item)
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
+    Protected Overrides Sub RemoveItem(index As Integer)
+        MyBase.RemoveItem(index)
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
+    Protected Overrides Sub ClearItems()
+        MyBase.ClearItems()
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
 End Class
 
 Public Class StyleFormatCondition
     Inherits StyleFormatConditionBase
     Public Sub New()
     End Sub
+    Public Sub New(condition As FormatConditionEnum, column As GridColumn, tag As Object, value1 As Object)
+        Me.Condition = condition
+        Me.Column = column
+        Me.Tag = tag
+        Me.Value1 = value1
+    End Sub
     Public Property Column As GridColumn
     Public Property ApplyToRow As Boolean
+    Public Property Tag As Object
 End Class
 
 Public Class StyleFormatConditionCollection
-    Inherits DXCollection(Of Global.DevExpress.XtraGrid.StyleFormatCondition)
+    Inherits DevExpress.Utils.DXCollection(Of Global.DevExpress.XtraGrid.StyleFormatCondition)
+    Private ReadOnly _view As ColumnView
+    Public Sub New()
+    End Sub
+    Friend Sub New(view As ColumnView)
+        _view = view
+    End Sub
+    Protected Overrides Sub InsertItem(index As Integer, item As StyleFormatCondition)
+        MyBase.InsertItem(index, item)
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
+    Protected Overrides Sub RemoveItem(index As Integer)
+        MyBase.RemoveItem(index)
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
+    Protected Overrides Sub ClearItems()
+        MyBase.ClearItems()
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
 End Class
 
 Public Enum FormatConditionEnum
     None
     Equal
-    Greater
-    Less
+    NotEqual
     Between
+    NotBetween
+    Less
+    Greater
+    GreaterOrEqual
+    LessOrEqual
     Expression
 End Enum
 

@@ -1,34 +1,6 @@
-' Stand-in for DevExpress DevExpress.XtraGrid.Views.Card, DevExpress.XtraGrid.Views.Grid, DevExpress.XtraGrid.Views.Base (the control suite cannot be had here): grid control, views, columns, options.
-Imports System.ComponentModel
-Imports System.Drawing.Printing
-Imports System.Collections.Specialized
-Imports System.IO
-Imports DevExpress.Data
-Imports DevExpress.LookAndFeel
-Imports DevExpress.Skins
-Imports DevExpress.UserSkins
+' Stand-in for DevExpress DevExpress.XtraGrid.Views.Card, DevExpress.XtraGrid.Views.Grid, DevExpress.XtraGrid.Views.Base (the control suite cannot be had here): view option objects and appearances, with DevExpress's defaults.
 Imports DevExpress.Utils
-Imports DevExpress.Utils.Menu
-Imports DevExpress.XtraBars
-Imports DevExpress.XtraEditors
-Imports DevExpress.XtraEditors.Controls
-Imports DevExpress.XtraEditors.Mask
-Imports DevExpress.XtraEditors.Repository
-Imports DevExpress.XtraGrid
-Imports DevExpress.XtraGrid.Columns
-Imports DevExpress.XtraGrid.Views.BandedGrid
 Imports DevExpress.XtraGrid.Views.Base
-Imports DevExpress.XtraGrid.Views.Card
-Imports DevExpress.XtraGrid.Views.Grid
-Imports DevExpress.XtraLayout
-Imports DevExpress.XtraNavBar
-Imports DevExpress.XtraPrinting
-Imports DevExpress.XtraReports.UI
-Imports DevExpress.XtraTab
-Imports DevExpress.XtraTreeList
-Imports DevExpress.XtraTreeList.Columns
-Imports DevExpress.XtraTreeList.Nodes
-Imports DevExpress.XtraTreeList.StyleFormatConditions
 
 Namespace DevExpress.XtraGrid.Views.Card
 
@@ -38,8 +10,8 @@ End Class
 
 Public Class CardOptionsView
     Inherits ColumnViewOptionsView
-    Public Property ShowCardCaption As Boolean
-    Public Property ShowQuickCustomizeButton As Boolean
+    Public Property ShowCardCaption As Boolean = True
+    Public Property ShowQuickCustomizeButton As Boolean = True
 End Class
 
 End Namespace
@@ -52,15 +24,18 @@ Public Class GridOptionsBehavior
 End Class
 
 Public Class GridOptionsCustomization
-    Public Property AllowGroup As Boolean
-    Public Property AllowFilter As Boolean
-    Public Property AllowSort As Boolean
+    Public Property AllowGroup As Boolean = True
+    Public Property AllowFilter As Boolean = True
+    Public Property AllowSort As Boolean = True
+    Public Property AllowColumnMoving As Boolean = True
+    Public Property AllowColumnResizing As Boolean = True
 End Class
 
 Public Class GridOptionsDetail
     Public Property SmartDetailExpandButtonMode As DetailExpandButtonMode
-    Public Property ShowDetailTabs As Boolean
-    Public Property AllowZoomDetail As Boolean
+    Public Property ShowDetailTabs As Boolean = True
+    Public Property AllowZoomDetail As Boolean = True
+    Public Property EnableMasterViewMode As Boolean = True
 End Class
 
 Public Class GridOptionsPrint
@@ -69,19 +44,19 @@ End Class
 
 Public Class GridOptionsSelection
     Inherits ColumnViewOptionsSelection
-    Public Property EnableAppearanceFocusedRow As Boolean
+    Public Property EnableAppearanceFocusedRow As Boolean = True
 End Class
 
 Public Class GridOptionsView
     Inherits ColumnViewOptionsView
-    Public Property ShowGroupPanel As Boolean
+    Public Property ShowGroupPanel As Boolean = True
     Public Property ShowAutoFilterRow As Boolean
-    Public Property ColumnAutoWidth As Boolean
-    Public Property ShowColumnHeaders As Boolean
+    Public Property ColumnAutoWidth As Boolean = True
+    Public Property ShowColumnHeaders As Boolean = True
     Public Property ShowFooter As Boolean
     Public Property ShowGroupedColumns As Boolean
-    Public Property ShowIndicator As Boolean
-    Public Property ShowDetailButtons As Boolean
+    Public Property ShowIndicator As Boolean = True
+    Public Property ShowDetailButtons As Boolean = True
     Public Property ShowHorizontalLines As DefaultBoolean
     Public Property AllowCellMerge As Boolean
     Public Property RowAutoHeight As Boolean
@@ -104,15 +79,16 @@ End Namespace
 Namespace DevExpress.XtraGrid.Views.Base
 
 Public Class ViewPrintOptionsBase
-    Public Property PrintCardCaption As Boolean
-    Public Property UsePrintStyles As Boolean
+    Public Property PrintCardCaption As Boolean = True
+    Public Property UsePrintStyles As Boolean = True
+    Public Property PrintHeader As Boolean = True
     Public Property PrintDetails As Boolean
     Public Property ExpandAllDetails As Boolean
-    Public Property AutoWidth As Boolean
+    Public Property AutoWidth As Boolean = True
     Public Property EnableAppearanceEvenRow As Boolean
     Public Property EnableAppearanceOddRow As Boolean
-    Public Property PrintFooter As Boolean
-    Public Property PrintGroupFooter As Boolean
+    Public Property PrintFooter As Boolean = True
+    Public Property PrintGroupFooter As Boolean = True
 End Class
 
 End Namespace

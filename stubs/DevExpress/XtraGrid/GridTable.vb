@@ -1,0 +1,481 @@
+' Stand-in for the DevExpress grid's painting (the control suite cannot be had here): a view is shown in a plain read/write table (a virtual-mode DataGridView); clicks, edits, sorting and focus go through the view.
+Imports System.ComponentModel
+Imports DevExpress.Data
+Imports DevExpress.Utils
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraGrid.Columns
+Imports DevExpress.XtraGrid.Views.Base
+Imports DevExpress.XtraGrid.Views.Card
+Imports DevExpress.XtraGrid.Views.Grid
+
+Namespace DevExpress.XtraGrid
+
+Partial Public Class GridControl
+    Private _table As GridTable
+    Private _detailTabs As TabControl
+    Private _splitter As Splitter
+    Private _footer As Label
+    Private _navPanel As FlowLayoutPanel
+    Private _navLabel As Label
+    Private _refreshPending As Boolean
+
+    Private Sub InitDisplay()
+        _table = New GridTable(Me) With {.Dock = DockStyle.Fill}
+        _detailTabs = New TabControl With {.Dock = DockStyle.Bottom, .Height = 160, .Visible = False}
+        _splitter = New Splitter With {.Dock = DockStyle.Bottom, .Visible = False}
+        _footer = New Label With {.Dock = DockStyle.Bottom, .AutoSize = False, .Height = 18, .Visible = False, .TextAlign = ContentAlignment.MiddleLeft}
+        _navPanel = New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 26, .Visible = False, .WrapContents = False}
+        _navLabel = New Label With {.AutoSize = True, .Margin = New Padding(6, 6, 6, 0)}
+        Controls.Add(_table)
+        Controls.Add(_splitter)
+        Controls.Add(_detailTabs)
+        Controls.Add(_footer)
+        Controls.Add(_navPanel)
+    End Sub
+
+    ''' <summary>Repaints the grid once the current work is done (nothing while the grid has no window).</summary>
+    Friend Sub ScheduleRefresh()
+        If _refreshPending OrElse Not IsHandleCreated OrElse IsDisposed Then Return
+        _refreshPending = True
+        BeginInvoke(New MethodInvoker(AddressOf DoRefresh))
+    End Sub
+
+    Protected Overrides Sub OnHandleCreated(e As EventArgs)
+        MyBase.OnHandleCreated(e)
+        ScheduleRefresh()
+    End Sub
+
+    Private Sub DoRefresh()
+        _refreshPending = False
+        If IsDisposed Then Return
+        Dim mv = TryCast(_mainView, ColumnView)
+        _table.Bind(mv)
+        _table.Reload()
+        ' details of the focused master row, one tab per open relation
+        Dim dets As New List(Of ColumnView)
+        If mv IsNot Nothing Then
+            Dim r = mv.GetFocusedDataRow
+            If r IsNot Nothing Then dets = mv.DetailsOf(r)
+        End If
+        Dim cur = _detailTabs.TabPages.Cast(Of TabPage).Select(Function(p) CType(p.Controls(0), GridTable).View).ToList
+        If Not cur.SequenceEqual(dets) Then
+            For Each p As TabPage In _detailTabs.TabPages.Cast(Of TabPage).ToList
+                CType(p.Controls(0), GridTable).Bind(Nothing)
+                p.Dispose()
+            Next
+            _detailTabs.TabPages.Clear()
+            For Each d In dets
+                Dim p As New TabPage(If(String.IsNullOrEmpty(d.ViewCaption), d.Name, d.ViewCaption))
+                Dim t As New GridTable(Me) With {.Dock = DockStyle.Fill}
+                p.Controls.Add(t)
+                t.Bind(d)
+                _detailTabs.TabPages.Add(p)
+            Next
+        End If
+        For Each p As TabPage In _detailTabs.TabPages
+            CType(p.Controls(0), GridTable).Reload()
+        Next
+        _detailTabs.Visible = dets.Count > 0
+        _splitter.Visible = dets.Count > 0
+        ' footer summaries
+        Dim gv = TryCast(mv, GridView)
+        Dim sums = If(gv IsNot Nothing AndAlso gv.OptionsView.ShowFooter, GetFooterTexts(gv), New List(Of String))
+        _footer.Text = String.Join("   ", sums)
+        _footer.Visible = sums.Count > 0
+        UpdateNavigator(mv)
+    End Sub
+
+    Private Sub UpdateNavigator(mv As ColumnView)
+        _navPanel.Visible = _useNavigator
+        If Not _useNavigator Then Return
+        Dim nb = EmbeddedNavigator.Buttons
+        Dim std = {nb.First, nb.PrevPage, nb.Prev, nb.Next, nb.NextPage, nb.Last, nb.Append, nb.Remove, nb.Edit, nb.EndEdit, nb.CancelEdit}
+        Dim wanted = std.Where(Function(b) b.Visible AndAlso b.ButtonType <> NavigatorButtonType.Edit AndAlso b.ButtonType <> NavigatorButtonType.CancelEdit).Concat(EmbeddedNavigator.CustomButtons.Where(Function(b) b.Visible)).Cast(Of NavigatorButton).ToList
+        Dim shown = _navPanel.Controls.OfType(Of Button).Select(Function(b) CType(b.Tag, NavigatorButton)).ToList
+        If Not shown.SequenceEqual(wanted) Then
+            _navPanel.Controls.Clear()
+            For Each nbtn In wanted
+                Dim b As New Button With {.Tag = nbtn, .AutoSize = True, .Height = 22, .Margin = New Padding(1)}
+                AddHandler b.Click, Sub(s, e) EmbeddedNavigator.PerformClick(CType(CType(s, Button).Tag, NavigatorButton))
+                _navPanel.Controls.Add(b)
+                If nbtn.ButtonType = NavigatorButtonType.Last Then _navPanel.Controls.Add(_navLabel)
+            Next
+            If Not _navPanel.Controls.Contains(_navLabel) Then _navPanel.Controls.Add(_navLabel)
+        End If
+        For Each b In _navPanel.Controls.OfType(Of Button)()
+            Dim nbtn = CType(b.Tag, NavigatorButton)
+            b.Enabled = nbtn.Enabled
+            b.Text = NavigatorText(nbtn)
+        Next
+        Dim cnt = If(mv Is Nothing, 0, mv.RowCount)
+        Dim pos = If(mv Is Nothing, 0, mv.GetVisibleIndex(mv.FocusedRowHandle) + 1)
+        Try
+            _navLabel.Text = String.Format(If(EmbeddedNavigator.TextStringFormat, ""), pos, cnt)
+        Catch ex As FormatException
+            _navLabel.Text = pos & " / " & cnt
+        End Try
+    End Sub
+
+    Private Shared Function NavigatorText(b As NavigatorButton) As String
+        Select Case b.ButtonType
+            Case NavigatorButtonType.First : Return "|<"
+            Case NavigatorButtonType.PrevPage : Return "<<"
+            Case NavigatorButtonType.Prev : Return "<"
+            Case NavigatorButtonType.Next : Return ">"
+            Case NavigatorButtonType.NextPage : Return ">>"
+            Case NavigatorButtonType.Last : Return ">|"
+            Case NavigatorButtonType.Append : Return "+"
+            Case NavigatorButtonType.Remove : Return "-"
+            Case NavigatorButtonType.EndEdit : Return "OK"
+        End Select
+        If Not String.IsNullOrEmpty(b.Hint) Then Return b.Hint
+        Return If(b.Tag Is Nothing, "?", b.Tag.ToString)
+    End Function
+
+    ''' <summary>Raises the grid's own MouseDown (0), MouseUp (1) or MouseMove (2) for a mouse event in one of its tables.</summary>
+    Friend Sub RaiseControlMouse(src As Control, e As MouseEventArgs, kind As Integer)
+        Dim p = PointToClient(src.PointToScreen(e.Location))
+        Dim ge As New MouseEventArgs(e.Button, e.Clicks, p.X, p.Y, e.Delta)
+        Select Case kind
+            Case 0 : OnMouseDown(ge)
+            Case 1 : OnMouseUp(ge)
+            Case Else : OnMouseMove(ge)
+        End Select
+    End Sub
+
+    ''' <summary>"Caption: summary" for every column summary of the view, over its filtered rows.</summary>
+    Friend Function GetFooterTexts(v As ColumnView) As List(Of String)
+        Dim res As New List(Of String)
+        For Each c In v.GetVisibleColumns()
+            For Each si In c.Summary
+                res.Add(c.GetCaption() & ": " & si.GetText(v.DataRows, c.FieldName))
+            Next
+        Next
+        Return res
+    End Function
+End Class
+
+''' <summary>The plain table a view is shown in.</summary>
+Friend Class GridTable
+    Inherits DataGridView
+
+    Private ReadOnly _grid As GridControl
+    Private _cols As New List(Of GridColumn)
+    Private _syncing As Boolean
+    Friend View As ColumnView
+
+    Public Sub New(grid As GridControl)
+        _grid = grid
+        VirtualMode = True
+        AllowUserToAddRows = False
+        AllowUserToDeleteRows = False
+        AllowUserToOrderColumns = True
+        AllowUserToResizeRows = False
+        SelectionMode = DataGridViewSelectionMode.CellSelect
+        RowHeadersWidth = 28
+        BackgroundColor = SystemColors.Window
+        EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
+    End Sub
+
+    Friend Sub Bind(v As ColumnView)
+        If View Is v Then Return
+        If View IsNot Nothing AndAlso View._table Is Me Then View._table = Nothing
+        View = v
+        If v IsNot Nothing Then v._table = Me
+        _cols = New List(Of GridColumn)
+        Columns.Clear()
+    End Sub
+
+    ''' <summary>Rebuilds the columns when the view's visible columns changed, then the row count and the current cell.</summary>
+    Friend Sub Reload()
+        _syncing = True
+        Try
+            If View Is Nothing Then
+                RowCount = 0
+                Return
+            End If
+            Dim vc = View.GetVisibleColumns()
+            If Not vc.SequenceEqual(_cols) OrElse vc.Any(Function(c) CBool(IsCheck(c)) <> TypeOf Columns(_cols.IndexOf(c)) Is DataGridViewCheckBoxColumn) Then
+                RowCount = 0
+                Columns.Clear()
+                For Each c In vc
+                    Dim dc As DataGridViewColumn = If(IsCheck(c), CType(New DataGridViewCheckBoxColumn, DataGridViewColumn), New DataGridViewTextBoxColumn)
+                    dc.SortMode = DataGridViewColumnSortMode.Programmatic
+                    Columns.Add(dc)
+                Next
+                _cols = vc
+            End If
+            Dim gv = TryCast(View.S, GridView)
+            ColumnHeadersVisible = gv Is Nothing OrElse gv.OptionsView.ShowColumnHeaders
+            For i = 0 To _cols.Count - 1
+                Dim c = _cols(i), dc = Columns(i)
+                dc.HeaderText = c.GetCaption()
+                dc.ToolTipText = If(c.ToolTip, "")
+                If dc.Width <> c.Width Then dc.Width = c.Width
+                dc.ReadOnly = Not View.CanEdit(c)
+                dc.HeaderCell.SortGlyphDirection = If(c.SortOrder = ColumnSortOrder.Ascending, SortOrder.Ascending, If(c.SortOrder = ColumnSortOrder.Descending, SortOrder.Descending, SortOrder.None))
+            Next
+            Dim n = If(_cols.Count = 0, 0, View.RowCount)
+            If RowCount <> n Then RowCount = n
+            Dim vi = View.GetVisibleIndex(View.FocusedRowHandle)
+            Dim ci = _cols.IndexOf(View.FocusedColumn)
+            If vi >= 0 AndAlso vi < RowCount AndAlso _cols.Count > 0 Then
+                Dim cell = Me(Math.Max(ci, 0), vi)
+                If CurrentCell IsNot cell AndAlso Not IsCurrentCellInEditMode Then CurrentCell = cell
+            End If
+            Invalidate()
+        Catch ex As Exception
+            ' a table that cannot be shown stays as it was; the view's data is unaffected
+        Finally
+            _syncing = False
+        End Try
+    End Sub
+
+    Private Function IsCheck(c As GridColumn) As Boolean
+        Return View.IsCheckColumn(c)
+    End Function
+
+    Private Function HandleAt(rowIndex As Integer) As Integer
+        Return If(View Is Nothing, GridControl.InvalidRowHandle, View.GetVisibleRowHandle(rowIndex))
+    End Function
+
+    Friend Sub EndCellEdit()
+        If IsCurrentCellInEditMode Then EndEdit()
+    End Sub
+
+    Protected Overrides Sub OnCellValueNeeded(e As DataGridViewCellValueEventArgs)
+        MyBase.OnCellValueNeeded(e)
+        If View Is Nothing OrElse e.ColumnIndex >= _cols.Count Then Return
+        Dim h = HandleAt(e.RowIndex), c = _cols(e.ColumnIndex)
+        If View.IsGroupRow(h) Then
+            e.Value = If(e.ColumnIndex = 0 AndAlso Not IsCheck(c), View.GroupText(View.GetGroup(h)), Nothing)
+        ElseIf IsCheck(c) Then
+            e.Value = View.IsChecked(c, View.GetRowCellValue(h, c))
+        Else
+            e.Value = View.GetRowCellDisplayText(h, c)
+        End If
+    End Sub
+
+    Protected Overrides Sub OnCellValuePushed(e As DataGridViewCellValueEventArgs)
+        MyBase.OnCellValuePushed(e)
+        If View Is Nothing OrElse e.ColumnIndex >= _cols.Count Then Return
+        If Not View.EditCell(HandleAt(e.RowIndex), _cols(e.ColumnIndex), e.Value) Then InvalidateCell(e.ColumnIndex, e.RowIndex)
+    End Sub
+
+    Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
+        MyBase.OnCellBeginEdit(e)
+        If View Is Nothing OrElse Not View.IsDataRow(HandleAt(e.RowIndex)) OrElse e.ColumnIndex >= _cols.Count OrElse Not View.CanEdit(_cols(e.ColumnIndex)) Then e.Cancel = True
+    End Sub
+
+    Protected Overrides Sub OnCurrentCellDirtyStateChanged(e As EventArgs)
+        MyBase.OnCurrentCellDirtyStateChanged(e)
+        If IsCurrentCellDirty AndAlso TypeOf CurrentCell Is DataGridViewCheckBoxCell Then CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
+    Protected Overrides Sub OnDataError(displayErrorDialogIfNoHandler As Boolean, e As DataGridViewDataErrorEventArgs)
+        e.ThrowException = False
+    End Sub
+
+    Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+        MyBase.OnCellFormatting(e)
+        If View Is Nothing OrElse e.ColumnIndex >= _cols.Count OrElse e.RowIndex < 0 Then Return
+        Dim h = HandleAt(e.RowIndex), c = _cols(e.ColumnIndex)
+        If View.IsGroupRow(h) Then
+            e.CellStyle.BackColor = SystemColors.ControlLight
+            e.CellStyle.Font = New Font(Font, FontStyle.Bold)
+            Return
+        End If
+        Dim a As New AppearanceObject
+        ColumnView.Merge(a, c.AppearanceCell, True)
+        ColumnView.Merge(a, View.GetCellAppearance(h, c, False), True)
+        Dim ev As New RowCellCustomDrawEventArgs(h, c, View.GetRowCellValue(h, c), If(TypeOf e.Value Is String, CStr(e.Value), ""), a)
+        Dim cv = TryCast(View.EventView, CardView)
+        If cv IsNot Nothing Then cv.OnCustomDrawCardFieldValue(View, ev)
+        Dim gv = TryCast(View.EventView, GridView)
+        If gv IsNot Nothing Then gv.OnCustomDrawCell(View, ev)
+        If Not a.BackColor.IsEmpty Then e.CellStyle.BackColor = a.BackColor
+        If Not a.ForeColor.IsEmpty Then e.CellStyle.ForeColor = a.ForeColor
+        If a.Font IsNot Nothing Then e.CellStyle.Font = a.Font
+        If TypeOf e.Value Is String AndAlso ev.DisplayText <> CStr(e.Value) Then e.Value = ev.DisplayText : e.FormattingApplied = True
+    End Sub
+
+    Protected Overrides Sub OnRowPostPaint(e As DataGridViewRowPostPaintEventArgs)
+        MyBase.OnRowPostPaint(e)
+        If View Is Nothing OrElse Not RowHeadersVisible Then Return
+        Dim h = HandleAt(e.RowIndex)
+        Dim mark = ""
+        If View.IsGroupRow(h) Then
+            mark = If(View.GetRowExpanded(h), "-", "+")
+        ElseIf View.IsMasterRow(h) Then
+            mark = If(View.GetMasterRowExpanded(h), "-", "+")
+        End If
+        If mark <> "" Then TextRenderer.DrawText(e.Graphics, mark, Font, New Rectangle(e.RowBounds.Left, e.RowBounds.Top, RowHeadersWidth, e.RowBounds.Height), ForeColor)
+    End Sub
+
+    Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
+        MyBase.OnCurrentCellChanged(e)
+        If _syncing OrElse View Is Nothing OrElse CurrentCell Is Nothing Then Return
+        _grid.FocusedView = View
+        If CurrentCell.ColumnIndex < _cols.Count Then View.FocusedColumn = _cols(CurrentCell.ColumnIndex)
+        View.FocusedRowHandle = HandleAt(CurrentCell.RowIndex)
+    End Sub
+
+    Protected Overrides Sub OnSelectionChanged(e As EventArgs)
+        MyBase.OnSelectionChanged(e)
+        If _syncing OrElse View Is Nothing Then Return
+        View.SetSelectionFromTable(SelectedCells.Cast(Of DataGridViewCell).Select(Function(x) HandleAt(x.RowIndex)).Distinct)
+    End Sub
+
+    Protected Overrides Sub OnCellMouseDown(e As DataGridViewCellMouseEventArgs)
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso View IsNot Nothing Then
+            CurrentCell = Me(e.ColumnIndex, e.RowIndex)
+        End If
+        MyBase.OnCellMouseDown(e)
+    End Sub
+
+    Protected Overrides Sub OnCellMouseClick(e As DataGridViewCellMouseEventArgs)
+        MyBase.OnCellMouseClick(e)
+        If View Is Nothing OrElse e.RowIndex < 0 Then Return
+        Dim h = HandleAt(e.RowIndex)
+        If e.ColumnIndex < 0 OrElse (View.IsGroupRow(h) AndAlso e.Clicks > 1) Then
+            If View.IsGroupRow(h) Then
+                View.SetRowExpanded(h, Not View.GetRowExpanded(h))
+            ElseIf View.IsMasterRow(h) Then
+                If View.GetMasterRowExpanded(h) Then
+                    View.CollapseMasterRow(h)
+                Else
+                    For i = 0 To View.GetRelationCount(h) - 1
+                        View.ExpandMasterRow(h, i)
+                    Next
+                End If
+            End If
+            Return
+        End If
+        If e.ColumnIndex >= _cols.Count Then Return
+        Dim gv = TryCast(View.EventView, GridView)
+        Dim c = _cols(e.ColumnIndex)
+        If gv IsNot Nothing AndAlso View.IsDataRow(h) Then gv.OnRowCellClick(View, New RowCellClickEventArgs(New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, 0), h, c, View.GetRowCellValue(h, c)))
+    End Sub
+
+    Protected Overrides Sub OnColumnHeaderMouseClick(e As DataGridViewCellMouseEventArgs)
+        MyBase.OnColumnHeaderMouseClick(e)
+        If View Is Nothing OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= _cols.Count Then Return
+        Dim c = _cols(e.ColumnIndex)
+        If e.Button = MouseButtons.Right Then
+            HeaderMenu(c).Show(Me, PointToClient(Cursor.Position))
+            Return
+        End If
+        If e.Button <> MouseButtons.Left Then Return
+        If (ModifierKeys And Keys.Control) <> 0 Then
+            c.SortOrder = ColumnSortOrder.None
+            Return
+        End If
+        Dim nxt = If(c.SortOrder = ColumnSortOrder.Ascending, ColumnSortOrder.Descending, ColumnSortOrder.Ascending)
+        If (ModifierKeys And Keys.Shift) = 0 Then View.ClearSorting()
+        c.SortOrder = nxt
+    End Sub
+
+    Private Function HeaderMenu(c As GridColumn) As ContextMenuStrip
+        Dim m As New ContextMenuStrip
+        m.Items.Add("Sort Ascending", Nothing, Sub() SortBy(c, ColumnSortOrder.Ascending))
+        m.Items.Add("Sort Descending", Nothing, Sub() SortBy(c, ColumnSortOrder.Descending))
+        m.Items.Add("Clear Sorting", Nothing, Sub() View.ClearSorting())
+        If TypeOf View.S Is GridView Then
+            If c.GroupIndex < 0 Then m.Items.Add("Group By This Column", Nothing, Sub() c.GroupIndex = View.GroupCountInternal) Else m.Items.Add("Ungroup", Nothing, Sub() c.GroupIndex = -1)
+            m.Items.Add("Column Chooser", Nothing, Sub() CType(View.S, GridView).ShowCustomization())
+        End If
+        m.Items.Add("Hide This Column", Nothing, Sub() c.Visible = False)
+        m.Items.Add("Best Fit", Nothing, Sub() c.BestFit())
+        m.Items.Add("Best Fit (all columns)", Nothing, Sub() View.BestFitColumns())
+        Return m
+    End Function
+
+    Private Sub SortBy(c As GridColumn, order As ColumnSortOrder)
+        View.ClearSorting()
+        c.SortOrder = order
+    End Sub
+
+    Protected Overrides Sub OnColumnWidthChanged(e As DataGridViewColumnEventArgs)
+        MyBase.OnColumnWidthChanged(e)
+        If _syncing OrElse e.Column.Index >= _cols.Count Then Return
+        _cols(e.Column.Index).Width = e.Column.Width
+    End Sub
+
+    Protected Overrides Sub OnColumnDisplayIndexChanged(e As DataGridViewColumnEventArgs)
+        MyBase.OnColumnDisplayIndexChanged(e)
+        If _syncing OrElse View Is Nothing OrElse TypeOf View.S Is Global.DevExpress.XtraGrid.Views.BandedGrid.BandedGridView Then Return
+        _syncing = True
+        Try
+            Dim order = Columns.Cast(Of DataGridViewColumn).Where(Function(x) x.Index < _cols.Count).OrderBy(Function(x) x.DisplayIndex).Select(Function(x) _cols(x.Index)).ToList
+            For i = 0 To order.Count - 1
+                order(i).VisibleIndex = i
+            Next
+        Finally
+            _syncing = False
+        End Try
+    End Sub
+
+    Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+        MyBase.OnMouseDown(e)
+        If View Is Nothing Then Return
+        View.EventView.OnMouseDown(View, e)
+        _grid.RaiseControlMouse(Me, e, 0)
+    End Sub
+    Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+        MyBase.OnMouseUp(e)
+        If View Is Nothing Then Return
+        View.EventView.OnMouseUp(View, e)
+        _grid.RaiseControlMouse(Me, e, 1)
+    End Sub
+    Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+        MyBase.OnMouseMove(e)
+        If View Is Nothing Then Return
+        View.EventView.OnMouseMove(View, e)
+        _grid.RaiseControlMouse(Me, e, 2)
+    End Sub
+    Protected Overrides Sub OnDoubleClick(e As EventArgs)
+        MyBase.OnDoubleClick(e)
+        If View IsNot Nothing Then View.EventView.OnDoubleClick(View, e)
+    End Sub
+    Protected Overrides Sub OnClick(e As EventArgs)
+        MyBase.OnClick(e)
+        If View IsNot Nothing Then View.EventView.OnClick(View, e)
+    End Sub
+    Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+        MyBase.OnKeyDown(e)
+        If View IsNot Nothing Then View.EventView.OnKeyDown(View, e)
+    End Sub
+End Class
+
+''' <summary>The column chooser of a grid view: ticking a column shows it.</summary>
+Friend NotInheritable Class ColumnChooser
+    Private Shared ReadOnly _forms As New Dictionary(Of GridView, Form)
+
+    Public Shared Function FormOf(v As GridView) As Form
+        Dim f As Form = Nothing
+        Return If(_forms.TryGetValue(v, f), f, Nothing)
+    End Function
+
+    Public Shared Sub Show(v As GridView)
+        Dim f = FormOf(v)
+        If f Is Nothing OrElse f.IsDisposed Then
+            f = New Form With {.Text = "Customization", .Width = 220, .Height = 320, .FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False}
+            Dim lst As New CheckedListBox With {.Dock = DockStyle.Fill, .CheckOnClick = True}
+            For Each c As GridColumn In v.Columns
+                If c.OptionsColumn.ShowInCustomizationForm Then lst.Items.Add(c, c.Visible)
+            Next
+            AddHandler lst.ItemCheck, Sub(s, e) CType(lst.Items(e.Index), GridColumn).Visible = (e.NewValue = CheckState.Checked)
+            f.Controls.Add(lst)
+            AddHandler f.FormClosed, Sub() _forms.Remove(v)
+            _forms(v) = f
+        End If
+        f.Show()
+    End Sub
+
+    Public Shared Sub Hide(v As GridView)
+        Dim f = FormOf(v)
+        If f IsNot Nothing Then f.Close()
+    End Sub
+End Class
+
+End Namespace
