@@ -61,8 +61,10 @@ Partial Class frmLayoutName
         '
         'frmLayoutName
         '
+        Me.AcceptButton = Me.btnOK
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.btnAbbrechen
         Me.ClientSize = New System.Drawing.Size(324, 99)
         Me.Controls.Add(Me.lblLayoutName)
         Me.Controls.Add(Me.teLayoutName)

@@ -1,0 +1,61 @@
+' Answers the modal dialogs that the code under test opens, as a user would: a timer on the test's UI thread
+' waits for the form with the given caption, lets the test fill it, then clicks the button with the given text.
+' An instance kept for the length of a test closes any modal dialog left unanswered (an error the code shows)
+' so that the test does not hang, and reports it when disposed.
+
+Friend NotInheritable Class OffenerDialog
+    Implements IDisposable
+
+    Private ReadOnly _Wache As New Timer With {.Interval = 3000}
+    Private _Offen As New List(Of Form)
+    Private ReadOnly _Unbeantwortet As New List(Of String)
+
+    Public Sub New()
+        AddHandler _Wache.Tick, Sub()
+                                    ' a dialog open since the previous tick was answered by no one
+                                    Dim Jetzt = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToList
+                                    For Each f In Jetzt.Where(Function(x) _Offen.Contains(x))
+                                        _Unbeantwortet.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                        f.Close()
+                                    Next
+                                    _Offen = Jetzt
+                                End Sub
+        _Wache.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Wache.Dispose()
+        If _Unbeantwortet.Count > 0 Then Throw New InvalidOperationException("Unbeantworteter Dialog: " & String.Join(" | ", _Unbeantwortet))
+    End Sub
+
+    ''' <summary>Arms the answer before the call that shows the dialog. Gives up after 30 s.</summary>
+    Public Shared Sub Beantworten(Titel As String, Knopf As String, Optional Vorher As Action(Of Form) = Nothing)
+        Dim Ende = Now.AddSeconds(30)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Visible AndAlso f.Text = Titel Then
+                                       Dim b = Suchen(f, Knopf)
+                                       If b Is Nothing Then Continue For
+                                       t.Stop()
+                                       If Vorher IsNot Nothing Then Vorher(f)
+                                       b.PerformClick()
+                                       Return
+                                   End If
+                               Next
+                               If Now > Ende Then t.Stop()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>The button (or any IButtonControl) with the given text inside c.</summary>
+    Friend Shared Function Suchen(c As Control, Text As String) As IButtonControl
+        For Each k As Control In c.Controls
+            If TypeOf k Is IButtonControl AndAlso k.Text.Replace("&", "") = Text Then Return CType(k, IButtonControl)
+            Dim b = Suchen(k, Text)
+            If b IsNot Nothing Then Return b
+        Next
+        Return Nothing
+    End Function
+
+End Class
