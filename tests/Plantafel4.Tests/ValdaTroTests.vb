@@ -23,7 +23,11 @@ Public Class ValdaTroTests
         TestDb.Exec("INSERT INTO Mitarbeiter (ID, Name, Passwort) VALUES (@p0, @p1, @p2)", BenutzerID, "Anna Muster", "geheim")
         TestDb.Exec("DELETE FROM Firmenstamm WHERE Nummer = @p0", FirmenNr)
         TestDb.Exec("INSERT INTO Firmenstamm (Nummer, Name) VALUES (@p0, @p1)", FirmenNr, "Muster Bau GmbH")
-        Return DatabaseConnection.SP_Connect(TestDb.Server, TestDb.Database, TestDb.User, TestDb.Password, BenutzerID, FirmenNr)
+        ' No dialog may come up here (e.g. the .NET Framework check): it would be cancelled and listed.
+        Dim Fenster As New List(Of String)
+        Dim Login = MitDialogen(Function() DatabaseConnection.SP_Connect(TestDb.Server, TestDb.Database, TestDb.User, TestDb.Password, BenutzerID, FirmenNr), Fenster)
+        Assert.Empty(Fenster)
+        Return Login
     End Function
 
     ''' <summary>
