@@ -51,12 +51,12 @@ Public Class ReportDesignTool
         Me.Report = report
     End Sub
     Public ReadOnly Property Report As XtraReport
-    ''' <summary>Modal; on OK the report's layout is replaced by the choice (save it with Report.SaveLayout).</summary>
-    Public Function ShowDesignerDialog() As DialogResult
+    ''' <summary>Modal; on OK the report's layout is replaced by the choice and saved to the report's SourceUrl when set.</summary>
+    Public Sub ShowDesignerDialog()
         Using f As New ReportDesignForm(Report)
-            Return f.ShowDialog()
+            If f.ShowDialog() = DialogResult.OK AndAlso Not String.IsNullOrEmpty(Report.SourceUrl) Then Report.SaveLayout(Report.SourceUrl)
         End Using
-    End Function
+    End Sub
 End Class
 
 Public Class ReportPrintTool
@@ -105,12 +105,15 @@ Public Class XtraReport
     Public ReadOnly Property PrintingSystem As New PrintingSystem
     ''' <summary>The layout read by LoadLayout or set by the designer (Nothing: empty report).</summary>
     Friend Layout As XElement
+    ''' <summary>The layout file: set by LoadLayout; the designer saves to it.</summary>
+    Public Property SourceUrl As String
 
 #Region "Layout"
     Public Sub LoadLayout(fileName As String)
         Dim root As XElement = XDocument.Load(fileName).Root
         If root.Name.LocalName <> "Report" Then Throw New FormatException("Keine Berichtsvorlage: " & fileName)
         Layout = root
+        SourceUrl = fileName
         DataMember = CStr(root.Attribute("DataMember"))
         PrintingSystem.Document = Nothing
     End Sub
