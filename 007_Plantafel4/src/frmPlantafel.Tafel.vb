@@ -90,7 +90,8 @@ Partial Public Class frmPlantafel
         repRückstand = New RepositoryItemCheckEdit With {.Name = "repRückstand", .ValueChecked = 0, .ValueUnchecked = 1}
         repMenge = New RepositoryItemCalcEdit With {.Name = "repMenge"}
         repProzent = New RepositoryItemProgressBar With {.Name = "repProzent", .Maximum = 100, .ShowTitle = True, .PercentView = True}
-        repInternalStatus = New RepositoryItemGridLookUpEdit With {.Name = "repInternalStatus", .ValueMember = "ID", .DisplayMember = "Status"}
+        repInternalStatus = New RepositoryItemGridLookUpEdit With {.Name = "repInternalStatus", .ValueMember = "ID", .DisplayMember = "Status",
+                                                             .PopupView = New DevExpress.XtraGrid.Views.Grid.GridView}
         repBemerkungWWS = New RepositoryItemMemoExEdit With {.Name = "repBemerkungWWS", .ShowIcon = False, .ReadOnly = True}
         ' HatExDoks / HatTerminÄnderung: 2 = there is something, 1 = nothing (RefreshData).
         repExterneDok = New RepositoryItemImageComboBox With {.Name = "repExterneDok", .SmallImages = icEmbeddedNavigator}
