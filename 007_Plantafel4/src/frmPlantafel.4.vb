@@ -304,7 +304,7 @@ Partial Public Class frmPlantafel
                 DBSRead(dtHydraulik,
                         "SELECT View_BestellungAuftrag.Auftragsnummer, View_BestellungAuftrag.Auftragsposition, View_BestellungAuftrag.Artikelnummer, View_BestellungAuftrag.Kundennummer, View_BestellungAuftrag.BestellungErledigt, View_BestellungAuftrag.Rückstand,Veredeln.Artikelnummer,Veredeln.Menge FROM View_BestellungAuftrag left outer join veredeln on veredeln.belegnummer = View_Bestellungauftrag.bestellnummer WHERE NOT AB_Erledigt = 1 OR AB_Erledigt IS NULL", Nothing, False) AndAlso
                         DBSRead(dtDauer,
-                                "SELECT Auftragsnummer, Auftragsposition, Artikelnummer, Kundennummer, Bemerkung, Programmtyp FROM BemerkungenAuftrag WHERE Programmtyp LIKE 'Plantafel_*'",
+                                "SELECT Auftragsnummer, Auftragsposition, Artikelnummer, Kundennummer, Bemerkung, Programmtyp FROM BemerkungenAuftrag WHERE Programmtyp LIKE 'Plantafel_%'",
                                  Nothing, False) AndAlso
                         DBSRead(dtStartzeiten,
                                 "SELECT Auftragsnummer, Auftragsposition, Artikelnummer, Kundennummer, Bemerkung FROM BemerkungenAuftrag WHERE Programmtyp = 'Plantafel'",

@@ -96,21 +96,71 @@ Public Class PlantafelTests
 
     ''' <summary>Value of a field in the board row of the order.</summary>
     Private Function Wert(Auftrag As String, Feld As String) As Object
-        For h = 0 To Ansicht.RowCount - 1
+        For Each h In Zeilen()
             If CStr(Ansicht.GetRowCellValue(h, "Auftrag-Nr")) = Auftrag Then Return Ansicht.GetRowCellValue(h, Feld)
         Next
         Throw New Xunit.Sdk.XunitException("Auftrag fehlt: " & Auftrag)
     End Function
 
     Private Function Aufträge() As List(Of String)
-        Return Enumerable.Range(0, Ansicht.RowCount).Select(Function(h) CStr(Ansicht.GetRowCellValue(h, "Auftrag-Nr"))).Where(Function(a) a IsNot Nothing).OrderBy(Function(a) a).ToList
+        Return Zeilen().Select(Function(h) CStr(Ansicht.GetRowCellValue(h, "Auftrag-Nr"))).OrderBy(Function(a) a).ToList
+    End Function
+
+    ' Handles of the data rows the board shows.
+    Private Function Zeilen() As List(Of Integer)
+        Return Enumerable.Range(0, Ansicht.RowCount).Select(Function(i) Ansicht.GetVisibleRowHandle(i)).Where(Function(h) h >= 0).ToList
     End Function
 
     Private Sub Fokus(Auftrag As String)
-        For h = 0 To Ansicht.RowCount - 1
+        For Each h In Zeilen()
             If CStr(Ansicht.GetRowCellValue(h, "Auftrag-Nr")) = Auftrag Then Ansicht.FocusedRowHandle = h : Return
         Next
     End Sub
+
+    ''' <summary>Types a text into a board cell as a user does: the cell in the table, edit, leave.</summary>
+    Private Sub Eintippen(Auftrag As String, Feld As String, Text As String)
+        Fokus(Auftrag)
+        Ansicht.FocusedColumn = Ansicht.Columns(Feld)
+        Application.DoEvents()
+        Dim Tabelle = Tabellen(Tafel.gcPlantafel).First(Function(t) t.Visible)
+        Assert.True(Tabelle.BeginEdit(True), "Zelle nicht editierbar: " & Feld)
+        Tabelle.EditingControl.Text = Text
+        Assert.True(Tabelle.EndEdit())
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Tabellen(c As Control) As List(Of DataGridView)
+        Dim Liste As New List(Of DataGridView)
+        For Each k As Control In c.Controls
+            If TypeOf k Is DataGridView Then Liste.Add(CType(k, DataGridView))
+            Liste.AddRange(Tabellen(k))
+        Next
+        Return Liste
+    End Function
+
+    ''' <summary>A click as the user makes it on a control without PerformClick (label, list box).</summary>
+    Private Shared Sub Klick(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Runs Aktion while the modal windows it opens are noted (type name) and closed one by one.</summary>
+    Private Shared Function Fenster(Aktion As Action) As List(Of String)
+        Dim Gesehen As New List(Of String)
+        Dim Erledigt As New HashSet(Of Form)
+        Using Uhr As New Timer With {.Interval = 150}
+            AddHandler Uhr.Tick, Sub()
+                                     For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not Erledigt.Contains(x)).ToList
+                                         Erledigt.Add(f)
+                                         Gesehen.Add(f.GetType.Name)
+                                         f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+                                     Next
+                                 End Sub
+            Uhr.Start()
+            Aktion()
+        End Using
+        Return Gesehen
+    End Function
 #End Region
 
 #Region "Daten"
@@ -178,6 +228,174 @@ Public Class PlantafelTests
         Assert.Equal(100, CInt(Wert("T700000002", "Material")))
         Assert.Equal(50.0, CDbl(Wert("T700000001", "Prozent")))
         Assert.Equal(Today.AddDays(1), CDate(Wert("T700000001", "Fertigstellung")))
+    End Sub
+#End Region
+
+#Region "Versandmodus, Bemerkungen, Bestellungen, Alarme (P7-35, P7-17, P7-18, P7-30, P7-31)"
+    <Fact>
+    Public Sub P7_35_Versandmodus_zeigt_gelieferte_nicht_versandte_Auftraege()
+        Stammdaten()
+        Auftrag("T700000001")
+        ' T5 delivered, note not scanned; T6 delivered and scanned as shipped
+        Auftrag("T700000005", Erledigt:=1)
+        Auftrag("T700000006", Erledigt:=1)
+        For Each Nr In {"T700000005", "T700000006"}
+            TestDb.Exec("INSERT INTO Formular_Lieferschein (Nummer, Ersatz4) VALUES (@p0, '20240301')", Nr & "L")
+            TestDb.Exec("INSERT INTO Formularverfolgung (Nummer, Lieferschein, Lieferschein_Text5) VALUES (@p0, @p1, 1)", Nr, Nr & "L")
+        Next
+        TestDb.Exec("INSERT INTO ScannerProduktion (Formular, Aktion) VALUES ('T700000006L', 'VERSANDT')")
+        Öffnen()
+        Assert.Equal({"T700000001"}, Aufträge())
+        Assert.Equal("Versandmodus deaktiviert", Tafel.nbiVersandmodus.Caption)
+
+        Link("Versandmodus")
+        Warten(Function() Tafel.lblProgressBar.Text.StartsWith("Letzte Aktualisierung"))
+        Assert.Equal({"T700000005"}, Aufträge())
+        Assert.Equal("Versandmodus aktiviert", Tafel.nbiVersandmodus.Caption)
+        Assert.True(CBool(INIRead(IniPfad, "Versandmodus", "USER_" & BenutzerID, False)))
+
+        Link("Versandmodus")
+        Warten(Function() Tafel.lblProgressBar.Text.StartsWith("Letzte Aktualisierung"))
+        Assert.Equal({"T700000001"}, Aufträge())
+    End Sub
+
+    <Fact>
+    Public Sub P7_17_Bemerkung_im_Grid_wird_eingefuegt_dann_geaendert_und_wieder_geladen()
+        Stammdaten()
+        Auftrag("T700000001")
+        Öffnen()
+        Dim Anzahl = Function(Typ As String) CInt(TestDb.Scalar("SELECT COUNT(*) FROM BemerkungenAuftrag WHERE Auftragsnummer = 'T700000001' AND Auftragsposition = 1 AND Artikelnummer = 'ART-1' AND Kundennummer = 'K-1' AND Programmtyp = @p0", Typ))
+        Dim Text = Function(Typ As String) CStr(TestDb.Scalar("SELECT Bemerkung FROM BemerkungenAuftrag WHERE Auftragsnummer = 'T700000001' AND Programmtyp = @p0", Typ))
+
+        Eintippen("T700000001", "Bemerkung", "Material fehlt")
+        Assert.Equal(1, Anzahl("Plantafel"))
+        Assert.Equal("Material fehlt", Text("Plantafel"))
+        Eintippen("T700000001", "Bemerkung", "Material da")
+        Assert.Equal(1, Anzahl("Plantafel"))
+        Assert.Equal("Material da", Text("Plantafel"))
+        ' the second remark has a row of its own
+        Ansicht.Columns("Bemerkung2").Visible = True
+        Eintippen("T700000001", "Bemerkung2", "Lackieren")
+        Assert.Equal(1, Anzahl("Plantafel_Bem2"))
+        Assert.Equal("Material da", Text("Plantafel"))
+
+        Aktualisieren()
+        Assert.Equal("Material da", CStr(Wert("T700000001", "Bemerkung")))
+        Assert.Equal("Lackieren", CStr(Wert("T700000001", "Bemerkung2")))
+    End Sub
+
+    <Fact>
+    Public Sub P7_18_Fokussierte_Zeile_zeigt_ihre_Bestellungen()
+        Stammdaten()
+        Auftrag("T700000001")
+        Auftrag("T700000002")
+        TestDb.Exec("INSERT INTO Bestellungen (Belegnummer, Position, Lieferant, Artikelnummer, Bestellmenge, Rückstand) VALUES ('B-1', 1, 'Hydro AG', 'MAT-1', 8, 5)")
+        TestDb.Exec("INSERT INTO BestellungAuftrag (Belegnummer, Belegposition, Auftragsnummer, Auftragsposition, Menge) VALUES ('B-1', 1, 'T700000001', 1, 6)")
+        Öffnen()
+        Fokus("T700000002")
+        Fokus("T700000001")
+        Dim dt = CType(Tafel.repBestellungen.DataSource, DataTable)
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal({"B-1", "Hydro AG", "6", "5", "3"}, {CStr(dt.Rows(0)("Belegnummer")), CStr(dt.Rows(0)("Lieferant")), CStr(dt.Rows(0)("Zugeteilte Menge")), CStr(dt.Rows(0)("Rückstand")), CStr(dt.Rows(0)("Geliefert"))})
+        Fokus("T700000002")
+        Assert.Equal(0, CType(Tafel.repBestellungen.DataSource, DataTable).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub P7_30_31_Alarmfilter_zeigt_nur_Alarmzeilen_Alarm_abschalten_speichert_AlarmAus()
+        Stammdaten()
+        ' T1: assembly begun, planned finish after the delivery week -> alarm; T2 without alarm
+        Auftrag("T700000001")
+        Auftrag("T700000002")
+        TestDb.Exec("INSERT INTO Backlog_Fertigungsschritte (Auftragsnummer, Auftragsposition, Hier_Pos, FS_Nr, Anzahl, Datum) VALUES ('T700000001', 1, 0, 2, 5, @p0)", Today)
+        TestDb.Exec("INSERT INTO Leitstand (Auftragsnummer, Auftragsposition, FS_Bezeichnung, geplant, Satzart) VALUES ('T700000001', 1, 'Montage', 2, 0)")
+        TestDb.Exec("INSERT INTO EinstellungenProduktion (AMinuten) VALUES (480)")
+        Dim Morgen = Today.AddDays(1)
+        TestDb.Exec("INSERT INTO Firmenkalender (Jahr, Monat, Tag, Datum) VALUES (@p0, @p1, @p2, @p3)", Morgen.Year, Morgen.Month, Morgen.Day, Morgen)
+        Öffnen()
+        Assert.Equal(2, Ansicht.RowCount)
+
+        Link("AlarmFilter")
+        Assert.Equal(1, Ansicht.RowCount)
+        Assert.Equal("T700000001", CStr(Ansicht.GetRowCellValue(Ansicht.GetVisibleRowHandle(0), "Auftrag-Nr")))
+
+        Ansicht.FocusedRowHandle = Ansicht.GetVisibleRowHandle(0)
+        Ansicht.FocusedColumn = Ansicht.Columns("Montage")
+        Tafel.tsmiAlarmAusschalten.PerformClick()
+        Assert.Equal(1, CInt(TestDb.Scalar("SELECT AlarmAus FROM BemerkungenAuftrag WHERE Auftragsnummer = 'T700000001' AND Auftragsposition = 1 AND Programmtyp = 'Plantafel'")))
+        ' the department shows "begun" again, so the line leaves the alarm view
+        Assert.Equal(0, Ansicht.RowCount)
+        Assert.Equal(2, CInt(CType(Tafel.gcPlantafel.DataSource, DataTable).Select("[Auftrag-Nr] = 'T700000001'")(0)("Montage")))
+    End Sub
+#End Region
+
+#Region "Sprache, Layouts, Gewichte (P7-06, P7-22 … P7-26, P7-29)"
+    <Fact>
+    Public Sub P7_06_Englische_Beschriftungen_mit_Sprache_25_auch_nach_dem_Aktualisieren()
+        Stammdaten()
+        Auftrag("T700000001")
+        INIWrite(IniPfad, "Lokalisierung", "Sprache", 25)
+        Öffnen()
+        Assert.Contains("Planning table", Tafel.Text)
+        Assert.Contains("Calendar week", Tafel.Text)
+        Assert.Equal("Refresh", Tafel.nbiAktualisieren.Caption)
+        Assert.Equal("Export to Excel", Tafel.nbiExcl.Caption)
+        Assert.Equal("Save", Tafel.btnSpeichern.Text)
+        Assert.Equal("Job account number", Ansicht.Columns("Auftrag-Nr").Caption)
+        Assert.Equal("Commodity complete", Ansicht.Columns("Rückstand").Caption)
+        Assert.Equal("Involved", Tafel.repAbteilung.Items(0).Description)
+        Aktualisieren()
+        Assert.Equal("Job account number", Ansicht.Columns("Auftrag-Nr").Caption)
+        Assert.Equal("Delivery Date", Ansicht.Columns("Liefertermin").Caption)
+    End Sub
+
+    <Fact>
+    Public Sub P7_22_26_Layout_speichern_auflisten_anwenden_loeschen()
+        Stammdaten()
+        Auftrag("T700000001")
+        Öffnen()
+        Dim Liste = Function() Tafel.ListBoxControl1.Items.Cast(Of Object).Select(Function(x) CStr(x)).ToList
+        Assert.Contains("STANDARDLAYOUT", Liste())
+        Link("Layout")
+        Assert.True(Tafel.btnSpeichern.Visible)
+
+        ' the user's view: customer name 2 hidden, saved under a name
+        Ansicht.Columns("Kunde-Name2").Visible = False
+        OffenerDialog.Beantworten("Layout Speichern", "OK", Sub(f) f.Controls.Find("txtEingabe", True)(0).Text = "Meine Sicht")
+        Tafel.btnSpeichern.PerformClick()
+        Assert.Contains("Meine Sicht", Liste())
+        Assert.Equal(1, CInt(TestDb.Scalar("SELECT COUNT(*) FROM GridLayouts WHERE UserID = @p0 AND LayoutName = 'Meine Sicht'", BenutzerID)))
+
+        ' applied from the list
+        Ansicht.Columns("Kunde-Name2").Visible = True
+        Tafel.ListBoxControl1.SelectedItem = "Meine Sicht"
+        Klick(Tafel.ListBoxControl1)
+        Assert.False(Ansicht.Columns("Kunde-Name2").Visible)
+        Tafel.ListBoxControl1.SelectedItem = "STANDARDLAYOUT"
+        Klick(Tafel.ListBoxControl1)
+        Assert.True(Ansicht.Columns("Kunde-Name2").Visible)
+
+        Tafel.ListBoxControl1.SelectedItem = "Meine Sicht"
+        Tafel.btnLöschen.PerformClick()
+        Assert.DoesNotContain("Meine Sicht", Liste())
+        Assert.Equal(0, CInt(TestDb.Scalar("SELECT COUNT(*) FROM GridLayouts WHERE UserID = @p0 AND LayoutName = 'Meine Sicht'", BenutzerID)))
+    End Sub
+
+    <Fact>
+    Public Sub P7_29_Gewicht_je_Auftragszeile_summiert()
+        Stammdaten()
+        Auftrag("T700000001")
+        Auftrag("T700000002", Menge:=2)
+        TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Artikelnummer, Auftragsmenge, Ablieferung, Art) VALUES ('T700000001', 1, 1, 'MAT-1', 4, 0, 'Einkaufsartikel')")
+        Öffnen()
+        Assert.False(Ansicht.Columns("Gewicht").Visible)
+        Link("ShowWeight")
+        Assert.True(Ansicht.Columns("Gewicht").Visible)
+        ' 10 x 12.5 + 4 x 0.5 and 2 x 12.5
+        Assert.Equal(127.0, CDbl(Wert("T700000001", "Gewicht")))
+        Assert.Equal(25.0, CDbl(Wert("T700000002", "Gewicht")))
+        Link("ShowWeight")
+        Assert.False(Ansicht.Columns("Gewicht").Visible)
     End Sub
 #End Region
 
