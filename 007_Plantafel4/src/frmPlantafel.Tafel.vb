@@ -360,7 +360,7 @@ Partial Public Class frmPlantafel
 
                     ' Window
                 Case "Close" : Close()
-                Case "Maximize" : WindowState = If(WindowState = FormWindowState.Maximized, FormWindowState.Normal, FormWindowState.Maximized)
+                Case "Maximize" : WindowState = FormWindowState.Maximized
                 Case "Minimize" : WindowState = FormWindowState.Minimized
             End Select
         Catch ex As Exception

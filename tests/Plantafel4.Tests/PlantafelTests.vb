@@ -46,6 +46,7 @@ Public Class PlantafelTests
             f.Close()
         Next
         _frmMain = Nothing
+        TestDb.Exec("DELETE FROM EinstellungenAllgemein")
         If File.Exists(IniPfad) Then File.Delete(IniPfad)
         Wache.Dispose()
     End Sub
@@ -80,6 +81,13 @@ Public Class PlantafelTests
         Dim Item = Tafel.nbFavos.Items.Cast(Of NavBarItem).First(Function(i) CStr(i.Tag) = Tag)
         Tafel.lblProgressBar.Text = ""
         Item.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Clicks the embedded navigator's custom button with this Tag.</summary>
+    Private Sub Knopf(Tag As String)
+        Dim n = Tafel.gcPlantafel.EmbeddedNavigator
+        n.PerformClick(n.Buttons.CustomButtons.First(Function(b) CStr(b.Tag) = Tag))
         Application.DoEvents()
     End Sub
 
@@ -145,15 +153,15 @@ Public Class PlantafelTests
     End Sub
 
     ''' <summary>Runs Aktion while the modal windows it opens are noted (type name) and closed one by one.</summary>
-    Private Shared Function Fenster(Aktion As Action) As List(Of String)
+    Private Shared Function Fenster(Aktion As Action, Optional Antwort As DialogResult = DialogResult.Cancel) As List(Of String)
         Dim Gesehen As New List(Of String)
         Dim Erledigt As New HashSet(Of Form)
         Using Uhr As New Timer With {.Interval = 150}
             AddHandler Uhr.Tick, Sub()
                                      For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Modal AndAlso Not Erledigt.Contains(x)).ToList
                                          Erledigt.Add(f)
-                                         Gesehen.Add(f.GetType.Name)
-                                         f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+                                         Gesehen.Add(f.GetType.FullName)
+                                         f.BeginInvoke(Sub() f.DialogResult = Antwort)
                                      Next
                                  End Sub
             Uhr.Start()
@@ -396,6 +404,177 @@ Public Class PlantafelTests
         Assert.Equal(25.0, CDbl(Wert("T700000002", "Gewicht")))
         Link("ShowWeight")
         Assert.False(Ansicht.Columns("Gewicht").Visible)
+    End Sub
+#End Region
+
+#Region "Verteiler der Navigationsleiste und des Navigators (P7-32 … P7-59d)"
+    <Fact>
+    Public Sub P7_32_59_Jeder_Tag_erreicht_sein_Ziel()
+        Stammdaten()
+        Auftrag("T700000001")
+        Auftrag("T700000004", Bemerkungen1:="intern")
+        ' licence overview: new permission scheme without refusals
+        TestDb.Exec("INSERT INTO EinstellungenAllgemein (NeueBerechtigungen) VALUES (1)")
+        Öffnen()
+        Fokus("T700000001")
+
+        ' windows of the focused order line and of the administration, shown modally in edit mode
+        Dim Modus As String = Nothing
+        AddHandler Tafel.lblBearbeitungsmodus.TextChanged, Sub() If Modus Is Nothing Then Modus = Tafel.lblBearbeitungsmodus.Text
+        For Each z In {("ADRH", "frmHierarchieReservierung"), ("Detailansicht", "frmDetail"),
+                       ("Kommissionsplan", "frmKommissionierplan"), ("ExDok", "frmExterneDokumente"), ("StatVer", "frmStatus"),
+                       ("PPP", "frmPPPSettings"), ("VariablerTermin", "frmVariableTermine"), ("FertigungspapiereDesigner", "ReportDesignForm"),
+                       ("EXCL", "CommonDialog"), ("User", "frmModulLizenzen"), ("TÄP", "frmTerminänderungsprotokoll")}
+            Dim Gesehen = Fenster(Sub() Link(z.Item1))
+            Assert.True(Gesehen.Any(Function(n) n.Contains(z.Item2)), z.Item1 & ": " & String.Join(", ", Gesehen))
+        Next
+        Assert.Equal("Bearbeitungsmodus: An", Modus)
+        Assert.Equal("Bearbeitungsmodus: Aus", Tafel.lblBearbeitungsmodus.Text)
+        ' print preview of the board and the missing-parts list open beside it
+        Link("Drucken")
+        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) f.GetType.Name = "PlainPreviewForm" AndAlso f.Visible)
+        Link("FehlteillisteAnzeigen")
+        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is frmFehlteilliste AndAlso f.Visible)
+
+        ' view options, through the nav bar and through the navigator
+        Dim Vorher = Ansicht.OptionsView.ShowGroupPanel
+        Link("Group")
+        Assert.Equal(Not Vorher, Ansicht.OptionsView.ShowGroupPanel)
+        Knopf("Group")
+        Assert.Equal(Vorher, Ansicht.OptionsView.ShowGroupPanel)
+        Vorher = Ansicht.OptionsView.ShowAutoFilterRow
+        Link("Filter")
+        Assert.Equal(Not Vorher, Ansicht.OptionsView.ShowAutoFilterRow)
+        Vorher = Ansicht.OptionsView.ShowColumnHeaders
+        Knopf("Header")
+        Assert.Equal(Not Vorher, Ansicht.OptionsView.ShowColumnHeaders)
+        Link("ColumnChooser")
+        Assert.True(Ansicht.CustomizationForm IsNot Nothing AndAlso Ansicht.CustomizationForm.Visible)
+        Link("ColumnChooser")
+        Assert.False(Ansicht.CustomizationForm IsNot Nothing AndAlso Ansicht.CustomizationForm.Visible)
+        Ansicht.Columns("Kunde-Name1").Width = 3
+        Knopf("BestFitColumns")
+        Assert.True(Ansicht.Columns("Kunde-Name1").Width > 3)
+        Dim Box = Tafel.SplitContainerControl1.PanelVisibility
+        Link("Layout")
+        Assert.NotEqual(Box, Tafel.SplitContainerControl1.PanelVisibility)
+        Dim Legende = Tafel.SplitContainerControl2.PanelVisibility
+        Knopf("Farblegende")
+        Assert.NotEqual(Legende, Tafel.SplitContainerControl2.PanelVisibility)
+        Ansicht.Columns("Kunde-Nr").GroupIndex = 0
+        Link("Collapse")
+        Assert.False(Ansicht.GetRowExpanded(Ansicht.GetVisibleRowHandle(0)))
+        Knopf("Expand")
+        Assert.True(Ansicht.GetRowExpanded(Ansicht.GetVisibleRowHandle(0)))
+        Ansicht.ClearGrouping()
+        Ansicht.FormatConditions.Clear()
+        Link("Colors")
+        Assert.True(Ansicht.FormatConditions.Count >= 12)
+        Link("FTP")
+        Assert.True(Tafel.groupFTP.Visible)
+
+        ' internal production orders
+        Assert.Equal({"T700000001"}, Aufträge())
+        Link("IntFert")
+        Warten(Function() Tafel.lblProgressBar.Text.StartsWith("Letzte Aktualisierung"))
+        Assert.Equal({"T700000001", "T700000004"}, Aufträge())
+
+        ' language for the next start (restart declined)
+        Assert.Contains(Fenster(Sub() Knopf("Sprache"), DialogResult.No), Function(n) n.EndsWith("MessageBoxForm"))
+        Assert.Equal(25, CInt(INIRead(IniPfad, "Lokalisierung", "Sprache", 24)))
+
+        ' favourites: a link put into the group is kept, then removed
+        Tafel.nbgFavos.ItemLinks.Add(New NavBarItemLink(Tafel.nbiPrint))
+        Link("SaveFavos")
+        Assert.Equal("Drucken", CStr(INIRead(IniPfad, "NavBar", "Favoriten", "")))
+        Link("DelFavos")
+        Assert.Equal(2, Tafel.nbgFavos.ItemLinks.Count)
+        Assert.Equal("", CStr(INIRead(IniPfad, "NavBar", "Favoriten", "x")))
+
+        ' window button of the navigator (maximise/minimise need a window manager to show their state)
+        SilentClose = True
+        Knopf("Close")
+        Assert.False(Tafel.Visible)
+    End Sub
+#End Region
+
+#Region "FTP (P7-10 … P7-12)"
+    Private Sub FtpFelder(Server As SshdFixture, Kennwort As String, Fingerprint As String)
+        Tafel.ceVerwenden.Checked = True
+        Tafel.teServer.Text = Server.Host
+        Tafel.sePort.EditValue = Server.Port
+        Tafel.teBenutzer.Text = Server.User
+        Tafel.teKennwort.Text = Kennwort
+        Tafel.tePfad.Text = Server.Home
+        Tafel.teFingerprint.Text = Fingerprint
+    End Sub
+
+    <Fact>
+    Public Sub P7_10_Hochladen_legt_plantafel_csv_ab_speichert_Fingerprint_falsches_Kennwort_gibt_22()
+        Using Server As New SshdFixture
+            Stammdaten()
+            Auftrag("T700000001")
+            Auftrag("T700000002")
+            Öffnen()
+            Dim Datei = Path.Combine(Server.Home, "plantafel.csv")
+
+            ' first connection: the server's fingerprint is accepted and kept
+            FtpFelder(Server, Server.Password, "")
+            Assert.Contains(Fenster(AddressOf Aktualisieren, DialogResult.Yes), Function(n) n.EndsWith("MessageBoxForm"))
+            Assert.True(File.Exists(Datei))
+            Dim Zeilen = File.ReadAllText(Datei).Split({vbNewLine}, StringSplitOptions.None)
+            Assert.Equal(3, Zeilen.Length)
+            Assert.StartsWith("InternerStatus|Auftrag-Nr|Auftragsposition|", Zeilen(0))
+            Assert.StartsWith("|T700000001|1|", Zeilen(1))
+            Assert.StartsWith("|T700000002|1|", Zeilen(2))
+            Assert.Equal(Server.Fingerprint, Tafel.teFingerprint.Text)
+            Assert.Equal(Server.Fingerprint, CStr(INIRead(IniPfad, "FTP", "Fingerprint", "")))
+            Assert.True(Tafel.groupFtpSuccess.Visible)
+
+            ' with the kept fingerprint no question; a wrong password: login failed, nothing uploaded
+            File.Delete(Datei)
+            FtpFelder(Server, "falsch", Server.Fingerprint)
+            Assert.Empty(Fenster(AddressOf Aktualisieren))
+            Assert.False(File.Exists(Datei))
+            Dim Typ = GetType(frmPlantafel)
+            ' typed ValueType: VB would copy a boxed structure held in an Object at each call
+            Dim Daten As ValueType = CType(Activator.CreateInstance(Typ.GetNestedType("FTPConnectionData", BindingFlags.NonPublic)), ValueType)
+            For Each f In {("host", CObj(Server.Host)), ("port", CObj(Server.Port)), ("user", CObj(Server.User)), ("pass", CObj("falsch")), ("path", CObj(Server.Home)), ("fingerprint", CObj(Server.Fingerprint))}
+                Daten.GetType.GetField(f.Item1).SetValue(Daten, f.Item2)
+            Next
+            Dim Code = Typ.GetMethod("UploadFTPFile", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tafel, {Daten, Path.Combine(Application.StartupPath, "plantafel.csv"), "plantafel.csv", False, -1})
+            Assert.Equal(22, CInt(Code))
+            Assert.False(File.Exists(Datei))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub P7_11_12_FTP_Einstellungen_gespeichert_und_wieder_gelesen()
+        Stammdaten()
+        Öffnen()
+        Link("FTP")
+        Tafel.ceVerwenden.Checked = True
+        Tafel.teServer.Text = "sftp.example.test"
+        Tafel.sePort.EditValue = 2222
+        Tafel.teBenutzer.Text = "tafel"
+        Tafel.teKennwort.Text = "Geh eim!"
+        Tafel.tePfad.Text = "/export/plan"
+        Tafel.teFingerprint.Text = "SHA256:abc"
+        Klick(Tafel.lblSpeichern)
+        Assert.False(Tafel.groupFTP.Visible)
+        Assert.NotEqual("Geh eim!", CStr(INIRead(IniPfad, "FTP", "Kennwort", "")))
+
+        Link("FTP")
+        Tafel.ceVerwenden.Checked = False
+        For Each t In {Tafel.teServer, Tafel.teBenutzer, Tafel.teKennwort, Tafel.tePfad, Tafel.teFingerprint}
+            t.Text = ""
+        Next
+        Tafel.sePort.EditValue = 21
+        Klick(Tafel.lblAbbrechen)
+        Assert.False(Tafel.groupFTP.Visible)
+        Assert.True(Tafel.ceVerwenden.Checked)
+        Assert.Equal({"sftp.example.test", "2222", "tafel", "Geh eim!", "/export/plan", "SHA256:abc"},
+                     {Tafel.teServer.Text, CStr(CInt(Tafel.sePort.EditValue)), Tafel.teBenutzer.Text, Tafel.teKennwort.Text, Tafel.tePfad.Text, Tafel.teFingerprint.Text})
     End Sub
 #End Region
 
