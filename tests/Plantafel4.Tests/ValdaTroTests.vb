@@ -334,7 +334,7 @@ Public Class ValdaTroTests
         Dim Grid As New DevExpress.XtraGrid.GridControl
         Dim View As New DevExpress.XtraGrid.Views.Grid.GridView With {.GridControl = Grid}
         Grid.MainView = View
-        Dim Spalte As New GridColumn With {.FieldName = "Name", .Visible = True, .Width = 120}
+        Dim Spalte As New GridColumn With {.Name = "colName", .FieldName = "Name", .Visible = True, .Width = 120}
         View.Columns.Add(Spalte)
         Dim Ordner = "ValdaTroTest_" & Guid.NewGuid.ToString("N")
         Try
