@@ -1,5 +1,5 @@
 ' Answers the modal dialogs that the code under test opens, as a user would: a timer on the test's UI thread
-' waits for the form with the given caption, lets the test fill it, then clicks the button with the given text.
+' waits for the form with the given caption, lets the test fill it, then clicks the button (or tool bar item) with the given text.
 ' An instance kept for the length of a test closes any modal dialog left unanswered (an error the code shows)
 ' so that the test does not hang, and reports it when disposed.
 
@@ -35,11 +35,9 @@ Friend NotInheritable Class OffenerDialog
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.Visible AndAlso f.Text = Titel Then
-                                       Dim b = Suchen(f, Knopf)
-                                       If b Is Nothing Then Continue For
                                        t.Stop()
                                        If Vorher IsNot Nothing Then Vorher(f)
-                                       b.PerformClick()
+                                       If Not Klicken(f, Knopf) Then Throw New InvalidOperationException(Titel & ": kein Knopf " & Knopf)
                                        Return
                                    End If
                                Next
@@ -48,14 +46,24 @@ Friend NotInheritable Class OffenerDialog
         t.Start()
     End Sub
 
-    ''' <summary>The button (or any IButtonControl) with the given text inside c.</summary>
-    Friend Shared Function Suchen(c As Control, Text As String) As IButtonControl
+    ''' <summary>Clicks the button, or the tool bar item, with the given text inside c; False if there is none.</summary>
+    Friend Shared Function Klicken(c As Control, Text As String) As Boolean
         For Each k As Control In c.Controls
-            If TypeOf k Is IButtonControl AndAlso k.Text.Replace("&", "") = Text Then Return CType(k, IButtonControl)
-            Dim b = Suchen(k, Text)
-            If b IsNot Nothing Then Return b
+            If TypeOf k Is IButtonControl AndAlso k.Text.Replace("&", "") = Text Then
+                CType(k, IButtonControl).PerformClick()
+                Return True
+            End If
+            If TypeOf k Is ToolStrip Then
+                For Each i As ToolStripItem In CType(k, ToolStrip).Items
+                    If i.Text.Replace("&", "") = Text Then
+                        i.PerformClick()
+                        Return True
+                    End If
+                Next
+            End If
+            If Klicken(k, Text) Then Return True
         Next
-        Return Nothing
+        Return False
     End Function
 
 End Class
