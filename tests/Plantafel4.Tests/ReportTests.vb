@@ -106,7 +106,7 @@ Public Class ReportTests
     <Fact>
     Public Sub Ohne_Layoutdatei_nur_die_Meldung()
         Dim Name = "P346_" & Guid.NewGuid.ToString("N")
-        Dim Log = Path.Combine(Path.GetDirectoryName(GetType(Report).Assembly.Location), "ERROR.LOG")
+        Dim Log = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ERROR.LOG")
         OffenerDialog.Beantworten("Report", "OK")
         Report.ShowDialog(Umbuchungen(), Name)
         Assert.Contains(Name & ".repx' nicht gefunden", File.ReadAllText(Log))
