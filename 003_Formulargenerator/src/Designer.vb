@@ -18,8 +18,8 @@ Public Class Designer
       Bericht.Name = Name
       Bericht.DataSource = Data
       ' Der Designer speichert in die Quelldatei des Reports, auch wenn es sie noch nicht gibt.
-      CObj(Bericht).SourceUrl = Datei
-      Dim Werkzeug As Object = Activator.CreateInstance(GetType(ReportDesignTool), Bericht)
+      Bericht.SourceUrl = Datei
+      Dim Werkzeug As New ReportDesignTool(Bericht)
       Werkzeug.ShowDesignerDialog()
     Catch ex As Exception
       WriteErrorLog(ex, Nothing, True, "ERROR.LOG", False)
