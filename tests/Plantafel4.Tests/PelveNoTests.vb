@@ -1,5 +1,6 @@
 ' P6-01…P6-10: PelveNo.Grid — layouts in GridLayouts/GridLayoutStatus through a list box, reset, print,
 ' navigator buttons, and the rights message dialog.
+Imports System.IO
 Imports DevExpress.Data
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid
@@ -158,6 +159,26 @@ Public Class PelveNoTests
                                                        Assert.True(c.Visible)
                                                    End Sub)
         Assert.Equal(3, gv.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub P6_08_Querformat_druckt_die_Zeilen_mit_Titel_und_Seitenzahlen()
+        Dim gc = LayoutTests.NeuesGrid()
+        Dim Datei = Path.Combine(Path.GetTempPath(), "p346_" & Guid.NewGuid.ToString("N") & ".txt")
+        Try
+            Assert.True(Grid.Drucken.Querformat(gc, "Planungsliste"))
+            ' the preview stays open; print from it onto the file printer
+            Dim Vorschau = Application.OpenForms.Cast(Of Form).First(Function(f) f.Visible AndAlso f.Text.StartsWith("Druckvorschau"))
+            OffenerDialog.Beantworten("Drucken", "OK", Sub(f) f.Controls("cbDrucker").Text = Datei)
+            Assert.True(OffenerDialog.Klicken(Vorschau, "Drucken..."))
+            Vorschau.Close()
+            Dim Text = File.ReadAllText(Datei)
+            For Each Wert In {"Planungsliste", "Auftrag", "Kunde", "Meier", "Schulz", "Albers", "1 of 1"}
+                Assert.Contains(Wert, Text)
+            Next
+        Finally
+            File.Delete(Datei)
+        End Try
     End Sub
 
     <Fact>
