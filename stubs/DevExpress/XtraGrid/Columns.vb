@@ -132,8 +132,8 @@ Public Class GridColumn
             If value = _visible Then Return
             _visible = value
             If value Then
-                _visibleIndex = Integer.MaxValue \ 2
-                _stampCounter += 1 : _stamp = _stampCounter
+                _stampCounter += 1
+                _visibleIndex = Integer.MaxValue \ 2 + CInt(_stampCounter Mod 100000000)
             Else
                 _visibleIndex = -1
             End If

@@ -95,7 +95,7 @@ Partial Public Class GridControl
         If Not shown.SequenceEqual(wanted) Then
             _navPanel.Controls.Clear()
             For Each nbtn In wanted
-                Dim b As New Button With {.Tag = nbtn, .AutoSize = True, .Height = 22, .Margin = New Padding(1)}
+                Dim b As New Button With {.Tag = nbtn, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .MinimumSize = New Size(28, 22), .Margin = New Padding(1)}
                 AddHandler b.Click, Sub(s, e) EmbeddedNavigator.PerformClick(CType(CType(s, Button).Tag, NavigatorButton))
                 _navPanel.Controls.Add(b)
                 If nbtn.ButtonType = NavigatorButtonType.Last Then _navPanel.Controls.Add(_navLabel)
