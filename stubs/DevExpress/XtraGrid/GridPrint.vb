@@ -110,11 +110,12 @@ Partial Public Class GridControl
             If dlg.ShowDialog = DialogResult.OK Then doc.Print()
         End Using
     End Sub
-    ''' <summary>Shows a print preview of the grid (returns at once).</summary>
+    ''' <summary>Shows a print preview of the grid on A4 pages (returns at once); its Print button prints on the default printer.</summary>
     Public Sub ShowPrintPreview()
-        Dim dlg As New PrintPreviewDialog With {.Document = CreatePrintDocument(), .Width = 900, .Height = 700}
-        AddHandler dlg.FormClosed, Sub() dlg.Document.Dispose()
-        dlg.Show()
+        Dim doc = CreatePrintDocument()
+        Dim f As New PrintPreviewForm(doc.RenderPages(New Size(827, 1169), New Margins(50, 50, 50, 50), False), If(Name, ""), AddressOf doc.Print)
+        AddHandler f.FormClosed, Sub() doc.Dispose()
+        f.Show()
     End Sub
     Public Sub ShowRibbonPrintPreview()
         ShowPrintPreview()
@@ -185,6 +186,25 @@ Friend Class GridPrintDocument
     Public Property Font As New Font("Arial", 8)
     Private _next As Integer
 
+    ''' <summary>Draws the pages into bitmaps (size and margins in hundredths of an inch), without a printer.</summary>
+    Friend Function RenderPages(paper As Size, margins As Margins, landscape As Boolean) As List(Of Bitmap)
+        Dim w = If(landscape, paper.Height, paper.Width), h = If(landscape, paper.Width, paper.Height)
+        Dim pages As New List(Of Bitmap)
+        OnBeginPrint(New PrintEventArgs)
+        Dim more = True
+        While more AndAlso pages.Count < 1000
+            Dim bmp As New Bitmap(w, h)
+            Using g = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                Dim e As New PrintPageEventArgs(g, New Rectangle(margins.Left, margins.Top, w - margins.Left - margins.Right, h - margins.Top - margins.Bottom), New Rectangle(0, 0, w, h), Nothing)
+                OnPrintPage(e)
+                more = e.HasMorePages
+            End Using
+            pages.Add(bmp)
+        End While
+        Return pages
+    End Function
+
     Protected Overrides Sub OnBeginPrint(e As PrintEventArgs)
         MyBase.OnBeginPrint(e)
         _next = 0
@@ -229,6 +249,60 @@ Friend Class GridPrintDocument
             _next += 1
         End While
         boldFont.Dispose()
+    End Sub
+End Class
+
+''' <summary>A plain print preview: the rendered pages one at a time, with page buttons and Print.</summary>
+Friend Class PrintPreviewForm
+    Inherits Form
+    Private ReadOnly _pages As List(Of Bitmap)
+    Private ReadOnly _box As New PictureBox With {.SizeMode = PictureBoxSizeMode.AutoSize}
+    Private ReadOnly _label As New ToolStripLabel
+    Private _page As Integer
+
+    Public Sub New(pages As List(Of Bitmap), title As String, print As Action)
+        _pages = pages
+        Text = "Print Preview " & title
+        Width = 900
+        Height = 750
+        Dim host As New Panel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.Gray}
+        host.Controls.Add(_box)
+        Dim bar As New ToolStrip With {.Dock = DockStyle.Top}
+        bar.Items.Add("<", Nothing, Sub() ShowPage(_page - 1))
+        bar.Items.Add(_label)
+        bar.Items.Add(">", Nothing, Sub() ShowPage(_page + 1))
+        bar.Items.Add("Print", Nothing, Sub()
+                                              Try
+                                                  print()
+                                              Catch ex As Exception
+                                                  MessageBox.Show(ex.Message, Text)
+                                              End Try
+                                          End Sub)
+        bar.Items.Add("Close", Nothing, Sub() Close())
+        Controls.Add(host)
+        Controls.Add(bar)
+        ShowPage(0)
+    End Sub
+
+    Public ReadOnly Property PageCount As Integer
+        Get
+            Return _pages.Count
+        End Get
+    End Property
+
+    Public Sub ShowPage(i As Integer)
+        If i < 0 OrElse i >= _pages.Count Then Return
+        _page = i
+        _box.Image = _pages(i)
+        _label.Text = (i + 1) & " / " & _pages.Count
+    End Sub
+
+    Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+        MyBase.OnFormClosed(e)
+        _box.Image = Nothing
+        For Each p In _pages
+            p.Dispose()
+        Next
     End Sub
 End Class
 

@@ -791,7 +791,7 @@ Public Class ColumnView
             Dim it = ic.Items.FirstOrDefault(Function(x) GridCriteria.ValuesEqual(x.Value, v))
             If it IsNot Nothing Then Return it.Description
         End If
-        If TypeOf col.ColumnEdit Is RepositoryItemCheckEdit Then Return If(IsChecked(col, v), "X", "")
+        If TypeOf col.ColumnEdit Is RepositoryItemCheckEdit OrElse TypeOf v Is Boolean Then Return If(IsChecked(col, v), "X", "")
         Dim lk = TryCast(col.ColumnEdit, RepositoryItemGridLookUpEditBase)
         If lk IsNot Nothing AndAlso Not String.IsNullOrEmpty(lk.ValueMember) AndAlso Not String.IsNullOrEmpty(lk.DisplayMember) Then
             Dim dv = GridControl.ResolveList(lk.DataSource, Nothing)
@@ -843,6 +843,7 @@ Public Class ColumnView
             EnsureData()
             If value = _focused Then Return
             If Not IsDataRow(value) AndAlso Not IsGroupHandle(value) Then Return
+            If _table IsNot Nothing AndAlso _table.IsCurrentCellInEditMode Then CloseEditor()
             Dim prev = _focused
             _focused = value
             _focusedRow = GetDataRow(value)
@@ -1184,8 +1185,12 @@ Public Class ColumnView
 #End Region
 
 #Region "Editor, refresh, best fit"
+    ''' <summary>Commits a pending edit of the table (a pattern view: of its clones) into the row.</summary>
     Public Overrides Sub CloseEditor()
         If _table IsNot Nothing Then _table.EndCellEdit()
+        For Each c In _clones.ToList
+            c.CloseEditor()
+        Next
     End Sub
     Public Overrides Sub RefreshData()
         _dirty = True
