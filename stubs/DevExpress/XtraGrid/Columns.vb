@@ -299,18 +299,7 @@ Public Class GridColumnCollection
         Return Nothing
     End Function
 
-    Public Function AddField(fieldName As String) As GridColumn
-        Dim c As New GridColumn With {.FieldName = fieldName, .Caption = fieldName, .Name = "col" & fieldName}
-        Add(c)
-        Return c
-    End Function
 
-    Public Function AddVisible(fieldName As String, Optional caption As String = Nothing) As GridColumn
-        Dim c = AddField(fieldName)
-        If caption IsNot Nothing Then c.Caption = caption
-        c.Visible = True
-        Return c
-    End Function
 
     Protected Overrides Sub InsertItem(index As Integer, item As GridColumn)
         If item Is Nothing OrElse Contains(item) Then Return
@@ -419,11 +408,6 @@ Public Class GridColumnSortInfoCollection
         Return Add(New GridColumnSortInfo(column, sortOrder))
     End Function
 
-    Public Overloads Sub ClearAndAddRange(items As GridColumnSortInfo(), groupCount As Integer)
-        Clear()
-        AddRange(items)
-        If _owner IsNot Nothing Then _owner.GroupCountInternal = groupCount
-    End Sub
 End Class
 
 Public Class OptionsColumn

@@ -98,31 +98,6 @@ Friend NotInheritable Class GridCriteria
             Expect("NULL")
             Return Function(f) IsNullValue(a(f)) Xor neg
         End If
-        Dim notIn = Accept("NOT") IsNot Nothing
-        If Accept("BETWEEN") IsNot Nothing Then
-            Expect("(") : Dim lo = ParseOr() : Expect(",") : Dim hi = ParseOr() : Expect(")")
-            Return Function(f)
-                       Dim v = a(f)
-                       Return (Not IsNullValue(v) AndAlso CompareValues(v, lo(f)) >= 0 AndAlso CompareValues(v, hi(f)) <= 0) Xor notIn
-                   End Function
-        End If
-        If Accept("IN") IsNot Nothing Then
-            Dim items As New List(Of CriteriaNode)
-            Expect("(")
-            Do
-                items.Add(ParseOr())
-            Loop While Accept(",") IsNot Nothing
-            Expect(")")
-            Return Function(f)
-                       Dim v = a(f)
-                       Return items.Any(Function(i) ValuesEqual(v, i(f))) Xor notIn
-                   End Function
-        End If
-        If Accept("LIKE") IsNot Nothing Then
-            Dim pat = ParseOperand()
-            Return Function(f) LikeMatch(a(f), pat(f)) Xor notIn
-        End If
-        If notIn Then Throw New FormatException("BETWEEN, IN or LIKE expected after NOT in criteria: " & _s)
         Dim op = Accept("==", "=", "<>", "!=", "<=", ">=", "<", ">")
         If op Is Nothing Then Return a
         Dim b = ParseOperand()
@@ -171,12 +146,6 @@ Friend NotInheritable Class GridCriteria
             Dim str = sb.ToString
             Return Function(f) str
         End If
-        If ch = "#"c Then
-            Dim e = _s.IndexOf("#"c, _p + 1)
-            Dim d = Date.Parse(_s.Substring(_p + 1, e - _p - 1), CultureInfo.InvariantCulture)
-            _p = e + 1
-            Return Function(f) d
-        End If
         If Char.IsDigit(ch) OrElse ((ch = "-"c OrElse ch = "."c) AndAlso _p + 1 < _s.Length AndAlso Char.IsDigit(_s(_p + 1))) Then
             Dim st = _p
             _p += 1
@@ -188,10 +157,6 @@ Friend NotInheritable Class GridCriteria
             Dim v As Object
             If num.Contains(".") Then v = Decimal.Parse(num, CultureInfo.InvariantCulture) Else v = Long.Parse(num, CultureInfo.InvariantCulture)
             Return Function(f) v
-        End If
-        If ch = "?"c Then
-            _p += 1
-            Return Function(f) Nothing
         End If
         If Char.IsLetter(ch) OrElse ch = "_"c Then
             Dim st = _p
@@ -234,12 +199,7 @@ Friend NotInheritable Class GridCriteria
                            Return If(IsNullValue(v), a(1)(f), v)
                        End Function
             Case "ISNULLOREMPTY" : Return Function(f) s(f, 0).Length = 0
-            Case "UPPER", "TOUPPER" : Return Function(f) s(f, 0).ToUpper
-            Case "LOWER", "TOLOWER" : Return Function(f) s(f, 0).ToLower
-            Case "TRIM" : Return Function(f) s(f, 0).Trim
-            Case "LEN" : Return Function(f) s(f, 0).Length
             Case "NOT" : Return Function(f) Not IsTrue(a(0)(f))
-            Case "IIF" : Return Function(f) If(IsTrue(a(0)(f)), a(1)(f), a(2)(f))
         End Select
         Throw New FormatException("Unknown function " & name & " in criteria: " & _s)
     End Function
@@ -315,11 +275,6 @@ Friend NotInheritable Class GridCriteria
         Return test(CompareValues(a, b))
     End Function
 
-    Private Shared Function LikeMatch(v As Object, pattern As Object) As Boolean
-        If IsNullValue(v) Then Return False
-        Dim rx = "^" & Text.RegularExpressions.Regex.Escape(AsText(pattern)).Replace("%", ".*").Replace("_", ".") & "$"
-        Return Text.RegularExpressions.Regex.IsMatch(AsText(v), rx)
-    End Function
 #End Region
 
 #Region "Bedingte Formatierung"

@@ -80,9 +80,6 @@ Public Class GridView
     Friend Sub OnMasterRowCollapsed(sender As Object, e As CustomMasterRowEventArgs)
         RaiseEvent MasterRowCollapsed(sender, e)
     End Sub
-    Friend Sub OnEndGrouping(sender As Object, e As EventArgs)
-        RaiseEvent EndGrouping(sender, e)
-    End Sub
 End Class
 
 End Namespace

@@ -655,40 +655,15 @@ Public Class ColumnView
         EnsureData()
         Return If(rowHandle >= 0 AndAlso rowHandle < _rows.Count, _rows(rowHandle), Nothing)
     End Function
-    Public Function GetRow(rowHandle As Integer) As Object
-        Dim r = GetDataRow(rowHandle)
-        If r Is Nothing Then Return Nothing
-        If _list IsNot Nothing AndAlso _list.Table Is r.Table Then
-            For Each drv As DataRowView In _list
-                If drv.Row Is r Then Return drv
-            Next
-        End If
-        Return r
-    End Function
     Public Function GetFocusedDataRow() As DataRow
         Return GetDataRow(FocusedRowHandle)
     End Function
-    Public Function GetFocusedRow() As Object
-        Return GetRow(FocusedRowHandle)
-    End Function
-    Public Function GetRowHandle(dataSourceIndexOrRow As Object) As Integer
+    ''' <summary>Handle of a bound row (DataRow or DataRowView), InvalidRowHandle when it is not shown.</summary>
+    Public Function GetRowHandle(row As Object) As Integer
         EnsureData()
-        Dim r = TryCast(dataSourceIndexOrRow, DataRow)
-        If r Is Nothing AndAlso TypeOf dataSourceIndexOrRow Is DataRowView Then r = CType(dataSourceIndexOrRow, DataRowView).Row
-        If r Is Nothing AndAlso TypeOf dataSourceIndexOrRow Is Integer AndAlso _list IsNot Nothing Then
-            Dim i = CInt(dataSourceIndexOrRow)
-            If i >= 0 AndAlso i < _list.Count Then r = _list(i).Row
-        End If
+        Dim r = If(TypeOf row Is DataRowView, CType(row, DataRowView).Row, TryCast(row, DataRow))
         Dim h As Integer
         Return If(r IsNot Nothing AndAlso _rowIndex.TryGetValue(r, h), h, GridControl.InvalidRowHandle)
-    End Function
-    Public Function GetDataSourceRowIndex(rowHandle As Integer) As Integer
-        Dim r = GetDataRow(rowHandle)
-        If r Is Nothing OrElse _list Is Nothing Then Return -1
-        For i = 0 To _list.Count - 1
-            If _list(i).Row Is r Then Return i
-        Next
-        Return -1
     End Function
 #End Region
 
@@ -720,9 +695,6 @@ Public Class ColumnView
     Public Function GetRowCellDisplayText(rowHandle As Integer, fieldName As String) As String
         Return GetRowCellDisplayText(rowHandle, Columns.ColumnByFieldName(fieldName))
     End Function
-    Public Function GetFocusedDisplayText() As String
-        Return GetRowCellDisplayText(FocusedRowHandle, FocusedColumn)
-    End Function
 
     ''' <summary>Writes into the bound row (unbound fields keep the value in the view) and raises CellValueChanged.</summary>
     Public Sub SetRowCellValue(rowHandle As Integer, fieldName As String, value As Object)
@@ -747,9 +719,6 @@ Public Class ColumnView
     End Sub
     Public Sub SetFocusedRowCellValue(column As GridColumn, value As Object)
         SetRowCellValue(FocusedRowHandle, column, value)
-    End Sub
-    Public Sub SetFocusedValue(value As Object)
-        SetRowCellValue(FocusedRowHandle, FocusedColumn, value)
     End Sub
 
     ''' <summary>An edit from the table: converted to the field's type, passed through ValidatingEditor (e.Value, e.Valid) and then written to the row.</summary>
@@ -971,24 +940,6 @@ Public Class ColumnView
     Public Sub CollapseGroupRow(rowHandle As Integer)
         SetRowExpanded(rowHandle, False)
     End Sub
-    Public Function GetRowLevel(rowHandle As Integer) As Integer
-        EnsureData()
-        Dim g = GetGroup(rowHandle)
-        If g IsNot Nothing Then Return g.Level
-        Return Math.Min(GroupCountInternal, SortInfo.Count)
-    End Function
-    Public Function GetParentRowHandle(rowHandle As Integer) As Integer
-        EnsureData()
-        Dim g = GetGroup(rowHandle)
-        If g IsNot Nothing Then Return If(g.Parent Is Nothing, GridControl.InvalidRowHandle, -(_groups.IndexOf(g.Parent) + 1))
-        If _visibleHandles Is Nothing OrElse Not IsDataRow(rowHandle) Then Return GridControl.InvalidRowHandle
-        Dim leaf = _groups.LastOrDefault(Function(x) x.Children.Count = 0 AndAlso rowHandle >= x.FirstRow AndAlso rowHandle < x.FirstRow + x.Count)
-        Return If(leaf Is Nothing, GridControl.InvalidRowHandle, -(_groups.IndexOf(leaf) + 1))
-    End Function
-    Public Function GetChildRowCount(rowHandle As Integer) As Integer
-        Dim g = GetGroup(rowHandle)
-        Return If(g Is Nothing, 0, If(g.Children.Count > 0, g.Children.Count, g.Count))
-    End Function
     ''' <summary>Expands the groups above a data row so that it is shown.</summary>
     Public Sub MakeRowVisible(rowHandle As Integer)
         If _visibleHandles Is Nothing OrElse Not IsDataRow(rowHandle) OrElse _visibleHandles.Contains(rowHandle) Then Return
@@ -1098,9 +1049,6 @@ Public Class ColumnView
         Dim r = GetDataRow(rowHandle)
         Return r IsNot Nothing AndAlso _details.Any(Function(x) x._masterRow Is r)
     End Function
-    Public Function GetMasterRowExpandedEx(rowHandle As Integer, relationIndex As Integer) As Boolean
-        Return GetDetailView(rowHandle, relationIndex) IsNot Nothing
-    End Function
     Public Function GetDetailView(rowHandle As Integer, relationIndex As Integer) As BaseView
         Dim r = GetDataRow(rowHandle)
         If r Is Nothing OrElse relationIndex < 0 OrElse relationIndex >= r.Table.ChildRelations.Count Then Return Nothing
@@ -1196,9 +1144,6 @@ Public Class ColumnView
         _dirty = True
         LayoutChanged()
         EnsureData()
-    End Sub
-    Public Sub RefreshRow(rowHandle As Integer)
-        LayoutChanged()
     End Sub
     ''' <summary>Sets each visible column's width to its widest text (caption or cell text of the first 1000 rows).</summary>
     Public Sub BestFitColumns()
