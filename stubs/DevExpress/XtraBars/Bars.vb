@@ -140,6 +140,20 @@ Public Class BarManager
         For Each d As BarDockControl In DockControls
             d.Anpassen()
         Next
+        Dim frm As Form = TryCast(_Form, Form)
+        If frm IsNot Nothing AndAlso Items.Any(Function(i) i.ItemShortcut IsNot Nothing) Then
+            frm.KeyPreview = True
+            RemoveHandler frm.KeyDown, AddressOf Form_KeyDown
+            AddHandler frm.KeyDown, AddressOf Form_KeyDown
+        End If
+    End Sub
+
+    ''' <summary>An item's shortcut clicks it wherever the focus is in the form.</summary>
+    Private Sub Form_KeyDown(sender As Object, e As KeyEventArgs)
+        Dim item As BarItem = Items.FirstOrDefault(Function(i) i.ItemShortcut IsNot Nothing AndAlso i.ItemShortcut.Key = e.KeyData)
+        If item Is Nothing OrElse Not item.Enabled Then Return
+        e.Handled = True
+        item.PerformClick()
     End Sub
 
     ''' <summary>Adds the views of the linked items to a strip or drop-down.</summary>

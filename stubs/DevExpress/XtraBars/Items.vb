@@ -93,14 +93,7 @@ Public Class BarItem
     Friend Overridable Function NeueAnsichten(imMenue As Boolean) As ToolStripItem()
         Dim v As ToolStripItem
         If imMenue Then
-            Dim m As New ToolStripMenuItem()
-            If ItemShortcut IsNot Nothing Then
-                Try
-                    m.ShortcutKeys = ItemShortcut.Key
-                Catch ex As Exception
-                End Try
-            End If
-            v = m
+            v = New ToolStripMenuItem() With {.ShortcutKeyDisplayString = If(ItemShortcut Is Nothing, Nothing, New KeysConverter().ConvertToString(ItemShortcut.Key))}
         Else
             v = New ToolStripButton()
         End If

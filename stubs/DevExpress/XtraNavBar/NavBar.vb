@@ -77,8 +77,12 @@ Public Class NavBarControl
         End If
         For Each g As NavBarGroup In Groups
             Dim gruppe As NavBarGroup = g
-            Dim kopf As New Button() With {.Height = 26, .TextAlign = ContentAlignment.MiddleLeft, .ImageAlign = ContentAlignment.MiddleLeft, .TextImageRelation = TextImageRelation.ImageBeforeText}
-            kopf.Image = g.ImageOptions.SmallImage
+            Dim kopf As Control
+            If Eingeklappt Then
+                kopf = New SenkrechterKnopf() With {.Bild = g.ImageOptions.SmallImage, .Height = 28 + TextRenderer.MeasureText(g.Caption, Font).Width}
+            Else
+                kopf = New Button() With {.Height = 26, .TextAlign = ContentAlignment.MiddleLeft, .ImageAlign = ContentAlignment.MiddleLeft, .TextImageRelation = TextImageRelation.ImageBeforeText, .Image = g.ImageOptions.SmallImage}
+            End If
             g.Melde(kopf, Tipp)
             If Eingeklappt Then
                 AddHandler kopf.Click, Sub() ZeigeMenue(gruppe, kopf)
@@ -119,8 +123,26 @@ Public Class NavBarControl
             AddHandler mi.Click, Sub() link.PerformClick()
             m.Items.Add(mi)
         Next
+        AddHandler m.Closed, Sub() BeginInvoke(New MethodInvoker(AddressOf m.Dispose))
         m.Show(neben, New Point(neben.Width, 0))
     End Sub
+    ''' <summary>Group button of the collapsed pane: image and caption written downwards.</summary>
+    Private Class SenkrechterKnopf
+        Inherits Control
+        Public Bild As Image
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            e.Graphics.Clear(SystemColors.Control)
+            ControlPaint.DrawBorder3D(e.Graphics, ClientRectangle, Border3DStyle.Raised)
+            If Bild IsNot Nothing Then e.Graphics.DrawImage(Bild, (Width - 16) \ 2, 4, 16, 16)
+            e.Graphics.TranslateTransform((Width + Font.Height) / 2.0F, 24)
+            e.Graphics.RotateTransform(90)
+            e.Graphics.DrawString(Text, Font, SystemBrushes.ControlText, 0, 0)
+        End Sub
+        Protected Overrides Sub OnTextChanged(e As EventArgs)
+            MyBase.OnTextChanged(e)
+            Invalidate()
+        End Sub
+    End Class
 #End Region
 
 End Class
@@ -144,6 +166,7 @@ Public Class NavElement
             For Each c As Control In Ansichten
                 c.Text = value
             Next
+            Geaendert()
         End Set
     End Property
     Public Property Hint As String
@@ -157,6 +180,22 @@ Public Class NavElement
             Next
         End Set
     End Property
+
+    ''' <summary>The same image as ImageOptions.SmallImage; a change shows at once.</summary>
+    Public Property SmallImage As Image
+        Get
+            Return ImageOptions.SmallImage
+        End Get
+        Set(value As Image)
+            ImageOptions.SmallImage = value
+            For Each c As Control In Ansichten
+                If TypeOf c Is ButtonBase Then DirectCast(c, ButtonBase).Image = value
+            Next
+        End Set
+    End Property
+
+    Protected Overridable Sub Geaendert()
+    End Sub
 
     Friend Sub Melde(c As Control, tipp As ToolTip)
         c.Text = Caption
@@ -173,6 +212,10 @@ Public Class NavBarGroup
     End Sub
     Public ReadOnly Property ItemLinks As NavLinkCollection
     Public Property NavBar As NavBarControl
+    ''' <summary>A new caption changes the size of the group's button: lay the bar out again.</summary>
+    Protected Overrides Sub Geaendert()
+        If NavBar IsNot Nothing Then NavBar.Aufbauen()
+    End Sub
     Public Property Expanded As Boolean
         Get
             Return _Expanded

@@ -2,7 +2,6 @@
 ' A plain DataGridView shows the expanded nodes, indented, in the visible columns; the nodes come from a
 ' DataTable through KeyFieldName/ParentFieldName (a row whose parent id matches no row is a root) or from AppendNode.
 Imports System.ComponentModel
-Imports System.Drawing.Printing
 Imports System.Globalization
 Imports System.Xml
 Imports DevExpress.Utils
@@ -415,40 +414,55 @@ Public Class TreeList
 #End Region
 
 #Region "Drucken"
-    ''' <summary>Print preview of the shown rows and columns, plain.</summary>
+    ''' <summary>Preview of the shown rows and columns as plain A4 pages (drawn here: Mono's print preview needs a printer).</summary>
     Public Sub ShowPrintPreview()
+        Dim seiten As New List(Of Bitmap)
         Dim zeile As Integer = 0
-        Dim doc As New PrintDocument()
-        AddHandler doc.BeginPrint, Sub() zeile = 0
-        AddHandler doc.PrintPage, Sub(s, e)
-                                      Dim f As Font = _Gitter.Font
-                                      Dim h As Single = f.GetHeight(e.Graphics) + 4
-                                      Dim gesamt As Single = Math.Max(1, _Spalten.Sum(Function(c) Math.Max(c.Width, 20)))
-                                      Dim faktor As Single = Math.Min(1.0F, e.MarginBounds.Width / gesamt)
-                                      Dim y As Single = e.MarginBounds.Top
-                                      Dim zeichne = Sub(texte As String(), fett As Boolean)
-                                                        Dim x As Single = e.MarginBounds.Left
-                                                        Using ff As New Font(f, If(fett, FontStyle.Bold, FontStyle.Regular))
-                                                            For i As Integer = 0 To _Spalten.Count - 1
-                                                                Dim b As Single = Math.Max(_Spalten(i).Width, 20) * faktor
-                                                                e.Graphics.DrawString(texte(i), ff, Brushes.Black, New RectangleF(x, y, b, h))
-                                                                x += b
-                                                            Next
-                                                        End Using
-                                                        y += h
-                                                    End Sub
-                                      zeichne(_Spalten.Select(Function(c) If(String.IsNullOrEmpty(c.Caption), c.FieldName, c.Caption)).ToArray(), True)
-                                      Do While zeile < _Zeilen.Count AndAlso y + h <= e.MarginBounds.Bottom
-                                          Dim n As TreeListNode = _Zeilen(zeile)
-                                          zeichne(_Spalten.Select(Function(c, i) If(i = 0, Einzug(n), "") & GetDisplayText(n, c)).ToArray(), False)
-                                          zeile += 1
-                                      Loop
-                                      e.HasMorePages = zeile < _Zeilen.Count
-                                  End Sub
-        Using dlg As New PrintPreviewDialog() With {.Document = doc}
-            dlg.ShowDialog()
+        Do
+            Dim b As New Bitmap(827, 1169)
+            Using g As Graphics = Graphics.FromImage(b)
+                g.Clear(Color.White)
+                zeile = SeiteZeichnen(g, New Rectangle(50, 50, 727, 1069), zeile)
+            End Using
+            seiten.Add(b)
+        Loop While zeile < _Zeilen.Count
+        Using f As New Form() With {.Text = "Druckvorschau", .Size = New Size(900, 700), .StartPosition = FormStartPosition.CenterScreen}
+            Dim p As New FlowLayoutPanel() With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.Gray}
+            For Each b As Bitmap In seiten
+                p.Controls.Add(New PictureBox() With {.Image = b, .SizeMode = PictureBoxSizeMode.AutoSize, .Margin = New Padding(10)})
+            Next
+            f.Controls.Add(p)
+            f.ShowDialog()
         End Using
+        For Each b As Bitmap In seiten
+            b.Dispose()
+        Next
     End Sub
+
+    ''' <summary>Draws the column captions and the rows from zeile on that fit; returns the next row.</summary>
+    Private Function SeiteZeichnen(g As Graphics, r As Rectangle, zeile As Integer) As Integer
+        Dim h As Single = _Gitter.Font.GetHeight(g) + 4
+        Dim faktor As Single = Math.Min(1.0F, r.Width / Math.Max(1.0F, _Spalten.Sum(Function(c) Math.Max(c.Width, 20))))
+        Dim y As Single = r.Top
+        Dim zeichne = Sub(texte As String(), schrift As Font)
+                          Dim x As Single = r.Left
+                          For i As Integer = 0 To _Spalten.Count - 1
+                              Dim b As Single = Math.Max(_Spalten(i).Width, 20) * faktor
+                              g.DrawString(texte(i), schrift, Brushes.Black, New RectangleF(x, y, b, h))
+                              x += b
+                          Next
+                          y += h
+                      End Sub
+        Using fett As New Font(_Gitter.Font, FontStyle.Bold)
+            zeichne(_Spalten.Select(Function(c) If(String.IsNullOrEmpty(c.Caption), c.FieldName, c.Caption)).ToArray(), fett)
+        End Using
+        Do While zeile < _Zeilen.Count AndAlso y + h <= r.Bottom
+            Dim n As TreeListNode = _Zeilen(zeile)
+            zeichne(_Spalten.Select(Function(c, i) If(i = 0, Einzug(n), "") & GetDisplayText(n, c)).ToArray(), _Gitter.Font)
+            zeile += 1
+        Loop
+        Return zeile
+    End Function
 #End Region
 
 End Class
