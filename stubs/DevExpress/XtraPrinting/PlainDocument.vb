@@ -9,10 +9,11 @@ Imports System.Globalization
 
 Namespace DevExpress.XtraPrinting
 
-''' <summary>One text on a line; X and Width in hundredths of an inch from the left margin (Width 0 = to the right margin).</summary>
+''' <summary>One text on a line; X and Width in hundredths of an inch from the left margin (Width 0 = to the right margin),
+''' Y and Height from the line's top (Height 0 = the line's height).</summary>
 Friend Class PlainCell
     Public Text As String
-    Public X, Width As Single
+    Public X, Width, Y, Height As Single
     Public Font As Font = PlainDocument.BodyFont
     Public Alignment As BrickAlignment = BrickAlignment.Near
     Public Info As PageInfo = PageInfo.None
@@ -48,6 +49,8 @@ Friend Class PlainDocument
     Public ReadOnly Options As ExportOptions
     Public ReadOnly HeaderBricks As New List(Of PageInfoBrick)
     Public ReadOnly FooterBricks As New List(Of PageInfoBrick)
+    ''' <summary>Lines on the first page above the page header (report header).</summary>
+    Public ReadOnly Lead As New List(Of PlainLine)
     Public ReadOnly PageHeader As New List(Of PlainLine)
     Public ReadOnly PageFooter As New List(Of PlainLine)
     Public ReadOnly Body As New List(Of PlainLine)
@@ -101,40 +104,25 @@ Friend Class PlainDocument
         Return f.SizeInPoints * 100 / 72 * 1.25F + 2
     End Function
 
-    ''' <summary>A full-width line of one text.</summary>
-    Public Function AddText(lines As List(Of PlainLine), text As String, font As Font, align As BrickAlignment, info As PageInfo, indent As Single) As PlainLine
-        Dim l As New PlainLine With {.Height = LineHeight(font)}
-        l.Cells.Add(New PlainCell With {.Text = text, .Font = font, .Alignment = align, .Info = info, .X = indent, .Width = ContentWidth - indent})
-        lines.Add(l)
-        Return l
-    End Function
-
-    ''' <summary>Column positions for the widths given: stretched to the page width (fill) or only shrunk to fit it.</summary>
-    Public Function Columns(widths As IList(Of Single), indent As Single, fill As Boolean) As Single()
-        Dim avail As Single = ContentWidth - indent
-        Dim sum As Single = widths.Sum
-        Dim f As Single = If(sum <= 0, 1, If(fill OrElse sum > avail, avail / sum, 1))
-        Return widths.Select(Function(w) w * f).ToArray
-    End Function
-
-    ''' <summary>A table: a bold caption line with a rule (into captionLines) and one line per row (into rowLines).</summary>
-    Public Sub AddTable(captionLines As List(Of PlainLine), rowLines As List(Of PlainLine), captions As IList(Of String), widths As IList(Of Single), rows As IEnumerable(Of String()), fill As Boolean, indent As Single, Optional aligns As IList(Of BrickAlignment) = Nothing)
+    ''' <summary>A table across the page width (columns in proportion to their widths): a bold caption line with a rule
+    ''' (into captionLines) and one line per row (into rowLines).</summary>
+    Public Sub AddTable(captionLines As List(Of PlainLine), rowLines As List(Of PlainLine), captions As IList(Of String), widths As IList(Of Single), rows As IEnumerable(Of String()))
         If captions.Count = 0 Then Return
-        Dim w() As Single = Columns(widths, indent, fill)
-        If captions.Any(Function(c) Not String.IsNullOrEmpty(c)) Then
-            captionLines.Add(RowLine(captions.ToArray, w, indent, BoldFont, aligns))
-            captionLines(captionLines.Count - 1).Rule = True
-        End If
+        Dim sum As Single = Math.Max(1, widths.Sum)
+        Dim w() As Single = widths.Select(Function(x) x * ContentWidth / sum).ToArray
+        Dim l As PlainLine = RowLine(captions.ToArray, w, BoldFont)
+        l.Rule = True
+        captionLines.Add(l)
         For Each r In rows
-            rowLines.Add(RowLine(r, w, indent, BodyFont, aligns))
+            rowLines.Add(RowLine(r, w, BodyFont))
         Next
     End Sub
 
-    Public Function RowLine(texts() As String, w() As Single, indent As Single, font As Font, aligns As IList(Of BrickAlignment)) As PlainLine
+    Private Shared Function RowLine(texts() As String, w() As Single, font As Font) As PlainLine
         Dim l As New PlainLine With {.Height = LineHeight(font)}
-        Dim x As Single = indent
+        Dim x As Single = 0
         For i As Integer = 0 To Math.Min(texts.Length, w.Length) - 1
-            l.Cells.Add(New PlainCell With {.Text = texts(i), .X = x, .Width = w(i), .Font = font, .Alignment = If(aligns Is Nothing, BrickAlignment.Near, aligns(i))})
+            l.Cells.Add(New PlainCell With {.Text = texts(i), .X = x, .Width = w(i), .Font = font})
             x += w(i)
         Next
         Return l
@@ -169,7 +157,7 @@ Friend Class PlainDocument
         Dim avail As Single = PageSize.Height - Margins.Top - Margins.Bottom - PageHeader.Sum(Function(l) l.Height) - PageFooter.Sum(Function(l) l.Height)
         _Pages = New List(Of List(Of PlainLine))
         Dim cur As New List(Of PlainLine)
-        Dim used As Single = 0
+        Dim used As Single = Lead.Sum(Function(l) l.Height)
         For Each l In Body
             If cur.Count > 0 AndAlso used + l.Height > avail Then
                 _Pages.Add(cur)
@@ -201,7 +189,7 @@ Friend Class PlainDocument
                       .Color = b.B.ForeColor, .H = Align(b.B.Alignment), .V = Align(b.B.LineAlignment)})
         Next
         Dim y As Single = Margins.Top
-        For Each l In PageHeader.Concat(_Pages(index))
+        For Each l In If(index = 0, Lead, New List(Of PlainLine)).Concat(PageHeader).Concat(_Pages(index))
             PlaceLine(items, l, y, index)
             y += l.Height
         Next
@@ -215,7 +203,7 @@ Friend Class PlainDocument
 
     Private Sub PlaceLine(items As List(Of PlacedText), l As PlainLine, y As Single, index As Integer)
         For Each c In l.Cells
-            items.Add(New PlacedText With {.Rect = New RectangleF(Margins.Left + c.X, y, If(c.Width > 0, c.Width, ContentWidth - c.X), l.Height),
+            items.Add(New PlacedText With {.Rect = New RectangleF(Margins.Left + c.X, y + c.Y, If(c.Width > 0, c.Width, ContentWidth - c.X), If(c.Height > 0, c.Height, l.Height)),
                       .Text = If(c.Info = PageInfo.None, c.Text, PageInfoText(c.Info, c.Text, index + 1, PageCount)), .Font = c.Font,
                       .Color = Color.Black, .H = Align(c.Alignment), .V = StringAlignment.Center})
         Next
@@ -391,7 +379,7 @@ Friend Class PlainPreviewForm
         _Doc = doc
         Name = "PlainPreviewForm"
         Text = "Druckvorschau - " & doc.Title
-        Size = New Size(940, 760)
+        Size = New Size(1220, 940)
         Dim bar As New ToolStrip With {.Name = "tsVorschau"}
         bar.Items.Add(New ToolStripButton("Drucken...", Nothing, Sub() doc.PrintDialog(Me)) With {.Name = "btnDrucken"})
         bar.Items.Add(New ToolStripButton("PDF...", Nothing, AddressOf ExportPdf) With {.Name = "btnPdf"})

@@ -210,7 +210,7 @@ Public Class PrintableComponentLinkBase
             ReadTree(DirectCast(Component, TreeList), captions, weights, rows)
         End If
         ' The column captions repeat at the top of every page.
-        d.AddTable(d.PageHeader, d.Body, captions, weights, rows, True, 0)
+        d.AddTable(d.PageHeader, d.Body, captions, weights, rows)
     End Sub
 
     Private Shared Sub ReadGrid(grid As GridControl, captions As List(Of String), weights As List(Of Single), rows As List(Of String()))

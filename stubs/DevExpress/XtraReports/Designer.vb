@@ -1,7 +1,6 @@
 ' Stand-in for the DevExpress report designer (the control suite cannot be had here): a plain dialog that makes a
 ' .repx layout (see Reports.vb) from the tables and fields of the report's DataSource: title, orientation, main table,
 ' and the fields of each table (other tables as detail reports, under each main row when related).
-Imports System.Text.RegularExpressions
 Imports System.Xml.Linq
 
 Namespace DevExpress.XtraReports.UI
@@ -29,7 +28,7 @@ Friend Class ReportDesignForm
         Dim root As XElement = report.Layout
         Dim used As New HashSet(Of String)
         If root IsNot Nothing Then
-            txtTitel.Text = root.Elements("ReportHeader").Elements("Label").Select(Function(l) XtraReport.Attr(l, "Text")).FirstOrDefault
+            txtTitel.Text = XtraReport.BandsOf(root, "ReportHeader").Elements("Label").Select(Function(l) XtraReport.Attr(l, "Text")).FirstOrDefault
             ckQuerformat.Checked = XtraReport.Attr(root, "Landscape").ToLower = "true"
             Collect(root, report.DataMember, used)
         Else
@@ -64,49 +63,73 @@ Friend Class ReportDesignForm
         CancelButton = abbrechen
     End Sub
 
-    ''' <summary>Table|column of every field in the layout, by the table each band runs over.</summary>
+    ''' <summary>Table|column of every field in the layout's Detail bands, by the table each band runs over.</summary>
     Private Sub Collect(band As XElement, member As String, used As HashSet(Of String))
         Dim name As String = If(member, "").Substring(If(member, "").LastIndexOf("."c) + 1)
         Dim t As DataTable = _Tables.FirstOrDefault(Function(x) x.TableName = name)
         If t Is Nothing Then t = _Tables.SelectMany(Function(x) x.ChildRelations.Cast(Of DataRelation)).Where(Function(r) r.RelationName = name).Select(Function(r) r.ChildTable).FirstOrDefault
         If t Is Nothing AndAlso name = "" AndAlso _Tables.Count > 0 Then t = _Tables(0)
         If t IsNot Nothing Then
-            For Each f In band.Elements("Detail").Elements("Field")
-                For Each m As Match In Regex.Matches(XtraReport.Attr(f, "Expression"), "\[([^\]]+)\]")
-                    used.Add(t.TableName & "|" & m.Groups(1).Value)
-                Next
+            For Each f In XtraReport.BandsOf(band, "Detail").Elements("Field")
+                used.Add(If(XtraReport.Attr(f, "DataMember") <> "", XtraReport.Attr(f, "DataMember"), t.TableName) & "|" & XtraReport.Attr(f, "DataField"))
             Next
         End If
-        For Each s In band.Elements("DetailReport")
+        For Each s In XtraReport.BandsOf(band, "DetailReport")
             Collect(s, XtraReport.Attr(s, "DataMember"), used)
         Next
     End Sub
 
-    ''' <summary>The new layout: title and date, the main table's fields per row, the other tables as detail reports, page numbers.</summary>
+    ''' <summary>The new layout: title and date, the main table's captions on every page and its fields per row, the
+    ''' other tables as detail reports (captions, then fields, indented), page numbers.</summary>
     Private Sub Apply()
         If _Tables.Count = 0 Then Return
         Dim main As DataTable = _Tables(Math.Max(0, cbHaupttabelle.SelectedIndex))
-        Dim root As New XElement("Report", New XAttribute("DataMember", main.TableName), New XAttribute("Landscape", ckQuerformat.Checked.ToString.ToLower), New XAttribute("PaperKind", "A4"),
-            New XElement("ReportHeader", New XElement("Label", New XAttribute("Text", txtTitel.Text), New XAttribute("Size", "14"), New XAttribute("Bold", "true")),
-                         New XElement("PageInfo", New XAttribute("Kind", "DateTime"))),
-            New XElement("Detail", Fields(main)))
+        Dim root As New XElement("XtraReport", New XAttribute("Name", If(_Report.Name, "")), New XAttribute("DataMember", main.TableName),
+            New XAttribute("Landscape", ckQuerformat.Checked.ToString.ToLower), New XAttribute("PaperKind", "A4"),
+            Band("ReportHeader", 60, Item("Label", 0, 0, 500, 25, "Text", txtTitel.Text, "FontSize", "14", "Bold", "true"), Item("PageInfo", 0, 30, 200, 20, "PageInfo", "DateTime")))
+        Dim cols = Checked(main)
+        root.Add(Band("PageHeader", 20, Row(cols, 0, Function(c) Item("Label", 0, 0, 0, 20, "Text", c.Caption, "Bold", "true"))))
+        root.Add(Band("Detail", 20, Row(cols, 0, Function(c) Item("Field", 0, 0, 0, 20, "DataField", c.ColumnName))))
         For Each t In _Tables.Where(Function(x) x IsNot main)
-            Dim f = Fields(t)
-            If f.Count = 0 Then Continue For
+            cols = Checked(t)
+            If cols.Count = 0 Then Continue For
             Dim rel As DataRelation = main.ChildRelations.Cast(Of DataRelation).FirstOrDefault(Function(r) r.ChildTable Is t)
-            root.Add(New XElement("DetailReport", New XAttribute("DataMember", If(rel Is Nothing, t.TableName, main.TableName & "." & rel.RelationName)),
-                                  New XElement("ReportHeader", New XElement("Label", New XAttribute("Text", t.TableName), New XAttribute("Bold", "true"))),
-                                  New XElement("Detail", f)))
+            root.Add(New XElement("Band", New XAttribute("Kind", "DetailReport"), New XAttribute("DataMember", If(rel Is Nothing, t.TableName, main.TableName & "." & rel.RelationName)),
+                                  Band("ReportHeader", 20, Row(cols, 25, Function(c) Item("Label", 0, 0, 0, 20, "Text", c.Caption, "Bold", "true"))),
+                                  Band("Detail", 20, Row(cols, 25, Function(c) Item("Field", 0, 0, 0, 20, "DataField", c.ColumnName)))))
         Next
-        root.Add(New XElement("PageFooter", New XElement("PageInfo", New XAttribute("Kind", "NumberOfTotal"), New XAttribute("Format", "Seite {0} von {1}"), New XAttribute("Align", "Far"))))
+        root.Add(Band("PageFooter", 20, Item("PageInfo", 0, 0, 200, 20, "Format", "Seite {0} von {1}")))
         _Report.Layout = root
         _Report.DataMember = main.TableName
         _Report.PrintingSystem.Document = Nothing
     End Sub
 
-    Private Function Fields(t As DataTable) As List(Of XElement)
+    Private Function Checked(t As DataTable) As List(Of DataColumn)
         Dim tn As TreeNode = tvFelder.Nodes.Cast(Of TreeNode).First(Function(n) n.Tag Is t)
-        Return tn.Nodes.Cast(Of TreeNode).Where(Function(n) n.Checked).Select(Function(n) New XElement("Field", New XAttribute("Expression", "[" & n.Text & "]"), New XAttribute("Caption", DirectCast(n.Tag, DataColumn).Caption))).ToList
+        Return tn.Nodes.Cast(Of TreeNode).Where(Function(n) n.Checked).Select(Function(n) DirectCast(n.Tag, DataColumn)).ToList
+    End Function
+
+    ''' <summary>Items side by side from indent, sharing the page width (at least 60 each).</summary>
+    Private Function Row(cols As List(Of DataColumn), indent As Integer, make As Func(Of DataColumn, XElement)) As List(Of XElement)
+        Dim w As Integer = If(cols.Count = 0, 0, Math.Max(60, ((If(ckQuerformat.Checked, 1169, 827) - 200) - indent) \ cols.Count))
+        Return cols.Select(Function(c, i)
+                               Dim e As XElement = make(c)
+                               e.SetAttributeValue("Left", indent + i * w)
+                               e.SetAttributeValue("Width", w)
+                               Return e
+                           End Function).ToList
+    End Function
+
+    Private Shared Function Band(kind As String, height As Integer, ParamArray items() As Object) As XElement
+        Return New XElement("Band", New XAttribute("Kind", kind), New XAttribute("Height", height), items)
+    End Function
+
+    Private Shared Function Item(name As String, left As Integer, top As Integer, width As Integer, height As Integer, ParamArray attrs() As String) As XElement
+        Dim e As New XElement(name, New XAttribute("Left", left), New XAttribute("Top", top), New XAttribute("Width", width), New XAttribute("Height", height))
+        For i As Integer = 0 To attrs.Length - 2 Step 2
+            e.SetAttributeValue(attrs(i), attrs(i + 1))
+        Next
+        Return e
     End Function
 End Class
 

@@ -2,22 +2,24 @@
 ' layouts (an XML of bands and fields, written by ReportDesignTool/SaveLayout and read by LoadLayout), laid out on
 ' pages of text lines by the printing stand-in (XtraPrinting/PlainDocument.vb).
 '
-' .repx format (all attributes optional):
-'   <Report DataMember="table" Landscape="true|false" PaperKind="A4|A3|A5|Letter|Legal|Custom" PaperWidth=".." PaperHeight=".."
-'           Margins="left,right,top,bottom">              sizes in hundredths of an inch
-'     <ReportHeader>, <PageHeader>, <PageFooter>, <ReportFooter>: bands of items printed once / on every page
-'     <Detail>: items printed for each row of the report's table (DataMember of the DataSet, else its first table)
-'     <DetailReport DataMember="table|parent.relation"> (nested, with its own ReportHeader/Detail/DetailReport/ReportFooter):
-'           rows of the related child table under each parent row; a table with no relation to the parent table is
-'           printed once after the parent rows
-'   Items: <Label Text="Auftrag [Nr]"/>                 a line; [Column] is the column's value in the current row
-'          <Field Expression="[Menge]" Caption="Menge" Width="100" Format="{0:N2}"/>   consecutive fields form one table
-'                  line, their captions a header line above a band's rows
-'          <PageInfo Kind="None|DateTime|NumberOfTotal" Format="Seite {0} von {1}"/>
-'          every item: Size="9" (points) Bold="true" Align="Near|Center|Far"
+' .repx format (sizes and positions in hundredths of an inch; attributes other than Kind/DataField optional):
+'   <XtraReport Name=".." DataMember="table" Landscape="true|false" PaperKind="A4|A3|A5|Letter|Legal|Custom"
+'               PaperWidth=".." PaperHeight=".." Margins="left,right,top,bottom">
+'     <Band Kind="ReportHeader|PageHeader|Detail|ReportFooter|PageFooter" Height="20"> items </Band>
+'     <Band Kind="DetailReport" DataMember="table|parent.relation"> nested bands (ReportHeader, Detail, DetailReport,
+'           ReportFooter) for the rows of the related child table under each parent row; a table with no relation to
+'           the parent table is printed once after the parent rows </Band>
+'   ReportHeader: once at the start (page 1, above the page header); PageHeader/PageFooter: every page; Detail: each
+'   row of the report's table (DataMember of the DataSet, else its first table); ReportFooter: once at the end.
+'   Items, placed in their band by Left/Top/Width/Height (Left missing: after the previous item; Width missing: the rest
+'   of the line; Height missing: the band's):
+'     <Label Text=".."/>
+'     <Field DataField="column" DataMember="table" Format="{0:N2}"/>   value of the current row, or of the row of
+'           DataMember's table (the current row's parent row, else that table's first row)
+'     <PageInfo PageInfo="NumberOfTotal|DateTime|None" Format="Seite {0} von {1}"/>   (NumberOfTotal when not named)
+'     every item: FontSize="9" Bold="true" Align="Near|Center|Far"
 Imports System.Drawing.Printing
 Imports System.IO
-Imports System.Text.RegularExpressions
 Imports System.Xml.Linq
 Imports DevExpress.Utils
 Imports DevExpress.XtraPrinting
@@ -111,7 +113,7 @@ Public Class XtraReport
 #Region "Layout"
     Public Sub LoadLayout(fileName As String)
         Dim root As XElement = XDocument.Load(fileName).Root
-        If root.Name.LocalName <> "Report" Then Throw New FormatException("Keine Berichtsvorlage: " & fileName)
+        If root.Name.LocalName <> "XtraReport" Then Throw New FormatException("Keine Berichtsvorlage: " & fileName)
         Layout = root
         SourceUrl = fileName
         DataMember = CStr(root.Attribute("DataMember"))
@@ -119,7 +121,7 @@ Public Class XtraReport
     End Sub
 
     Public Sub SaveLayout(fileName As String)
-        Dim root As New XElement(If(Layout, New XElement("Report")))
+        Dim root As New XElement(If(Layout, New XElement("XtraReport")))
         If Not String.IsNullOrEmpty(DataMember) Then root.SetAttributeValue("DataMember", DataMember)
         root.Save(fileName)
     End Sub
@@ -128,7 +130,7 @@ Public Class XtraReport
 #Region "Document"
     ''' <summary>Lays out the bands with the rows of the DataSource.</summary>
     Public Sub CreateDocument()
-        Dim root As XElement = If(Layout, New XElement("Report"))
+        Dim root As XElement = If(Layout, New XElement("XtraReport"))
         Dim d As New PlainDocument(PrintingSystem.ExportOptions) With {.Title = If(Name, "Bericht")}
         Dim m As New Margins(100, 100, 100, 100)
         For Each b As Band In Bands
@@ -141,24 +143,30 @@ Public Class XtraReport
         d.Landscape = Attr(root, "Landscape").ToLower = "true"
         Dim kind As PaperKind = PaperKind.A4
         [Enum].TryParse(Attr(root, "PaperKind"), True, kind)
-        d.PaperSize = PlainDocument.SizeOf(kind, New Size(CInt(Val(Attr(root, "PaperWidth"))), CInt(Val(Attr(root, "PaperHeight")))))
+        d.PaperSize = PlainDocument.SizeOf(kind, New Size(CInt(Num(root, "PaperWidth")), CInt(Num(root, "PaperHeight"))))
 
         Dim table As DataTable = Nothing
         Dim rows As List(Of DataRow) = RootRows(table)
-        For Each band In root.Elements
-            Select Case band.Name.LocalName
-                Case "ReportHeader" : AddBand(d, d.Body, band, rows.FirstOrDefault, 0)
-                Case "PageHeader" : AddBand(d, d.PageHeader, band, rows.FirstOrDefault, 0)
-                Case "PageFooter" : AddBand(d, d.PageFooter, band, rows.FirstOrDefault, 0)
-            End Select
+        For Each band In BandsOf(root, "ReportHeader")
+            AddBand(d, d.Lead, band, rows.FirstOrDefault)
         Next
-        Details(d, root, table, rows, 0)
-        For Each band In root.Elements("ReportFooter")
-            AddBand(d, d.Body, band, rows.LastOrDefault, 0)
+        For Each band In BandsOf(root, "PageHeader")
+            AddBand(d, d.PageHeader, band, rows.FirstOrDefault)
+        Next
+        For Each band In BandsOf(root, "PageFooter")
+            AddBand(d, d.PageFooter, band, rows.FirstOrDefault)
+        Next
+        Details(d, root, table, rows)
+        For Each band In BandsOf(root, "ReportFooter")
+            AddBand(d, d.Body, band, rows.LastOrDefault)
         Next
         d.Paginate()
         PrintingSystem.Document = d
     End Sub
+
+    Friend Shared Function BandsOf(e As XElement, kind As String) As IEnumerable(Of XElement)
+        Return e.Elements("Band").Where(Function(b) Attr(b, "Kind") = kind)
+    End Function
 
     ''' <summary>The rows of the report's table: DataMember of a DataSet (else its first table), a DataTable or a DataView.</summary>
     Private Function RootRows(ByRef table As DataTable) As List(Of DataRow)
@@ -178,40 +186,33 @@ Public Class XtraReport
     End Function
 
     ''' <summary>The Detail band for each row, its related DetailReports under it, unrelated ones after all rows.</summary>
-    Private Shared Sub Details(d As PlainDocument, container As XElement, table As DataTable, rows As List(Of DataRow), indent As Single)
-        Dim detail As XElement = container.Element("Detail")
-        If detail IsNot Nothing AndAlso rows.Count > 0 Then
-            Dim fields = detail.Elements("Field").ToList
-            If fields.Any(Function(f) Attr(f, "Caption") <> "") Then
-                Dim l As PlainLine = d.RowLine(fields.Select(Function(f) Attr(f, "Caption")).ToArray, FieldWidths(d, fields, indent), indent, PlainDocument.BoldFont, fields.Select(AddressOf AlignOf).ToList)
-                l.Rule = True
-                d.Body.Add(l)
-            End If
-        End If
-        Dim subs = container.Elements("DetailReport").Select(Function(s)
-                                                                  Dim rel As DataRelation = Nothing
-                                                                  Dim t As DataTable = Resolve(table, Attr(s, "DataMember"), rel)
-                                                                  Return New With {.Band = s, .Table = t, .Rel = rel}
-                                                              End Function).Where(Function(s) s.Table IsNot Nothing).ToList
+    Private Shared Sub Details(d As PlainDocument, container As XElement, table As DataTable, rows As List(Of DataRow))
+        Dim subs = BandsOf(container, "DetailReport").Select(Function(s)
+                                                                 Dim rel As DataRelation = Nothing
+                                                                 Dim t As DataTable = Resolve(table, Attr(s, "DataMember"), rel)
+                                                                 Return New With {.Band = s, .Table = t, .Rel = rel}
+                                                             End Function).Where(Function(s) s.Table IsNot Nothing).ToList
         For Each r In rows
-            If detail IsNot Nothing Then AddBand(d, d.Body, detail, r, indent)
+            For Each band In BandsOf(container, "Detail")
+                AddBand(d, d.Body, band, r)
+            Next
             For Each s In subs.Where(Function(x) x.Rel IsNot Nothing)
-                Section(d, s.Band, s.Table, r.GetChildRows(s.Rel).ToList, indent + 25)
+                Section(d, s.Band, s.Table, r.GetChildRows(s.Rel).ToList)
             Next
         Next
         For Each s In subs.Where(Function(x) x.Rel Is Nothing)
-            Section(d, s.Band, s.Table, s.Table.DefaultView.Cast(Of DataRowView).Select(Function(v) v.Row).ToList, indent)
+            Section(d, s.Band, s.Table, s.Table.DefaultView.Cast(Of DataRowView).Select(Function(v) v.Row).ToList)
         Next
     End Sub
 
-    Private Shared Sub Section(d As PlainDocument, band As XElement, table As DataTable, rows As List(Of DataRow), indent As Single)
+    Private Shared Sub Section(d As PlainDocument, band As XElement, table As DataTable, rows As List(Of DataRow))
         If rows.Count = 0 Then Return
-        For Each h In band.Elements("ReportHeader")
-            AddBand(d, d.Body, h, rows(0), indent)
+        For Each h In BandsOf(band, "ReportHeader")
+            AddBand(d, d.Body, h, rows(0))
         Next
-        Details(d, band, table, rows, indent)
-        For Each f In band.Elements("ReportFooter")
-            AddBand(d, d.Body, f, rows(rows.Count - 1), indent)
+        Details(d, band, table, rows)
+        For Each f In BandsOf(band, "ReportFooter")
+            AddBand(d, d.Body, f, rows(rows.Count - 1))
         Next
     End Sub
 
@@ -229,51 +230,54 @@ Public Class XtraReport
         Return t
     End Function
 
-    ''' <summary>The items of a band for one row: labels and page infos as lines, consecutive fields as one table line.</summary>
-    Private Shared Sub AddBand(d As PlainDocument, lines As List(Of PlainLine), band As XElement, row As DataRow, indent As Single)
-        Dim fields As New List(Of XElement)
-        Dim flush = Sub()
-                        If fields.Count = 0 Then Return
-                        Dim l As PlainLine = d.RowLine(fields.Select(Function(f) Eval(Attr(f, "Expression"), row, Attr(f, "Format"))).ToArray, FieldWidths(d, fields, indent), indent, FontOf(fields(0)), fields.Select(AddressOf AlignOf).ToList)
-                        lines.Add(l)
-                        fields.Clear()
-                    End Sub
+    ''' <summary>One band for one row: a line of the band's height with its items at their places.</summary>
+    Private Shared Sub AddBand(d As PlainDocument, lines As List(Of PlainLine), band As XElement, row As DataRow)
+        Dim l As New PlainLine
+        Dim x As Single = 0
         For Each item In band.Elements
+            Dim c As New PlainCell With {.Font = FontOf(item), .Alignment = AlignOf(item), .Y = Num(item, "Top"), .Height = Num(item, "Height")}
+            c.X = If(item.Attribute("Left") Is Nothing, x, Num(item, "Left"))
+            c.Width = If(Num(item, "Width") > 0, Num(item, "Width"), d.ContentWidth - c.X)
             Select Case item.Name.LocalName
-                Case "Field"
-                    fields.Add(item)
                 Case "Label"
-                    flush()
-                    d.AddText(lines, Eval(Attr(item, "Text"), row, Attr(item, "Format")), FontOf(item), AlignOf(item), PageInfo.None, indent)
+                    c.Text = Attr(item, "Text")
+                Case "Field"
+                    Dim r As DataRow = RowOf(row, Attr(item, "DataMember"))
+                    Dim col As String = Attr(item, "DataField")
+                    c.Text = If(r IsNot Nothing AndAlso r.Table.Columns.Contains(col), PlainDocument.FormatValue(r(col), Attr(item, "Format")), "")
                 Case "PageInfo"
-                    flush()
-                    Dim kind As PageInfo = PageInfo.None
-                    [Enum].TryParse(Attr(item, "Kind"), True, kind)
-                    d.AddText(lines, Attr(item, "Format"), FontOf(item), AlignOf(item), kind, indent)
+                    If Not [Enum].TryParse(Attr(item, "PageInfo"), True, c.Info) Then c.Info = PageInfo.NumberOfTotal
+                    c.Text = Attr(item, "Format")
+                Case Else
+                    Continue For
             End Select
+            x = c.X + c.Width
+            l.Cells.Add(c)
         Next
-        flush()
+        l.Height = Math.Max(Num(band, "Height"), If(l.Cells.Count = 0, 0, l.Cells.Max(Function(c) c.Y + If(c.Height > 0, c.Height, PlainDocument.LineHeight(c.Font)))))
+        If l.Height > 0 Then lines.Add(l)
     End Sub
 
-    ''' <summary>Field widths: as given, the rest sharing the remaining width; shrunk to the page width.</summary>
-    Private Shared Function FieldWidths(d As PlainDocument, fields As List(Of XElement), indent As Single) As Single()
-        Dim given = fields.Select(Function(f) CSng(Val(Attr(f, "Width")))).ToList
-        Dim missing As Integer = given.Where(Function(w) w <= 0).Count
-        Dim share As Single = If(missing = 0, 0, Math.Max(50, (d.ContentWidth - indent - given.Sum) / missing))
-        Return d.Columns(given.Select(Function(w) If(w > 0, w, share)).ToList, indent, False)
-    End Function
-
-    ''' <summary>Replaces each [Column] by the row's value (formatted).</summary>
-    Private Shared Function Eval(expr As String, row As DataRow, fmt As String) As String
-        Return Regex.Replace(expr, "\[([^\]]+)\]", Function(mt) If(row IsNot Nothing AndAlso row.Table.Columns.Contains(mt.Groups(1).Value), PlainDocument.FormatValue(row(mt.Groups(1).Value), fmt), ""))
+    ''' <summary>The row a field reads: the current row, or for another table its parent row, else that table's first row.</summary>
+    Private Shared Function RowOf(row As DataRow, member As String) As DataRow
+        If String.IsNullOrEmpty(member) OrElse row Is Nothing OrElse row.Table.TableName = member Then Return row
+        Dim rel As DataRelation = row.Table.ParentRelations.Cast(Of DataRelation).FirstOrDefault(Function(x) x.ParentTable.TableName = member)
+        If rel IsNot Nothing Then Return row.GetParentRow(rel)
+        Dim ds As DataSet = row.Table.DataSet
+        If ds Is Nothing OrElse Not ds.Tables.Contains(member) OrElse ds.Tables(member).Rows.Count = 0 Then Return Nothing
+        Return ds.Tables(member).Rows(0)
     End Function
 
     Friend Shared Function Attr(e As XElement, name As String) As String
         Return If(CStr(e.Attribute(name)), "")
     End Function
 
+    Private Shared Function Num(e As XElement, name As String) As Single
+        Return CSng(Val(Attr(e, name)))
+    End Function
+
     Private Shared Function FontOf(e As XElement) As Font
-        Dim size As Single = CSng(Val(Attr(e, "Size")))
+        Dim size As Single = Num(e, "FontSize")
         Dim bold As Boolean = Attr(e, "Bold").ToLower = "true"
         If size <= 0 AndAlso Not bold Then Return PlainDocument.BodyFont
         Return New Font("Arial", If(size > 0, size, 9), If(bold, FontStyle.Bold, FontStyle.Regular))
