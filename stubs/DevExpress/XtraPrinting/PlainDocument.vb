@@ -381,8 +381,8 @@ Friend Class PlainPreviewForm
         Text = "Druckvorschau - " & doc.Title
         Size = New Size(1220, 940)
         Dim bar As New ToolStrip With {.Name = "tsVorschau"}
-        bar.Items.Add(New ToolStripButton("Drucken...", Nothing, Sub() doc.PrintDialog(Me)) With {.Name = "btnDrucken"})
-        bar.Items.Add(New ToolStripButton("PDF...", Nothing, AddressOf ExportPdf) With {.Name = "btnPdf"})
+        bar.Items.Add(New ToolStripButton("Drucken...", Nothing, Sub() Versuche(Sub() doc.PrintDialog(Me))) With {.Name = "btnDrucken"})
+        bar.Items.Add(New ToolStripButton("PDF...", Nothing, Sub() Versuche(AddressOf ExportPdf)) With {.Name = "btnPdf"})
         bar.Items.Add(New ToolStripButton("<", Nothing, Sub() Zeige(_Index - 1)) With {.Name = "btnZurueck"})
         bar.Items.Add(_Seite)
         bar.Items.Add(New ToolStripButton(">", Nothing, Sub() Zeige(_Index + 1)) With {.Name = "btnWeiter"})
@@ -401,6 +401,15 @@ Friend Class PlainPreviewForm
         _Bild.Image = _Doc.RenderPage(index)
         If alt IsNot Nothing Then alt.Dispose()
         _Seite.Text = "Seite " & (index + 1) & " von " & _Doc.PageCount
+    End Sub
+
+    ''' <summary>A failed print or export is shown, the preview stays open.</summary>
+    Private Sub Versuche(a As Action)
+        Try
+            a()
+        Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub ExportPdf()
