@@ -112,7 +112,11 @@ Public Class XtraReport
 
 #Region "Layout"
     Public Sub LoadLayout(fileName As String)
-        Dim root As XElement = XDocument.Load(fileName).Root
+        Dim root As XElement
+        ' Through a file stream, so that Mono's path mapping (MONO_IOMAP) applies to ".\name.repx".
+        Using st As Stream = File.OpenRead(fileName)
+            root = XDocument.Load(st).Root
+        End Using
         If root.Name.LocalName <> "XtraReport" Then Throw New FormatException("Keine Berichtsvorlage: " & fileName)
         Layout = root
         SourceUrl = fileName
@@ -123,7 +127,9 @@ Public Class XtraReport
     Public Sub SaveLayout(fileName As String)
         Dim root As New XElement(If(Layout, New XElement("XtraReport")))
         If Not String.IsNullOrEmpty(DataMember) Then root.SetAttributeValue("DataMember", DataMember)
-        root.Save(fileName)
+        Using st As Stream = File.Create(fileName)
+            root.Save(st)
+        End Using
     End Sub
 #End Region
 
