@@ -156,14 +156,6 @@ Public Class NavElement
     Public ReadOnly Property ImageOptions As New NavElementImageOptions
     Public Property Name As String
     Public Property Tag As Object
-    Public Property SmallImage As Image
-        Get
-            Return ImageOptions.SmallImage
-        End Get
-        Set(value As Image)
-            ImageOptions.SmallImage = value
-        End Set
-    End Property
 
     Public Property Caption As String
         Get
