@@ -47,7 +47,9 @@ Public Class PlantafelTests
         Next
         _frmMain = Nothing
         TestDb.Exec("DELETE FROM EinstellungenAllgemein")
-        If File.Exists(IniPfad) Then File.Delete(IniPfad)
+        For Each Datei In {IniPfad, Path.Combine(Application.StartupPath, "plantafel.csv")}
+            If File.Exists(Datei) Then File.Delete(Datei)
+        Next
         Wache.Dispose()
     End Sub
 
