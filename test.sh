@@ -12,7 +12,7 @@ rc=${PIPESTATUS[0]}
 services_start || { echo "services failed"; services_stop; echo "0 passed, 1 failed"; exit 1; }
 trap services_stop EXIT
 mkdir -p "$RUN"
-xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test Plantafel4.sln --no-build -nologo "$@" 2>&1 | tee "$RUN/test.log"
+xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test Plantafel4.sln --no-build -nologo --logger "console;verbosity=normal" --blame-hang-timeout 180s "$@" 2>&1 | tee "$RUN/test.log"
 rc=${PIPESTATUS[0]}
-awk -F'[:,]' '/(Passed|Failed)! +- Failed:/{f+=$2; p+=$4} END{printf "%d passed, %d failed\n", p, f}' "$RUN/test.log"
+awk '/^ +Passed [A-Za-z]/{p++} /^ +Failed [A-Za-z]/{f++} /Test Run Aborted/{f++} END{printf "%d passed, %d failed\n", p, f}' "$RUN/test.log"
 exit $rc

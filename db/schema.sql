@@ -2,7 +2,7 @@
 -- the SQL Server stand-in into a fresh database. No demo rows: tests make the rows they need.
 
 -- 1.1 Login, users, company
-CREATE TABLE Mitarbeiter (ID int NOT NULL PRIMARY KEY, Name nvarchar(100) NULL, WWS ntext NULL, Ersatz2 nvarchar(10) NULL)
+CREATE TABLE Mitarbeiter (ID int NOT NULL PRIMARY KEY, Name nvarchar(100) NULL, WWS ntext NULL, Ersatz2 nvarchar(10) NULL, Passwort nvarchar(50) NULL)
 GO
 CREATE TABLE Firmenstamm (Nummer nvarchar(10) NOT NULL PRIMARY KEY, Name nvarchar(100) NULL, Pfad nvarchar(255) NULL)
 GO

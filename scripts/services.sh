@@ -9,7 +9,9 @@ TDS_PORT=${TDS_PORT:-1433}
 DB_NAME=${DB_NAME:-plantafel}
 DB_USER=${DB_USER:-plantafel}
 DB_PASS=${DB_PASS:-plantafel}
-export MDB_PORT TDS_PORT DB_NAME DB_USER DB_PASS
+# Mono reads the machine registry from /etc/mono/registry unless told otherwise; the key below lives here.
+MONO_REGISTRY_PATH=${MONO_REGISTRY_PATH:-$HOME/.mono/registry}
+export MDB_PORT TDS_PORT DB_NAME DB_USER DB_PASS MONO_REGISTRY_PATH
 
 services_install() {
   local need=()
@@ -22,7 +24,7 @@ services_install() {
     $SUDO apt-get update -qq && DEBIAN_FRONTEND=noninteractive $SUDO apt-get install -y -qq "${need[@]}" >/dev/null
   fi
   # modFrameworkCheck looks for the .NET Framework 4 key; an installed framework writes it, Mono's registry lacks it.
-  local reg="$HOME/.mono/registry/LocalMachine/software/microsoft/net framework setup/ndp/v4/full"
+  local reg="$MONO_REGISTRY_PATH/LocalMachine/software/microsoft/net framework setup/ndp/v4/full"
   if [ ! -f "$reg/values.xml" ]; then
     mkdir -p "$reg"
     printf '<values>\n<value name="Install" type="int">1</value>\n<value name="Release" type="int">528040</value>\n<value name="Version" type="string">4.8.03761</value>\n</values>\n' >"$reg/values.xml"
