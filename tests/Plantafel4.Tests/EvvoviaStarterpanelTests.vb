@@ -96,6 +96,7 @@ Public Class EvvoviaStarterpanelTests
                 For Each i In Instanzen
                     k.DeleteSubKeyTree(i, False)
                 Next
+                If k.SubKeyCount = 0 Then Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(Basis, False)
             End Using
         End Try
     End Sub

@@ -37,7 +37,8 @@ Friend NotInheritable Class OffenerDialog
                                    If f.Visible AndAlso f.Text = Titel Then
                                        t.Stop()
                                        If Vorher IsNot Nothing Then Vorher(f)
-                                       If Not Klicken(f, Knopf) Then Throw New InvalidOperationException(Titel & ": kein Knopf " & Knopf)
+                                       ' without that button the dialog is closed unanswered; the test's checks then fail
+                                       If Not Klicken(f, Knopf) Then f.Close()
                                        Return
                                    End If
                                Next
