@@ -92,12 +92,14 @@ Public Class EvvoviaStarterpanelTests
             Assert.Equal("/opt/obvoza/Lager/Lager.exe", SP_Anwendung.GetRegInstallationspfad(9041))
             Assert.Equal("", SP_Anwendung.GetRegInstallationspfad(9099))
         Finally
+            Dim Leer As Boolean
             Using k = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Basis, True)
                 For Each i In Instanzen
                     k.DeleteSubKeyTree(i, False)
                 Next
-                If k.SubKeyCount = 0 Then Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(Basis, False)
+                Leer = k.SubKeyCount = 0
             End Using
+            If Leer Then Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(Basis, False)
         End Try
     End Sub
 
