@@ -44,10 +44,9 @@ Namespace SELDARIO_VB4
 
     Public Module MyText
 
-        ''' <summary>Count-mal das Zeichen Character (z. B. Trennzeichen als Platzhalter).</summary>
+        ''' <summary>Count Leerzeichen als Abstand, danach einmal das Trennzeichen Character.</summary>
         Public Function Leerzeichen(Count As Integer, Optional Character As String = " ") As String
-            If Count <= 0 OrElse String.IsNullOrEmpty(Character) Then Return ""
-            Return New Text.StringBuilder().Insert(0, Character, Count).ToString
+            Return New String(" "c, Math.Max(Count, 0)) & Character
         End Function
 
     End Module
