@@ -41,8 +41,17 @@ Public Class ValbeRixTests
                         ElseIf f.GetType.Assembly Is GetType(Form).Assembly AndAlso Not FileDialogForm.IsInstanceOfType(f) Then
                             Meldungen.Add(f.Text) : Klick(f, Nothing)
                         ElseIf i < Schritte.Length AndAlso Schritte(i).Passt(f) Then
+                            ' posted, not run in the tick: Mono does not fire a timer again while its tick runs
+                            Dim s = Schritte(i)
                             i += 1
-                            Schritte(i - 1).Tue(f)
+                            f.BeginInvoke(New Action(Sub()
+                                                         Try
+                                                             s.Tue(f)
+                                                         Catch ex As Exception
+                                                             If Fehler Is Nothing Then Fehler = ex
+                                                             f.Close()
+                                                         End Try
+                                                     End Sub))
                         End If
                     Catch ex As Exception
                         If Fehler Is Nothing Then Fehler = ex
