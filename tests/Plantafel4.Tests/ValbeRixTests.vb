@@ -1,6 +1,7 @@
 ' Tests of 002 ValbeRix (module licences P2-01 … P2-11, start logon P7-05) against the SQL Server stand-in.
 ' The licence crypto refuses, so no licence can pass: the tests check the refusals and the jobs around them.
 Imports System.Reflection
+Imports System.Runtime.InteropServices
 Imports ValbeRix
 
 Public Class ValbeRixTests
@@ -285,6 +286,93 @@ Public Class ValbeRixTests
         Assert.Equal({"Code ungültig"}, Meldungen)
         Assert.Equal(0, Anzahl("SELECT COUNT(*) FROM Lizenz"))
     End Sub
+
+#End Region
+
+#Region "P7-05 Lizenzschritt beim Programmstart"
+
+    <Fact>
+    Public Sub Programmstart_OhneLizenz_EndetBeimSchliessenDesLizenzdialogs()
+        Dim b64 = Function(n As String, v As String) "-sp_" & n & "=@@@" & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(v))
+        Dim Args = String.Join(" ", {"Plantafel4.exe", b64("server", TestDb.Server), b64("datenbank", TestDb.Database), b64("benutzer", TestDb.User),
+                                     b64("passwort", TestDb.Password), b64("wws_benutzerid", "7"), b64("wws_benutzername", "Maier"),
+                                     b64("firmenid", "001"), b64("firmenname", "Testfirma")})
+        Dim Alt = X11.Fenster("Lizenz gefunden")   ' closed dialogs of this test process keep their X window
+        Using p = Process.Start(New ProcessStartInfo("mono", Args) With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
+            Try
+                ' the started program shows frmNoLizenz; closing it (as Schließen) must end the program
+                Dim w = IntPtr.Zero
+                For k = 1 To 120
+                    w = X11.Fenster("Lizenz gefunden").Except(Alt).FirstOrDefault
+                    If w <> IntPtr.Zero OrElse p.HasExited Then Exit For
+                    Threading.Thread.Sleep(500)
+                Next
+                Assert.NotEqual(IntPtr.Zero, w)
+                X11.Schliessen(w)
+                Assert.True(p.WaitForExit(30000), "Programm läuft nach dem Abbruch weiter")
+            Finally
+                If Not p.HasExited Then p.Kill()
+            End Try
+        End Using
+        Assert.Equal(0, Anzahl("SELECT COUNT(*) FROM Module_Mitarbeiter"))
+    End Sub
+
+    ''' <summary>Finds a window of the display by its title and closes it like its close box (WM_DELETE_WINDOW).</summary>
+    Private NotInheritable Class X11
+        <DllImport("libX11")> Private Shared Function XOpenDisplay(d As IntPtr) As IntPtr
+        End Function
+        <DllImport("libX11")> Private Shared Function XDefaultRootWindow(d As IntPtr) As IntPtr
+        End Function
+        <DllImport("libX11")> Private Shared Function XQueryTree(d As IntPtr, w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef n As Integer) As Integer
+        End Function
+        <DllImport("libX11")> Private Shared Function XFetchName(d As IntPtr, w As IntPtr, ByRef name As IntPtr) As Integer
+        End Function
+        <DllImport("libX11")> Private Shared Function XInternAtom(d As IntPtr, name As String, onlyIfExists As Boolean) As IntPtr
+        End Function
+        <DllImport("libX11")> Private Shared Function XSendEvent(d As IntPtr, w As IntPtr, propagate As Boolean, mask As IntPtr, ev As IntPtr) As Integer
+        End Function
+        <DllImport("libX11")> Private Shared Function XCloseDisplay(d As IntPtr) As Integer
+        End Function
+
+        Public Shared Function Fenster(Titel As String) As List(Of IntPtr)
+            Dim d = XOpenDisplay(IntPtr.Zero)
+            Try
+                Dim l As New List(Of IntPtr)
+                Suche(d, XDefaultRootWindow(d), Titel, l)
+                Return l
+            Finally
+                XCloseDisplay(d)
+            End Try
+        End Function
+
+        Private Shared Sub Suche(d As IntPtr, w As IntPtr, Titel As String, l As List(Of IntPtr))
+            Dim n, r, pa, c As IntPtr, Anz As Integer
+            If XFetchName(d, w, n) <> 0 AndAlso n <> IntPtr.Zero AndAlso Marshal.PtrToStringAnsi(n).Contains(Titel) Then l.Add(w)
+            XQueryTree(d, w, r, pa, c, Anz)
+            For i = 0 To Anz - 1
+                Suche(d, Marshal.ReadIntPtr(c, i * IntPtr.Size), Titel, l)
+            Next
+        End Sub
+
+        Public Shared Sub Schliessen(w As IntPtr)
+            Dim d = XOpenDisplay(IntPtr.Zero)
+            Dim ev = Marshal.AllocHGlobal(192)
+            Try
+                For i = 0 To 191 Step 8
+                    Marshal.WriteInt64(ev, i, 0)
+                Next
+                Marshal.WriteInt32(ev, 0, 33)      ' ClientMessage
+                Marshal.WriteIntPtr(ev, 32, w)
+                Marshal.WriteIntPtr(ev, 40, XInternAtom(d, "WM_PROTOCOLS", False))
+                Marshal.WriteInt32(ev, 48, 32)
+                Marshal.WriteIntPtr(ev, 56, XInternAtom(d, "WM_DELETE_WINDOW", False))
+                XSendEvent(d, w, False, IntPtr.Zero, ev)
+            Finally
+                XCloseDisplay(d)
+                Marshal.FreeHGlobal(ev)
+            End Try
+        End Sub
+    End Class
 
 #End Region
 
