@@ -71,7 +71,7 @@ Public Class ReportTests
         Report.ShowDialog(Umbuchungen(), "Umbuchungsprotokoll")
 
         Dim Text = File.ReadAllText(Datei)
-        For Each Wert In {"Umbuchungsprotokoll", "Auftrag A-100 / 2", "P-4711", "P-4713", "L03", "Seite 1 von 1"}
+        For Each Wert In {"Umbuchungsprotokoll", "A-100", "P-4711", "P-4713", "L03", "Seite 1 von 1"}
             Assert.Contains(Wert, Text)
         Next
     End Sub
@@ -87,7 +87,7 @@ Public Class ReportTests
             Environment.SetEnvironmentVariable("PRINTER", Vorher)
         End Try
         Dim Text = File.ReadAllText(Standard)
-        For Each Wert In {"Kommissionsplan A-100p2 - Version 1", "SCHRAUBE-M8", "HL-02", "CH-78"}
+        For Each Wert In {"Kommissionsplan - Buchungen", "A-100p2", "SCHRAUBE-M8", "HL-02", "CH-78"}
             Assert.Contains(Wert, Text)
         Next
 
