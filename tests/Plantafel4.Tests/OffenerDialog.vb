@@ -1,0 +1,69 @@
+' Answers the modal dialogs that the code under test opens, as a user would: a timer on the test's UI thread
+' waits for the form with the given caption, lets the test fill it, then clicks the button (or tool bar item) with the given text.
+' An instance kept for the length of a test closes any modal dialog left unanswered (an error the code shows)
+' so that the test does not hang, and reports it when disposed.
+
+Friend NotInheritable Class OffenerDialog
+    Implements IDisposable
+
+    Private ReadOnly _Wache As New Timer With {.Interval = 3000}
+    Private _Offen As New List(Of Form)
+    Private ReadOnly _Unbeantwortet As New List(Of String)
+
+    Public Sub New()
+        AddHandler _Wache.Tick, Sub()
+                                    ' a dialog open since the previous tick was answered by no one
+                                    Dim Jetzt = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToList
+                                    For Each f In Jetzt.Where(Function(x) _Offen.Contains(x))
+                                        _Unbeantwortet.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                        f.Close()
+                                    Next
+                                    _Offen = Jetzt
+                                End Sub
+        _Wache.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        _Wache.Dispose()
+        If _Unbeantwortet.Count > 0 Then Throw New InvalidOperationException("Unbeantworteter Dialog: " & String.Join(" | ", _Unbeantwortet))
+    End Sub
+
+    ''' <summary>Arms the answer before the call that shows the dialog. Gives up after 30 s.</summary>
+    Public Shared Sub Beantworten(Titel As String, Knopf As String, Optional Vorher As Action(Of Form) = Nothing)
+        Dim Ende = Now.AddSeconds(30)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Visible AndAlso f.Text = Titel Then
+                                       t.Stop()
+                                       If Vorher IsNot Nothing Then Vorher(f)
+                                       If Not Klicken(f, Knopf) Then Throw New InvalidOperationException(Titel & ": kein Knopf " & Knopf)
+                                       Return
+                                   End If
+                               Next
+                               If Now > Ende Then t.Stop()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>Clicks the button, or the tool bar item, with the given text inside c; False if there is none.</summary>
+    Friend Shared Function Klicken(c As Control, Text As String) As Boolean
+        For Each k As Control In c.Controls
+            If TypeOf k Is IButtonControl AndAlso k.Text.Replace("&", "") = Text Then
+                CType(k, IButtonControl).PerformClick()
+                Return True
+            End If
+            If TypeOf k Is ToolStrip Then
+                For Each i As ToolStripItem In CType(k, ToolStrip).Items
+                    If i.Text.Replace("&", "") = Text Then
+                        i.PerformClick()
+                        Return True
+                    End If
+                Next
+            End If
+            If Klicken(k, Text) Then Return True
+        Next
+        Return False
+    End Function
+
+End Class
