@@ -208,7 +208,7 @@ Partial Public Class frmDetail
          DBSRead(dtReservierungen, strSQL, Nothing, False, True)
          With dtReservierungen
             .TableName = "Reservierungen"
-            .Columns.Add("Auftr_Position", GetType(Double))
+            .Columns.Add("Auftr_Position", GetType(Int32))
             .Columns.Add("Status", GetType(Int32))
             .Columns.Add("Fertigungsstatus", GetType(Int32))
             .Columns.Add("HatBestellungen", GetType(Int32))
