@@ -1,5 +1,6 @@
 ' 007 frmDetail (P7-90 … P7-95): detail view of one order line, opened from the board's 'Detailansicht'.
 ' The tests begin behind the licence check: SP_Connect as Sub Main does with start parameters, LoginData set.
+Imports System.IO
 Imports Plantafel4
 Imports Universal4.FileIO
 
@@ -121,6 +122,55 @@ Public Class DetailTests
         Finally
             Einstellungen(True, True, False)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub P7_92_Drucken_druckt_die_Ansicht()
+        Anmelden()
+        Auftragszeile()
+        Einstellungen(True, True, False)
+        Dim Datei = Path.Combine(Path.GetTempPath(), "det_" & Guid.NewGuid.ToString("N") & ".txt")
+        Using Wache As New OffenerDialog, f = Detailansicht()
+            f.Show()
+            OffenerDialog.Beantworten("Drucken", "OK", Sub(d) d.Controls("cbDrucker").Text = Datei)
+            OffenerDialog.Beantworten("Druckvorschau - Dokument", "Schließen", Sub(d) OffenerDialog.Klicken(d, "Drucken..."))
+            f.btnPrint.PerformClick()
+            ' the preview is not modal: wait until it is answered
+            Dim Ende = Now.AddSeconds(20)
+            While Not File.Exists(Datei) AndAlso Now < Ende
+                Application.DoEvents()
+            End While
+            Dim Text = File.ReadAllText(Datei)
+            File.Delete(Datei)
+            For Each Wert In {Auftrag, "K55", "Kunde AG", "203011"}
+                Assert.Contains(Wert, Text)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub P7_93_P7_94_eigenes_Layout_bleibt_Zuruecksetzen_gibt_Standard()
+        Anmelden()
+        Auftragszeile()
+        Einstellungen(True, True, False)
+        Dim Ordner = Path.Combine(Application.StartupPath, "Layouts")
+        For Each d In If(Directory.Exists(Ordner), Directory.GetFiles(Ordner, "9301_*"), {})
+            File.Delete(d)
+        Next
+        Using f = Detailansicht()
+            f.Show()
+            Application.DoEvents()
+            f.gvArtikel.Columns("Zeichnungsnummer").Visible = False
+            f.Close()
+        End Using
+        Using f = Detailansicht()
+            f.Show()
+            Application.DoEvents()
+            Assert.False(f.gvArtikel.Columns("Zeichnungsnummer").Visible)
+            f.btnResetLayout.PerformClick()
+            Assert.True(f.gvArtikel.Columns("Zeichnungsnummer").Visible)
+            f.Close()
+        End Using
     End Sub
 
 End Class
