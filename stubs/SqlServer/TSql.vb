@@ -222,6 +222,8 @@ Public Module TSql
         Concat(t, 0, t.Count, isStringColumn)
         For i = 0 To t.Count - 1
             If t(i).Kind = TokKind.Str Then t(i).Text = t(i).Text.Replace("\", "\\")   ' a backslash is a plain character in T-SQL
+            ' the unseparated ISO date-time 'yyyyMMdd HH:mm:ss' (MariaDB reads only 'yyyyMMdd' unseparated)
+            If t(i).Kind = TokKind.Str Then t(i).Text = RegularExpressions.Regex.Replace(t(i).Text, "^(N?')(\d{4})(\d\d)(\d\d)( \d\d:\d\d:\d\d)'$", "$1$2-$3-$4$5'")
             If t(i).Text = "" Then Continue For
             DboPrefix(t, i)
             Catalog(t, i)
