@@ -100,6 +100,7 @@ Public Class KommissionierplanTests
             Assert.Equal(1, TestDb.Scalar("SELECT COUNT(*) FROM Lagerorte WHERE Lagerort = @p0 AND Lagertyp = 1", Lager))
             Assert.Equal(Lager, TestDb.Scalar("SELECT Lagerort FROM KommLager WHERE Belegnummer = @p0 AND Position = 1", Auftrag))
             Assert.Equal("ZU", TestDb.Scalar("SELECT ZuAb FROM KommlagerZeitraum WHERE Belegnummer = @p0 AND Position = 1 AND Lagerort = @p1", Auftrag, Lager))
+            Assert.Equal(Today, CDate(TestDb.Scalar("SELECT Datum FROM KommlagerZeitraum")).Date)
             Assert.Equal(6, TestDb.Scalar("SELECT COUNT(*) FROM Reservierungen WHERE Auftragsnummer = @p0 AND Kommissionierungslag = 'Ja'", Auftrag))
             ' every article of the order line registered on the store, with nothing on it
             Assert.Equal(6, TestDb.Scalar("SELECT COUNT(*) FROM Lagerverwaltung WHERE Lagerort = @p0 AND Menge = 0 AND Chargennummer = 'keine'", Lager))
@@ -217,7 +218,7 @@ Public Class KommissionierplanTests
         Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM Scanner_Kommplan WHERE Auftragsnummer = @p0", Plan))
         Assert.Equal(1, TestDb.Scalar("SELECT COUNT(*) FROM Scanner_Kommplan"))
         Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM KommLager"))
-        Assert.Equal("AB", TestDb.Scalar("SELECT ZuAb FROM KommlagerZeitraum WHERE Belegnummer = @p0 AND Position = 1 AND Lagerort = @p1 AND ZuAb <> 'ZU'", Auftrag, Lager))
+        Assert.Equal(Today, CDate(TestDb.Scalar("SELECT Datum FROM KommlagerZeitraum WHERE Belegnummer = @p0 AND Position = 1 AND Lagerort = @p1 AND ZuAb = 'AB'", Auftrag, Lager)).Date)
         Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM Reservierungen WHERE Kommissionierungslag <> ''"))
         Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM Lagerverwaltung WHERE Lagerort = @p0", Lager))
         Assert.Equal(0, TestDb.Scalar("SELECT COUNT(*) FROM Lagerorte"))
