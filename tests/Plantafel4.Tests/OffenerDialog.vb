@@ -47,6 +47,15 @@ Friend NotInheritable Class OffenerDialog
         t.Start()
     End Sub
 
+    ''' <summary>
+    ''' Lets Mono's file dialogs open in Ordner (the folder they remember, LastFolder of ~/.mono/mwf_config). In a folder
+    ''' with pictures (/tmp holds screenshots) the dialog makes thumbnails on a thread that holds its lock while it Invokes
+    ''' the UI thread; OK or Cancel then waits for that lock on the UI thread: a deadlock. Ordner must hold no pictures.
+    ''' </summary>
+    Friend Shared Sub DateidialogOrdner(Ordner As String)
+        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Ordner})
+    End Sub
+
     ''' <summary>Clicks the button, or the tool bar item, with the given text inside c; False if there is none.</summary>
     Friend Shared Function Klicken(c As Control, Text As String) As Boolean
         For Each k As Control In c.Controls

@@ -270,7 +270,8 @@ Public Class ValdaTroTests
             Assert.Equal(ID, Treffer.Single.ID)
             Assert.Equal("quelle.bin", Treffer.Single.FileName)
 
-            ' The save dialog is answered with a file name in the temp folder.
+            ' The save dialog opens in the test's own folder and is answered with a file name there.
+            OffenerDialog.DateidialogOrdner(Ordner)
             Dim Ziel = Path.Combine(Ordner, "ziel.bin"), Gespeichert As String = Nothing, Fenster As New List(Of String)
             Assert.True(MitDialogen(Function() Speicher.DownloadFile(ID, Gespeichert), Fenster, Sub(f) DateidialogAntworten(f, Ziel)))
             Assert.Equal(Ziel, Gespeichert)
