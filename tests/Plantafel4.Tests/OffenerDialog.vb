@@ -50,11 +50,16 @@ Friend NotInheritable Class OffenerDialog
     ''' <summary>
     ''' Lets Mono's file dialogs open in Ordner (the folder they remember, LastFolder of ~/.mono/mwf_config). In a folder
     ''' with pictures (/tmp holds screenshots) the dialog makes thumbnails on a thread that holds its lock while it Invokes
-    ''' the UI thread; OK or Cancel then waits for that lock on the UI thread: a deadlock. Ordner must hold no pictures.
+    ''' the UI thread; OK or Cancel then waits for that lock on the UI thread: a deadlock. A folder that no longer exists
+    ''' makes it open "Desktop://", where OK is refused when ~/Desktop is missing. Ordner must hold no pictures.
+    ''' Returns the folder remembered before, to be set back when the test's folder is gone.
     ''' </summary>
-    Friend Shared Sub DateidialogOrdner(Ordner As String)
-        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Ordner})
-    End Sub
+    Friend Shared Function DateidialogOrdner(Ordner As String) As String
+        Dim Konfig = GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig")
+        Dim Vorher = CStr(Konfig.GetMethod("GetValue").Invoke(Nothing, {"FileDialog", "LastFolder"}))
+        If Ordner IsNot Nothing Then Konfig.GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", Ordner})
+        Return Vorher
+    End Function
 
     ''' <summary>Clicks the button, or the tool bar item, with the given text inside c; False if there is none.</summary>
     Friend Shared Function Klicken(c As Control, Text As String) As Boolean

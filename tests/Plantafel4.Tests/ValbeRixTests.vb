@@ -165,8 +165,11 @@ Public Class ValbeRixTests
     <Fact>
     Public Sub Lizenzdatei_NichtLesbar_MeldetFehlerUndSpeichertNichts()
         ' P2-07 through frmNoLizenz "Lizenzierung (Lizenzdatei einlesen)" (P2-09b)
-        Dim Datei = IO.Path.Combine(IO.Path.GetTempPath(), "p002_test.liz")
+        ' in a folder of its own, where the open dialog starts (see OffenerDialog.DateidialogOrdner)
+        Dim Ordner = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "p002_" & Guid.NewGuid.ToString("N"))).FullName
+        Dim Datei = IO.Path.Combine(Ordner, "p002_test.liz")
         IO.File.WriteAllText(Datei, "Code = ABCDEF-ABCDEF-ABCDEF-ABCD-ABCD-150-40-ACD" & vbCrLf & "Code = x")
+        Dim Dialogordner = OffenerDialog.DateidialogOrdner(Ordner)
         Try
             Dim r = MitDialogen(Function() Lizenz.User_Anmelden(7, Lizenz.ProgrammType.Plantafel),
                                 Bei(Of frmNoLizenz)(Sub(f) f.SB_Liz_eingeben.PerformClick()), DateiWaehlen(Datei))
@@ -174,7 +177,8 @@ Public Class ValbeRixTests
             Assert.Equal(0, Anzahl("SELECT COUNT(*) FROM Lizenz_Module"))
             Assert.Equal(0, Anzahl("SELECT COUNT(*) FROM Module_Mitarbeiter"))
         Finally
-            IO.File.Delete(Datei)
+            OffenerDialog.DateidialogOrdner(Dialogordner)
+            IO.Directory.Delete(Ordner, True)
         End Try
     End Sub
 

@@ -255,6 +255,7 @@ Public Class ValdaTroTests
         TestDb.Exec("CREATE TABLE TestDateien (ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, FileName nvarchar(255) NULL, ContentType nvarchar(100) NULL, Daten varbinary(max) NULL, Checksumme char(32) NULL)")
         Dim Ordner = Path.Combine(Path.GetTempPath, "ValdaTroTest_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Ordner)
+        Dim Dialogordner As String = Nothing
         Try
             Dim Quelle = Path.Combine(Ordner, "quelle.bin")
             Dim Inhalt = Enumerable.Range(0, 3000).Select(Function(i) CByte(i Mod 251)).ToArray
@@ -271,12 +272,13 @@ Public Class ValdaTroTests
             Assert.Equal("quelle.bin", Treffer.Single.FileName)
 
             ' The save dialog opens in the test's own folder and is answered with a file name there.
-            OffenerDialog.DateidialogOrdner(Ordner)
+            Dialogordner = OffenerDialog.DateidialogOrdner(Ordner)
             Dim Ziel = Path.Combine(Ordner, "ziel.bin"), Gespeichert As String = Nothing, Fenster As New List(Of String)
             Assert.True(MitDialogen(Function() Speicher.DownloadFile(ID, Gespeichert), Fenster, Sub(f) DateidialogAntworten(f, Ziel)))
             Assert.Equal(Ziel, Gespeichert)
             Assert.Equal(Inhalt, File.ReadAllBytes(Ziel))
         Finally
+            If Dialogordner IsNot Nothing Then OffenerDialog.DateidialogOrdner(Dialogordner)
             Directory.Delete(Ordner, True)
         End Try
     End Sub
