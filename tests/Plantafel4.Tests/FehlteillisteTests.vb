@@ -28,7 +28,8 @@ Public Class FehlteillisteTests
         Next
         Universal4.FileIO.INISWrite("Fehlteilliste", "NichtModal", False)
         Universal4.FileIO.INISWrite("Fehlteilliste", "Abteilungen", "")
-        LoginData = ValdaTro.DatabaseConnection.SP_Connect(TestDb.Server, TestDb.Database, TestDb.User, TestDb.Password, BenutzerID, FirmenNr)
+        ' No dialog may come up here (e.g. the framework check): it would be closed and fail the test.
+        MitDialogen(Sub() LoginData = ValdaTro.DatabaseConnection.SP_Connect(TestDb.Server, TestDb.Database, TestDb.User, TestDb.Password, BenutzerID, FirmenNr))
         Assert.Equal(DialogResult.OK, LoginData.DialogResult)
         LogLänge = If(File.Exists(ErrorLog), New FileInfo(ErrorLog).Length, 0)
     End Sub
@@ -38,6 +39,9 @@ Public Class FehlteillisteTests
             f.Close()
         Next
         _frmFehlteilliste = Nothing
+        For Each d In {"Fehlteilliste.xml", "Fehlteillistendruck.xml"}
+            If File.Exists(Datei(d)) Then File.Delete(Datei(d))
+        Next
         ' The form logs every failure and goes on: a test that logged one failed.
         Dim Neu = If(File.Exists(ErrorLog), File.ReadAllText(ErrorLog), "")
         If Neu.Length > LogLänge Then Throw New Xunit.Sdk.XunitException("ERROR.LOG: " & Neu.Substring(CInt(LogLänge)))
@@ -79,28 +83,37 @@ Public Class FehlteillisteTests
         Public Tue As Action(Of Form)
     End Class
 
-    ''' <summary>Runs body while a timer answers the modal dialogs it opens, one step per dialog in order; a dialog no
-    ''' step answers, or one open longer than 20 s, is closed and fails the test.</summary>
+    ''' <summary>Runs body while a timer answers the modal dialogs it opens, one step per dialog in order (each step runs
+    ''' after the timer's tick, so a dialog it opens is answered by the next step); a dialog no step answers, or one
+    ''' open longer than 20 s, is closed and fails the test.</summary>
     Private Shared Sub MitDialogen(body As Action, ParamArray Schritte() As Schritt)
         Dim i = 0, Start = Now
         Dim Fehler As Exception = Nothing
+        Dim Beantwortet As New HashSet(Of Form)
+        Dim Melde = Sub(ex As Exception) If Fehler Is Nothing Then Fehler = ex
         Using tm As New Timer With {.Interval = 150}
             AddHandler tm.Tick,
                 Sub()
-                    Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                    Dim Offen = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Modal).ToList
+                    Dim f = Offen.LastOrDefault(Function(x) Not Beantwortet.Contains(x))
+                    If (Now - Start).TotalSeconds > 20 AndAlso f Is Nothing Then f = Offen.LastOrDefault
                     If f Is Nothing Then Return
-                    Try
-                        If (Now - Start).TotalSeconds > 20 Then
-                            f.Close() : Throw New TimeoutException("Dialog nicht beantwortet: " & f.Text)
-                        ElseIf i < Schritte.Length AndAlso Schritte(i).Passt(f) Then
-                            i += 1
-                            Schritte(i - 1).Tue(f)
-                        ElseIf i >= Schritte.Length Then
-                            f.Close() : Throw New InvalidOperationException("Unerwarteter Dialog: " & f.Text)
-                        End If
-                    Catch ex As Exception
-                        If Fehler Is Nothing Then Fehler = ex
-                    End Try
+                    Dim Text = f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                    If (Now - Start).TotalSeconds > 20 OrElse i >= Schritte.Length Then
+                        f.Close()
+                        Melde(New InvalidOperationException("Dialog nicht beantwortet: " & Text))
+                    ElseIf Schritte(i).Passt(f) Then
+                        Dim Tue = Schritte(i).Tue
+                        i += 1
+                        Beantwortet.Add(f)
+                        f.BeginInvoke(Sub()
+                                          Try
+                                              Tue(f)
+                                          Catch ex As Exception
+                                              Melde(ex)
+                                          End Try
+                                      End Sub)
+                    End If
                 End Sub
             tm.Start()
             body()
@@ -114,15 +127,24 @@ Public Class FehlteillisteTests
         Return New Schritt With {.Passt = Function(frm) TypeOf frm Is F, .Tue = Sub(frm) Tue(DirectCast(frm, F))}
     End Function
 
+    ''' <summary>Step for Mono's message box, answered with the button of that result (its text is the result's name).</summary>
+    Private Shared Function Knopf(Ergebnis As DialogResult) As Schritt
+        Return New Schritt With {.Passt = Function(frm) frm.GetType.Name = "MessageBoxForm",
+                                 .Tue = Sub(frm) frm.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = Ergebnis.ToString).PerformClick()}
+    End Function
+
     Private Shared ReadOnly FileDialogForm As Type = GetType(Form).Assembly.GetType("System.Windows.Forms.CommonDialog+DialogForm")
 
-    ''' <summary>Step for Mono's save-file dialog: enters Pfad and saves.</summary>
+    ''' <summary>Step for Mono's save-file dialog: saves as Pfad.</summary>
     Private Shared Function DateiWählen(Pfad As String) As Schritt
         Dim Feld = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.Instance Or BindingFlags.NonPublic)
         Return New Schritt With {
             .Passt = Function(frm) FileDialogForm.IsInstanceOfType(frm),
             .Tue = Sub(frm)
                        Dim fd = FileDialogForm.GetField("owner", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
+                       ' into the file's folder first: Mono's dialog starts in ~/Desktop, which need not exist
+                       Dim Ansicht = Feld("mwfFileView").GetValue(fd)
+                       Ansicht.GetType.GetMethod("ChangeDirectory", {GetType(Object), GetType(String)}).Invoke(Ansicht, {Nothing, Path.GetDirectoryName(Pfad)})
                        DirectCast(Feld("fileNameComboBox").GetValue(fd), ComboBox).Text = Pfad
                        DirectCast(Feld("openSaveButton").GetValue(fd), Button).PerformClick()
                    End Sub}
@@ -187,6 +209,216 @@ Public Class FehlteillisteTests
         ' An empty range gives an empty tree.
         Laden(#3/11/2030#, #3/17/2030#)
         Assert.Equal(0, Liste.tlAuftrag.Nodes.Count)
+    End Sub
+#End Region
+
+
+#Region "P7-70 / P7-71 Zeitraum"
+    <Fact>
+    Public Sub P7_71_Liefertermin_von_bleibt_vor_bis()
+        Öffnen()
+        ' P7-70: the range opens as Monday … Sunday of this week
+        Dim Montag = CDate(Liste.datVon.EditValue)
+        Assert.Equal(DayOfWeek.Monday, Montag.DayOfWeek)
+        Assert.Equal(Montag.AddDays(6), CDate(Liste.datBis.EditValue))
+        Assert.InRange((Montag - Today).TotalDays, -6, 1)
+        Liste.datVon.EditValue = Montag.AddDays(10)
+        Assert.Equal(Montag.AddDays(10), CDate(Liste.datBis.EditValue))
+        Assert.Equal("(KW " & Universal4.Functions.KW(Montag.AddDays(10), True) & ")", Liste.txtVon.Caption)
+        Liste.datBis.EditValue = Montag.AddDays(-3)
+        Assert.Equal(Montag.AddDays(-3), CDate(Liste.datVon.EditValue))
+        Assert.Equal("(KW " & Universal4.Functions.KW(Montag.AddDays(-3), True) & ")", Liste.txtBis.Caption)
+    End Sub
+#End Region
+
+#Region "P7-73 … P7-77 Baum"
+    Private Shared Function Zeilen(dt As Object) As String()
+        Return DirectCast(dt, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Art").ToString & "|" & r("Auftrag").ToString &
+            If(r.Table.Columns.Contains("Bestellung"), r("Bestellung").ToString, "") & "|" & r("Menge").ToString).ToArray
+    End Function
+
+    <Fact>
+    Public Sub P7_73_Knotenfokus_zeigt_Lagerbestand_Zukunft_und_Netto_Fehlteile()
+        Auftrag()
+        Öffnen()
+        Laden(Von, Bis)
+        Liste.tlAuftrag.FocusedNode = Knoten("T100/1/2/2")
+        Assert.Equal({"Lagerbestand ohne KommLager||3", "Benötigte Auftragsmenge|T100 / 1|-4", "Auftrag (Abgang)|B200 / 1|-2", "Bestellung (Zugang)|P1 / 1|1"},
+                     Zeilen(Liste.gcFehlteile.DataSource))
+        Assert.Equal({"Lagerbestand ohne KommLager||3", "Benötigte Auftragsmenge|T100 / 1|-4", "Auftrag (Abgang)|B200 / 1|-2"}, Zeilen(Liste.gcNettoFehlteile.DataSource))
+        ' E1 lies in the order's picking store
+        Liste.tlAuftrag.FocusedNode = Knoten("T100/1/1/2")
+        Assert.Contains("Auf KommLager K1|T100 / 1|6", Zeilen(Liste.gcFehlteile.DataSource))
+        ' P7-76: expand / collapse the focused assembly
+        Liste.tlAuftrag.FocusedNode = Knoten("T100/1/0/1")
+        Liste.BarButtonItem3.PerformClick()
+        Assert.False(Knoten("T100/1/0/1").Expanded)
+        Liste.BarButtonItem2.PerformClick()
+        Assert.True(Knoten("T100/1/0/1").Expanded)
+    End Sub
+
+    <Fact>
+    Public Sub P7_77_Layout_wird_gespeichert_und_beim_Öffnen_geladen()
+        Öffnen()
+        Liste.gcolKundenname.Visible = False
+        Liste.gcolArtikelnummer.Width = 222
+        Liste.BarButtonItem5.PerformClick()
+        Dim Gespeichert = File.ReadAllText(Datei("Fehlteilliste.xml"))
+        Liste.Close()
+        Öffnen()
+        Assert.False(Liste.gcolKundenname.Visible)
+        Assert.Equal(222, Liste.gcolArtikelnummer.Width)
+        ' Saving again asks first; No keeps the file
+        Liste.gcolKundenname.Visible = True
+        MitDialogen(Sub() Liste.BarButtonItem5.PerformClick(), Knopf(DialogResult.No))
+        Assert.Equal(Gespeichert, File.ReadAllText(Datei("Fehlteilliste.xml")))
+    End Sub
+#End Region
+
+#Region "P7-78 / P7-79 / P7-84 Druckvorschau"
+    Private Shared Function Teile(f As frmFehlteillisteDruck) As String()
+        Return f.dsDrucken.Tables("Fehlteile").Rows.Cast(Of DataRow).Select(Function(r) r("Artikelnummer").ToString & "|" & r("Fehlteile").ToString & "|" & r("Abteilung").ToString).ToArray
+    End Function
+
+    <Fact>
+    Public Sub P7_78_Nur_Fehlteile_baut_die_Druckdaten_und_zeigt_die_Vorschau()
+        Auftrag()
+        Öffnen()
+        Laden(Von, Bis)
+        Dim Text As String = Nothing, Aufträge As String() = Nothing, Fehlteile As String() = Nothing, Offen As Boolean
+        MitDialogen(Sub() Liste.btnDruckNurFehlteile.PerformClick(),
+                    Bei(Of frmFehlteillisteDruck)(Sub(f)
+                                                      Text = f.Text
+                                                      Aufträge = f.dsDrucken.Tables("Aufträge").Rows.Cast(Of DataRow).Select(Function(r) r("Auftrag").ToString & "|" & r("Kundennummer").ToString & "|" & r("Fehlartikel").ToString & "|" & r("KommStatus").ToString).ToArray
+                                                      Fehlteile = Teile(f)
+                                                      Offen = f.GridView1.RowCount = 1 AndAlso f.GridView1.GetMasterRowExpanded(0)
+                                                      f.btnSchließen.PerformClick()
+                                                  End Sub))
+        Assert.StartsWith("Fehlteilliste Ausdruck ", Text)
+        Assert.Equal({"T100 / 1|T01|3|begonnen"}, Aufträge)
+        ' Gross missing parts; BG2 is in work at Montage, Lack follows
+        Assert.Equal({"E1|4|", "E2|2|", "BG2|2|Montage" & vbCrLf & "# Lack"}, Fehlteile)
+        Assert.True(Offen)
+    End Sub
+    ''' <summary>Values of a field in the cards under the first order, in the order shown.</summary>
+    Private Shared Function Karten(f As frmFehlteillisteDruck, Feld As String) As String()
+        Dim k = DirectCast(f.GridView1.GetDetailView(0, 0), DevExpress.XtraGrid.Views.Card.CardView)
+        Return Enumerable.Range(0, k.RowCount).Select(Function(h) Convert.ToString(k.GetRowCellValue(h, Feld))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub P7_79_Netto_Fehlteile_nicht_modal_mit_Auswahl_Druck_Prio_Kunde_und_Export()
+        Auftrag()
+        ' a second order in the range for another customer: E3 not in stock at all
+        TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer, Art, Auftragsmenge, Liefertermin, Kundennummer, Bemerkungen1, Erledigt) " &
+                    "VALUES ('V300', 1, 0, 1, 'BG3', 'Fertigungsartikel', 1, @p0, 'V01', '', 0), ('V300', 1, 1, 2, 'E3', 'Einkaufsartikel', 5, @p0, 'V01', '', 0)", #3/7/2030#)
+        Öffnen()
+        ' P7-81: the preview may go to the background
+        Liste.chkDruckModal.Checked = True
+        Assert.True(CBool(Universal4.FileIO.INISRead("Fehlteilliste", "NichtModal", False)))
+        Laden(Von, Bis)
+        Liste.btnDruckNettoFehlteile.PerformClick()
+        Dim f = Application.OpenForms.OfType(Of frmFehlteillisteDruck).Single
+        Assert.StartsWith("Netto-Fehlteilliste Ausdruck ", f.Text)
+        ' Net missing parts; cards sorted by kind: own production, ordered, purchased
+        Assert.Equal({"E1|4|", "E2|3|", "BG2|2|Montage" & vbCrLf & "# Lack", "E3|5|"}, Teile(f))
+        Assert.Equal(2, f.GridView1.RowCount)
+        Assert.Equal({"BG2", "E2", "E1"}, Karten(f, "Artikelnummer"))
+
+        ' P7-84b: select none / all / invert
+        Dim Drucken = Function() String.Join("", f.dsDrucken.Tables("Fehlteile").Rows.Cast(Of DataRow).Select(Function(r) If(CBool(r("Drucken")), "X", "-")))
+        f.btnSelectNone.PerformClick()
+        Assert.Equal("----", Drucken())
+        f.btnSelectAll.PerformClick()
+        Assert.Equal("XXXX", Drucken())
+        f.dsDrucken.Tables("Fehlteile").Rows(0)("Drucken") = False
+        f.btnSelectSwitch.PerformClick()
+        Assert.Equal("X---", Drucken())
+
+        ' P7-84a: only the cards to print go to the printer (a printer name ending .txt writes the pages as text)
+        Dim Txt = Path.Combine(Path.GetTempPath, "fehlteile_druck.txt")
+        If File.Exists(Txt) Then File.Delete(Txt)
+        MitDialogen(Sub()
+                        f.btnPrint.PerformClick()
+                        Dim v = Application.OpenForms.Cast(Of Form).Single(Function(x) x.Name = "PlainPreviewForm")
+                        v.Controls.OfType(Of ToolStrip).Single.Items("btnDrucken").PerformClick()
+                        v.Close()
+                    End Sub,
+                    New Schritt With {.Passt = Function(x) x.Name = "PlainPrintDialog", .Tue = Sub(x)
+                                                                                               x.Controls("cbDrucker").Text = Txt
+                                                                                               x.Controls.OfType(Of Button).Single(Function(b) b.Name = "btnOK").PerformClick()
+                                                                                           End Sub})
+        Dim Gedruckt = File.ReadAllText(Txt)
+        File.Delete(Txt)
+        Assert.Contains("T100 / 1", Gedruckt)
+        Assert.Contains("Teil E1", Gedruckt)
+        Assert.DoesNotContain("Teil E2", Gedruckt)
+        Assert.DoesNotContain("Teil BG2", Gedruckt)
+
+        ' P7-84e: priority customer (kept in the INI), only / all but
+        f.txtPrioKunde.EditValue = "V01"
+        Assert.Equal("V01", Universal4.FileIO.INISRead("PrioKunde", "Kundennummer", ""))
+        f.btnPrioKundeFilter_NurKunde.PerformClick()
+        Assert.Equal({"V300 / 1"}, Enumerable.Range(0, f.GridView1.RowCount).Select(Function(h) CStr(f.GridView1.GetRowCellValue(h, "Auftrag"))).ToArray)
+        f.btnPrioKundeFilter_AusserKunde.PerformClick()
+        Assert.Equal({"T100 / 1"}, Enumerable.Range(0, f.GridView1.RowCount).Select(Function(h) CStr(f.GridView1.GetRowCellValue(h, "Auftrag"))).ToArray)
+
+        ' P7-84g: collapse / expand
+        f.btnZuklappen.PerformClick()
+        Assert.False(f.GridView1.GetMasterRowExpanded(0))
+        f.btnAufklappen.PerformClick()
+        Assert.True(f.GridView1.GetMasterRowExpanded(0))
+
+        ' P7-84f: export of all parts as .xml and .xls
+        For Each Endung In {".xml", ".xls"}
+            Dim Ziel = Path.Combine(Path.GetTempPath, "fehlteile_export" & Endung)
+            If File.Exists(Ziel) Then File.Delete(Ziel)
+            MitDialogen(Sub() f.btnExport.PerformClick(), DateiWählen(Ziel))
+            If Endung = ".xml" Then
+                Dim dt As New DataTable
+                dt.ReadXml(Ziel)
+                Assert.Equal({"E1", "E2", "BG2", "E3"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Artikelnummer"))).ToArray)
+            Else
+                Using fs = File.OpenRead(Ziel)
+                    Dim Blatt = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheetAt(0)
+                    Assert.Equal(4, Blatt.LastRowNum)
+                    Assert.Contains("E3", Enumerable.Range(1, 4).SelectMany(Function(i) Blatt.GetRow(i).Cells.Select(Function(c) c.ToString)))
+                End Using
+            End If
+            File.Delete(Ziel)
+        Next
+    End Sub
+#End Region
+
+#Region "P7-80 / P7-85 Abteilungen"
+    <Fact>
+    Public Sub P7_85_Abteilungen_werden_gespeichert_und_im_Druck_ausgeblendet()
+        Auftrag()
+        Öffnen()
+        MitDialogen(Sub() Liste.btnAbteilungen.PerformClick(),
+                    Bei(Of frmAbteilungen)(Sub(f)
+                                               Assert.Equal({"Lack", "Montage", "Säge"}, f.lstAbteilungen.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+                                               f.lstAbteilungen.SetItemChecked(1, True)
+                                               f.btnSpeichern.PerformClick()
+                                               f.btnSchließen.PerformClick()
+                                           End Sub))
+        Assert.Equal("Montage", Universal4.FileIO.INISRead("Fehlteilliste", "Abteilungen", ""))
+        Dim Angehakt As String() = Nothing
+        MitDialogen(Sub() Liste.btnAbteilungen.PerformClick(),
+                    Bei(Of frmAbteilungen)(Sub(f)
+                                               Angehakt = f.lstAbteilungen.CheckedItems.Cast(Of Object).Select(Function(o) o.ToString).ToArray
+                                               f.btnSchließen.PerformClick()
+                                           End Sub))
+        Assert.Equal({"Montage"}, Angehakt)
+        ' In the print BG2 no longer shows the hidden department it is in, only the next one
+        Laden(Von, Bis)
+        Dim Fehlteile As String() = Nothing
+        MitDialogen(Sub() Liste.btnDruckNettoFehlteile.PerformClick(),
+                    Bei(Of frmFehlteillisteDruck)(Sub(f)
+                                                      Fehlteile = Teile(f)
+                                                      f.btnSchließen.PerformClick()
+                                                  End Sub))
+        Assert.Contains("BG2|2|# Lack", Fehlteile)
     End Sub
 #End Region
 

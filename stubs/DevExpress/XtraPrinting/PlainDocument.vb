@@ -118,6 +118,17 @@ Friend Class PlainDocument
         Next
     End Sub
 
+    ''' <summary>One line of a table indented by indent (hundredths of an inch), its columns in proportion to widths across the rest of the page width.</summary>
+    Public Sub AddRow(lines As List(Of PlainLine), texts() As String, widths As IList(Of Single), indent As Single, bold As Boolean, rule As Boolean)
+        Dim sum As Single = Math.Max(1, widths.Sum)
+        Dim l As PlainLine = RowLine(texts, widths.Select(Function(x) x * Math.Max(50, ContentWidth - indent) / sum).ToArray, If(bold, BoldFont, BodyFont))
+        For Each c In l.Cells
+            c.X += indent
+        Next
+        l.Rule = rule
+        lines.Add(l)
+    End Sub
+
     Private Shared Function RowLine(texts() As String, w() As Single, font As Font) As PlainLine
         Dim l As New PlainLine With {.Height = LineHeight(font)}
         Dim x As Single = 0

@@ -205,6 +205,14 @@ Public Class PrintableComponentLinkBase
     Friend Overrides Sub CreateDetail(d As PlainDocument)
         Dim captions As New List(Of String), weights As New List(Of Single), rows As New List(Of String())
         If TypeOf Component Is GridControl Then
+            ' With details to print (OptionsPrint.PrintDetails) the grid's own print rows: each detail's captions and rows below its master row, indented.
+            Dim pr As List(Of GridPrintRow) = DirectCast(Component, GridControl).GetPrintRows()
+            If pr.Any(Function(r) r.Level > 0) Then
+                For i As Integer = 0 To pr.Count - 1
+                    d.AddRow(If(i = 0, d.PageHeader, d.Body), pr(i).Cells, pr(i).Widths.Select(Function(w) CSng(If(w > 0, w, 75))).ToList, pr(i).Level * 20, pr(i).Kind <> GridPrintRowKind.Data, pr(i).Kind = GridPrintRowKind.Header)
+                Next
+                Return
+            End If
             ReadGrid(DirectCast(Component, GridControl), captions, weights, rows)
         ElseIf TypeOf Component Is TreeList Then
             ReadTree(DirectCast(Component, TreeList), captions, weights, rows)
