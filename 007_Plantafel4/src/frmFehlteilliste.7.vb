@@ -185,13 +185,13 @@ Partial Public Class frmFehlteilliste
 
     ''' <summary>
     ''' Walks the subtree depth-first and stops at the first node with KeinLager 0 or a positive
-    ''' Aufragsmenge.
+    ''' Auftragsmenge.
     ''' </summary>
-    Private Sub FehlteillisteDruckBaugruppe(ParentNode As TreeListNode, Drucken As Boolean)
+    Private Sub FehlteillisteDruckBaugruppe(ParentNode As TreeListNode, ByRef Drucken As Boolean)
         Dim node As TreeListNode
         Try
             For Each node In ParentNode.Nodes
-                If Database.NINI(node("KeinLager")) = 0 OrElse Database.NINI(node("Aufragsmenge")) > 0 Then
+                If Database.NINI(node("KeinLager")) = 0 OrElse Database.NINI(node("Auftragsmenge")) > 0 Then
                     Drucken = False : Exit Sub
                 End If
                 If node.HasChildren Then

@@ -52,7 +52,7 @@ Partial Public Class frmFehlteilliste
                                 ' a second row.
                                 FTRows(0)("Auftragsmenge") += NIND(ChildNode.Item("Auftragsmenge"), 0.0, 0.0)
                                 FTRows(0)("Rückstand") += NIND(ChildNode.Item("Rückstand"), 0.0, 0.0)
-                                FTRows(0)("Fehlteile") += NIND(ChildNode.Item("NettoFehlteile"), 0.0, 0.0)
+                                FTRows(0)("Fehlteile") += NIND(ChildNode.Item("Fehlteile"), 0.0, 0.0)
                                 ' Menge is rebuilt from the summed totals. For example, order
                                 ' quantities 5 and 3 with backlogs 2 and 1 give "8 / 3". The
                                 ' doubles are turned into text with the current culture, so
@@ -131,7 +131,7 @@ Partial Public Class frmFehlteilliste
                         If FTRows.Length > 0 Then
                             FTRows(0)("Auftragsmenge") += NIND(ChildNode.Item("Auftragsmenge"), 0.0, 0.0)
                             FTRows(0)("Rückstand") += NIND(ChildNode.Item("Rückstand"), 0.0, 0.0)
-                            FTRows(0)("Fehlteile") += NIND(ChildNode.Item("NettoFehlteile"), 0.0, 0.0)
+                            FTRows(0)("Fehlteile") += NIND(ChildNode.Item("Fehlteile"), 0.0, 0.0)
                             FTRows(0)("Menge") = NIND(FTRows(0)("Auftragsmenge"), 0.0, 0.0).ToString + " / " + NIND(FTRows(0)("Rückstand"), 0.0, 0.0).ToString
                         Else
                             NewRowFT = Fehlteile.NewRow
@@ -202,10 +202,10 @@ Partial Public Class frmFehlteilliste
     ''' Scans the children of a subassembly and stops at the first child that is a stock item or has
     ''' a positive quantity.
     ''' </summary>
-    Private Sub NettoFehlteillisteDruckBaugruppe(ParentNode As TreeListNode, Drucken As Boolean)
+    Private Sub NettoFehlteillisteDruckBaugruppe(ParentNode As TreeListNode, ByRef Drucken As Boolean)
         Try
             For Each ChildNode As TreeListNode In ParentNode.Nodes
-                If NINI(ChildNode.Item("KeinLager"), 0, 0) = 0 OrElse NINI(ChildNode.Item("Aufragsmenge"), 0, 0) > 0 Then
+                If NINI(ChildNode.Item("KeinLager"), 0, 0) = 0 OrElse NINI(ChildNode.Item("Auftragsmenge"), 0, 0) > 0 Then
                     Drucken = False
                     Exit For
                 End If

@@ -183,6 +183,12 @@ Public Class FehlteillisteTests
         TestDb.Exec("INSERT INTO Backlog_Fertigungsschritte (Auftragsnummer, Auftragsposition, Hier_Pos, FS_Nr, Anzahl) VALUES ('F900', 1, 0, 10, 1), ('F901', 1, 0, 10, 2), ('F901', 1, 0, 20, 1)")
         TestDb.Exec("INSERT INTO Leitstand (Auftragsnummer, Auftragsposition, Position, FS_Nr, Kalenderwoche, erledigt) VALUES ('F900', 1, 0, 20, '203010', 0)")
     End Sub
+
+    ''' <summary>E2 once more in T100/1, 3 pieces inside BG2 (1 missing, 2 net): BG2 now holds a stock part.</summary>
+    Private Shared Sub Unterteil()
+        TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer, Art, Bezeichnung1, Auftragsmenge, Liefertermin, Kundennummer, Bemerkungen1, Erledigt) " &
+                    "VALUES ('T100', 1, 4, 3, 'E2', 'Einkaufsartikel', 'Teil E2', 3, @p0, 'T01', '', 0)", #3/5/2030#)
+    End Sub
 #End Region
 
 #Region "P7-72 Neu laden"
@@ -283,6 +289,7 @@ Public Class FehlteillisteTests
     <Fact>
     Public Sub P7_78_Nur_Fehlteile_baut_die_Druckdaten_und_zeigt_die_Vorschau()
         Auftrag()
+        Unterteil()
         Öffnen()
         Laden(Von, Bis)
         Dim Text As String = Nothing, Aufträge As String() = Nothing, Fehlteile As String() = Nothing, Offen As Boolean
@@ -295,9 +302,9 @@ Public Class FehlteillisteTests
                                                       f.btnSchließen.PerformClick()
                                                   End Sub))
         Assert.StartsWith("Fehlteilliste Ausdruck ", Text)
-        Assert.Equal({"T100 / 1|T01|3|begonnen"}, Aufträge)
-        ' Gross missing parts; BG2 is in work at Montage, Lack follows
-        Assert.Equal({"E1|4|", "E2|2|", "BG2|2|Montage" & vbCrLf & "# Lack"}, Fehlteile)
+        Assert.Equal({"T100 / 1|T01|2|begonnen"}, Aufträge)
+        ' Gross missing parts, E2 summed over both places (2 + 1); BG2 holds a stock part, so its parts are listed, not BG2
+        Assert.Equal({"E1|4|", "E2|3|"}, Fehlteile)
         Assert.True(Offen)
     End Sub
     ''' <summary>Values of a field in the cards under the first order, in the order shown.</summary>
@@ -309,6 +316,7 @@ Public Class FehlteillisteTests
     <Fact>
     Public Sub P7_79_Netto_Fehlteile_nicht_modal_mit_Auswahl_Druck_Prio_Kunde_und_Export()
         Auftrag()
+        Unterteil()
         ' a second order in the range for another customer: E3 not in stock at all
         TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer, Art, Auftragsmenge, Liefertermin, Kundennummer, Bemerkungen1, Erledigt) " &
                     "VALUES ('V300', 1, 0, 1, 'BG3', 'Fertigungsartikel', 1, @p0, 'V01', '', 0), ('V300', 1, 1, 2, 'E3', 'Einkaufsartikel', 5, @p0, 'V01', '', 0)", #3/7/2030#)
@@ -320,20 +328,20 @@ Public Class FehlteillisteTests
         Liste.btnDruckNettoFehlteile.PerformClick()
         Dim f = Application.OpenForms.OfType(Of frmFehlteillisteDruck).Single
         Assert.StartsWith("Netto-Fehlteilliste Ausdruck ", f.Text)
-        ' Net missing parts; cards sorted by kind: own production, ordered, purchased
-        Assert.Equal({"E1|4|", "E2|3|", "BG2|2|Montage" & vbCrLf & "# Lack", "E3|5|"}, Teile(f))
+        ' Net missing parts, E2 summed over both places (3 + 2), BG2 not (it holds a stock part); cards sorted by kind: ordered, purchased
+        Assert.Equal({"E1|4|", "E2|5|", "E3|5|"}, Teile(f))
         Assert.Equal(2, f.GridView1.RowCount)
-        Assert.Equal({"BG2", "E2", "E1"}, Karten(f, "Artikelnummer"))
+        Assert.Equal({"E2", "E1"}, Karten(f, "Artikelnummer"))
 
         ' P7-84b: select none / all / invert
         Dim Drucken = Function() String.Join("", f.dsDrucken.Tables("Fehlteile").Rows.Cast(Of DataRow).Select(Function(r) If(CBool(r("Drucken")), "X", "-")))
         f.btnSelectNone.PerformClick()
-        Assert.Equal("----", Drucken())
+        Assert.Equal("---", Drucken())
         f.btnSelectAll.PerformClick()
-        Assert.Equal("XXXX", Drucken())
+        Assert.Equal("XXX", Drucken())
         f.dsDrucken.Tables("Fehlteile").Rows(0)("Drucken") = False
         f.btnSelectSwitch.PerformClick()
-        Assert.Equal("X---", Drucken())
+        Assert.Equal("X--", Drucken())
 
         ' P7-84a: only the cards to print go to the printer (a printer name ending .txt writes the pages as text)
         Dim Txt = Path.Combine(Path.GetTempPath, "fehlteile_druck.txt")
@@ -353,7 +361,6 @@ Public Class FehlteillisteTests
         Assert.Contains("T100 / 1", Gedruckt)
         Assert.Contains("Teil E1", Gedruckt)
         Assert.DoesNotContain("Teil E2", Gedruckt)
-        Assert.DoesNotContain("Teil BG2", Gedruckt)
 
         ' P7-84e: priority customer (kept in the INI), only / all but
         f.txtPrioKunde.EditValue = "V01"
@@ -377,12 +384,12 @@ Public Class FehlteillisteTests
             If Endung = ".xml" Then
                 Dim dt As New DataTable
                 dt.ReadXml(Ziel)
-                Assert.Equal({"E1", "E2", "BG2", "E3"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Artikelnummer"))).ToArray)
+                Assert.Equal({"E1", "E2", "E3"}, dt.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Artikelnummer"))).ToArray)
             Else
                 Using fs = File.OpenRead(Ziel)
                     Dim Blatt = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheetAt(0)
-                    Assert.Equal(4, Blatt.LastRowNum)
-                    Assert.Contains("E3", Enumerable.Range(1, 4).SelectMany(Function(i) Blatt.GetRow(i).Cells.Select(Function(c) c.ToString)))
+                    Assert.Equal(3, Blatt.LastRowNum)
+                    Assert.Contains("E3", Enumerable.Range(1, 3).SelectMany(Function(i) Blatt.GetRow(i).Cells.Select(Function(c) c.ToString)))
                 End Using
             End If
             File.Delete(Ziel)
