@@ -248,13 +248,19 @@ Public Class FehlteillisteTests
         Auftrag()
         Öffnen()
         Laden(Von, Bis)
-        Liste.tlAuftrag.FocusedNode = Knoten("T100/1/2/2")
-        Assert.Equal({"Lagerbestand ohne KommLager||3", "Benötigte Auftragsmenge|T100 / 1|-4", "Auftrag (Abgang)|B200 / 1|-2", "Bestellung (Zugang)|P1 / 1|1"},
-                     Zeilen(Liste.gcFehlteile.DataSource))
-        Assert.Equal({"Lagerbestand ohne KommLager||3", "Benötigte Auftragsmenge|T100 / 1|-4", "Auftrag (Abgang)|B200 / 1|-2"}, Zeilen(Liste.gcNettoFehlteile.DataSource))
         ' E1 lies in the order's picking store
         Liste.tlAuftrag.FocusedNode = Knoten("T100/1/1/2")
         Assert.Contains("Auf KommLager K1|T100 / 1|6", Zeilen(Liste.gcFehlteile.DataSource))
+        ' P7-74: with the panel hidden a new focus loads nothing, showing it loads the focused node
+        Liste.chkLagerbestandAnzeigen.Checked = False
+        Assert.Equal(DevExpress.XtraEditors.SplitPanelVisibility.Panel1, Liste.SplitContainerControl1.PanelVisibility)
+        Liste.tlAuftrag.FocusedNode = Knoten("T100/1/2/2")
+        Assert.Contains("Auf KommLager K1|T100 / 1|6", Zeilen(Liste.gcFehlteile.DataSource))
+        Liste.chkLagerbestandAnzeigen.Checked = True
+        ' E2: stock, its own need, the earlier need of B200 and the purchase order in time
+        Assert.Equal({"Lagerbestand ohne KommLager||3", "Benötigte Auftragsmenge|T100 / 1|-4", "Auftrag (Abgang)|B200 / 1|-2", "Bestellung (Zugang)|P1 / 1|1"},
+                     Zeilen(Liste.gcFehlteile.DataSource))
+        Assert.Equal({"Lagerbestand ohne KommLager||3", "Benötigte Auftragsmenge|T100 / 1|-4", "Auftrag (Abgang)|B200 / 1|-2"}, Zeilen(Liste.gcNettoFehlteile.DataSource))
         ' P7-76: expand / collapse the focused assembly
         Liste.tlAuftrag.FocusedNode = Knoten("T100/1/0/1")
         Liste.BarButtonItem3.PerformClick()
@@ -299,17 +305,27 @@ Public Class FehlteillisteTests
                                                       Aufträge = f.dsDrucken.Tables("Aufträge").Rows.Cast(Of DataRow).Select(Function(r) r("Auftrag").ToString & "|" & r("Kundennummer").ToString & "|" & r("Fehlartikel").ToString & "|" & r("KommStatus").ToString).ToArray
                                                       Fehlteile = Teile(f)
                                                       Offen = f.GridView1.RowCount = 1 AndAlso f.GridView1.GetMasterRowExpanded(0)
+                                                      ' P7-84c: the column order is kept for the next preview
+                                                      f.acolKundenname.Visible = False
+                                                      f.btnLayoutSave.PerformClick()
                                                       f.btnSchließen.PerformClick()
-                                                  End Sub))
+                                                  End Sub),
+                    Knopf(DialogResult.OK))
         Assert.StartsWith("Fehlteilliste Ausdruck ", Text)
         Assert.Equal({"T100 / 1|T01|2|begonnen"}, Aufträge)
         ' Gross missing parts, E2 summed over both places (2 + 1); BG2 holds a stock part, so its parts are listed, not BG2
         Assert.Equal({"E1|4|", "E2|3|"}, Fehlteile)
         Assert.True(Offen)
+        MitDialogen(Sub() Liste.btnDruckNurFehlteile.PerformClick(),
+                    Bei(Of frmFehlteillisteDruck)(Sub(f)
+                                                      Offen = f.acolKundenname.Visible
+                                                      f.btnSchließen.PerformClick()
+                                                  End Sub))
+        Assert.False(Offen)
     End Sub
-    ''' <summary>Values of a field in the cards under the first order, in the order shown.</summary>
-    Private Shared Function Karten(f As frmFehlteillisteDruck, Feld As String) As String()
-        Dim k = DirectCast(f.GridView1.GetDetailView(0, 0), DevExpress.XtraGrid.Views.Card.CardView)
+    ''' <summary>Values of a field in the cards under an order row, in the order shown.</summary>
+    Private Shared Function Karten(f As frmFehlteillisteDruck, Zeile As Integer, Feld As String) As String()
+        Dim k = DirectCast(f.GridView1.GetDetailView(Zeile, 0), DevExpress.XtraGrid.Views.Card.CardView)
         Return Enumerable.Range(0, k.RowCount).Select(Function(h) Convert.ToString(k.GetRowCellValue(h, Feld))).ToArray
     End Function
 
@@ -317,9 +333,10 @@ Public Class FehlteillisteTests
     Public Sub P7_79_Netto_Fehlteile_nicht_modal_mit_Auswahl_Druck_Prio_Kunde_und_Export()
         Auftrag()
         Unterteil()
-        ' a second order in the range for another customer: E3 not in stock at all
+        ' a second order in the range for another customer: E3, a complete part, not in stock at all
         TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer, Art, Auftragsmenge, Liefertermin, Kundennummer, Bemerkungen1, Erledigt) " &
                     "VALUES ('V300', 1, 0, 1, 'BG3', 'Fertigungsartikel', 1, @p0, 'V01', '', 0), ('V300', 1, 1, 2, 'E3', 'Einkaufsartikel', 5, @p0, 'V01', '', 0)", #3/7/2030#)
+        TestDb.Exec("UPDATE Reservierungen SET Bezeichnung1 = 'Gehäuse komplett', Bezeichnung2 = 'Z12' WHERE Artikelnummer = 'E3'")
         Öffnen()
         ' P7-81: the preview may go to the background
         Liste.chkDruckModal.Checked = True
@@ -331,10 +348,18 @@ Public Class FehlteillisteTests
         ' Net missing parts, E2 summed over both places (3 + 2), BG2 not (it holds a stock part); cards sorted by kind: ordered, purchased
         Assert.Equal({"E1|4|", "E2|5|", "E3|5|"}, Teile(f))
         Assert.Equal(2, f.GridView1.RowCount)
-        Assert.Equal({"E2", "E1"}, Karten(f, "Artikelnummer"))
+        Assert.Equal({"E2", "E1"}, Karten(f, 0, "Artikelnummer"))
+
+        Dim Drucken = Function() String.Join("", f.dsDrucken.Tables("Fehlteile").Rows.Cast(Of DataRow).Select(Function(r) If(CBool(r("Drucken")), "X", "-")))
+        ' P7-84d: complete parts (E3) start unselected and hidden; shown and selected on demand
+        Assert.Equal("XX-", Drucken())
+        Assert.Empty(Karten(f, 1, "Artikelnummer"))
+        f.chkAusblenden.Checked = False
+        Assert.Equal({"E3"}, Karten(f, 1, "Artikelnummer"))
+        f.chkKomplett.Checked = True
+        Assert.Equal("XXX", Drucken())
 
         ' P7-84b: select none / all / invert
-        Dim Drucken = Function() String.Join("", f.dsDrucken.Tables("Fehlteile").Rows.Cast(Of DataRow).Select(Function(r) If(CBool(r("Drucken")), "X", "-")))
         f.btnSelectNone.PerformClick()
         Assert.Equal("---", Drucken())
         f.btnSelectAll.PerformClick()
