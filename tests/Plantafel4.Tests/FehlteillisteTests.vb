@@ -12,6 +12,9 @@ Public Class FehlteillisteTests
     Private Shared ReadOnly Von As Date = #3/4/2030#, Bis As Date = #3/10/2030#
     Private Liste As frmFehlteilliste
     Private ReadOnly LogLänge As Long
+    ' Closes a modal dialog that stays open unanswered (an error the form shows) so no test hangs; Dispose reports it.
+    Private ReadOnly Wache As New Timer With {.Interval = 3000}
+    Private ReadOnly Liegengeblieben As New List(Of String)
 
 #Region "Rahmen"
     Public Sub New()
@@ -32,9 +35,20 @@ Public Class FehlteillisteTests
         MitDialogen(Sub() LoginData = ValdaTro.DatabaseConnection.SP_Connect(TestDb.Server, TestDb.Database, TestDb.User, TestDb.Password, BenutzerID, FirmenNr))
         Assert.Equal(DialogResult.OK, LoginData.DialogResult)
         LogLänge = If(File.Exists(ErrorLog), New FileInfo(ErrorLog).Length, 0)
+        Dim Vorher As New List(Of Form)
+        AddHandler Wache.Tick, Sub()
+                                   Dim Jetzt = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Modal).ToList
+                                   For Each f In Jetzt.Where(Function(x) Vorher.Contains(x))
+                                       Liegengeblieben.Add(f.Text)
+                                       f.Close()
+                                   Next
+                                   Vorher = Jetzt
+                               End Sub
+        Wache.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Wache.Dispose()
         For Each f In Application.OpenForms.Cast(Of Form).ToList
             f.Close()
         Next
@@ -45,6 +59,7 @@ Public Class FehlteillisteTests
         ' The form logs every failure and goes on: a test that logged one failed.
         Dim Neu = If(File.Exists(ErrorLog), File.ReadAllText(ErrorLog), "")
         If Neu.Length > LogLänge Then Throw New Xunit.Sdk.XunitException("ERROR.LOG: " & Neu.Substring(CInt(LogLänge)))
+        If Liegengeblieben.Count > 0 Then Throw New Xunit.Sdk.XunitException("Dialog liegengeblieben: " & String.Join(" | ", Liegengeblieben))
     End Sub
 
     Private Shared ReadOnly Property ErrorLog As String
