@@ -57,8 +57,8 @@ Public Class FehlteillisteTests
             If File.Exists(Datei(d)) Then File.Delete(Datei(d))
         Next
         ' The form logs every failure and goes on: a test that logged one failed.
-        Dim Neu = If(File.Exists(ErrorLog), File.ReadAllText(ErrorLog), "")
-        If Neu.Length > LogLänge Then Throw New Xunit.Sdk.XunitException("ERROR.LOG: " & Neu.Substring(CInt(LogLänge)))
+        Dim Log = If(File.Exists(ErrorLog), File.ReadAllBytes(ErrorLog), {})
+        If Log.Length > LogLänge Then Throw New Xunit.Sdk.XunitException("ERROR.LOG: " & Text.Encoding.UTF8.GetString(Log, CInt(LogLänge), Log.Length - CInt(LogLänge)))
         If Liegengeblieben.Count > 0 Then Throw New Xunit.Sdk.XunitException("Dialog liegengeblieben: " & String.Join(" | ", Liegengeblieben))
     End Sub
 
