@@ -81,7 +81,9 @@ Namespace Universal4
             Dim Zeilen As New List(Of String)
             FileName = Pfad(FileName)
             If Not File.Exists(FileName) Then Return Zeilen
-            Using sr As New StreamReader(FileName, Zeichensatz(Encoding), True)
+            ' UTF-8 and Unicode are written with a byte-order mark, so a file without one is ANSI, whichever
+            ' encoding this caller writes with (another caller may have rewritten the file in ANSI).
+            Using sr As New StreamReader(FileName, Zeichensatz(TextEncodings.Default), True)
                 Do While sr.Peek >= 0
                     Zeilen.Add(sr.ReadLine)
                 Loop
