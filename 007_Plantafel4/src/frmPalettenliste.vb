@@ -417,6 +417,7 @@ Public Class frmPalettenliste
                             tmp = tmp.Substring(tmp.IndexOf("(") + 1).Trim
                             tmp = tmp.Substring(0, tmp.IndexOf(")")).Trim
                             row("ZielLager") = tmp
+                            dtUmbuchung.Rows.Add(row)
 
                     End Select
 

@@ -1,0 +1,213 @@
+' 007 secondary windows of the board (P7-60 … P7-68, P7-09), opened as the board opens them after a passed
+' licence check: connected, LoginData set. Rows are made here.
+Imports System.IO
+Imports System.Reflection
+Imports DevExpress.XtraEditors.Controls
+Imports DevExpress.XtraEditors.Repository
+Imports DevExpress.XtraGrid.Views.Grid
+Imports DevExpress.XtraNavBar
+Imports Universal4.FileIO
+
+Public Class NebenfensterTests
+    Implements IDisposable
+
+    Private Const BenutzerID As Integer = 9801
+    Private Const FirmenNr As String = "980"
+    Private ReadOnly Wache As New OffenerDialog
+    Private ReadOnly Dateien As New List(Of String)
+    Private Tafel As frmPlantafelInternational
+
+#Region "Rahmen"
+    Public Sub New()
+        TestDb.Exec("DELETE FROM Mitarbeiter WHERE ID = @p0", BenutzerID)
+        TestDb.Exec("INSERT INTO Mitarbeiter (ID, Name) VALUES (@p0, 'Nina Neben')", BenutzerID)
+        TestDb.Exec("DELETE FROM Firmenstamm WHERE Nummer = @p0", FirmenNr)
+        TestDb.Exec("INSERT INTO Firmenstamm (Nummer, Name) VALUES (@p0, 'Neben Bau GmbH')", FirmenNr)
+        For Each t In {"Reservierungen", "Produktionsplan", "Artikelstamm", "Adressenstamm", "Bestellungen", "BestellungAuftrag", "Einkaufsdaten",
+                       "Lagerverwaltung", "KommLager", "Palette", "PaletteLebenslauf", "Terminänderungsprotokoll", "pl_Status", "pl_AuftragsStatus",
+                       "ExterneDokumente", "Fertigungsschritte_Neu", "BemerkungenAuftrag"}
+            TestDb.Exec("DELETE FROM " & t)
+        Next
+        For Each d In {IniPfad, Ablage("Termine.xml"), Ablage("TermineSchema.xml")}
+            If File.Exists(d) Then File.Delete(d)
+        Next
+        LoginData = ValdaTro.DatabaseConnection.SP_Connect(TestDb.Server, TestDb.Database, TestDb.User, TestDb.Password, BenutzerID, FirmenNr)
+        Assert.Equal(DialogResult.OK, LoginData.DialogResult)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SilentClose = True
+        For Each f In Application.OpenForms.Cast(Of Form).ToList
+            f.Close()
+        Next
+        SilentClose = False
+        _frmMain = Nothing
+        For Each d In Dateien.Concat({IniPfad, Ablage("Termine.xml"), Ablage("TermineSchema.xml")})
+            If File.Exists(d) Then File.Delete(d)
+        Next
+        Wache.Dispose()
+    End Sub
+
+    Private Shared Function Ablage(Name As String) As String
+        Return Path.Combine(Application.StartupPath, Name)
+    End Function
+
+    Private Shared ReadOnly Property IniPfad As String
+        Get
+            Return Ablage(Plantafel4.My.MyProject.Application.Info.ProductName & ".ini")
+        End Get
+    End Property
+
+    Private Function Temp(Endung As String) As String
+        Dim d = Path.Combine(Path.GetTempPath(), "neben_" & Guid.NewGuid.ToString("N") & Endung)
+        Dateien.Add(d)
+        Return d
+    End Function
+
+    Private Shared Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 30)
+        Dim Ende = Now.AddSeconds(Sekunden)
+        While Not Bedingung() AndAlso Now < Ende
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(Bedingung(), "Zeit abgelaufen")
+    End Sub
+
+    ''' <summary>Shows a window as the board does (the board shows them modally; here beside the test) and lets it settle.</summary>
+    Private Shared Function Zeigen(Of T As Form)(f As T) As T
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>The click on a cell's editor button as the grid hands it on: the repository item's ButtonClick.</summary>
+    Private Shared Sub Zellknopf(r As RepositoryItemButtonEdit, Optional Index As Integer = 0)
+        Dim d = CType(GetType(RepositoryItemButtonEdit).GetField("ButtonClickEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(r), [Delegate])
+        d.DynamicInvoke(r, New ButtonPressedEventArgs(r.Buttons(Index)))
+    End Sub
+
+    Private Shared Function Werte(v As GridView, Feld As String) As List(Of String)
+        Return Enumerable.Range(0, v.RowCount).Select(Function(i) CStr(v.GetRowCellValue(v.GetVisibleRowHandle(i), Feld))).ToList
+    End Function
+
+    ''' <summary>Opens the board as Sub Main does and waits for its first refresh.</summary>
+    Private Sub TafelÖffnen()
+        Tafel = New frmPlantafelInternational
+        _frmMain = Tafel
+        Tafel.Show()
+        Warten(Function() Tafel.lblProgressBar.Text.StartsWith("Letzte Aktualisierung"))
+    End Sub
+
+    Private Sub Link(Tag As String)
+        Tafel.lblProgressBar.Text = ""
+        Tafel.nbFavos.Items.Cast(Of NavBarItem).First(Function(i) CStr(i.Tag) = Tag).PerformClick()
+        Warten(Function() Tafel.lblProgressBar.Text <> "")
+    End Sub
+
+    Private Sub Aktualisieren()
+        Link("Refresh")
+        Warten(Function() Tafel.lblProgressBar.Text.StartsWith("Letzte Aktualisierung"))
+    End Sub
+#End Region
+
+#Region "Daten"
+    ''' <summary>An open order line (position 0 = the sold product) with its plan weeks.</summary>
+    Private Shared Sub Auftrag(Nr As String, Liefertermin As Date)
+        TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer, Auftragsmenge, Ablieferung, Kundennummer, Liefertermin, Erledigt, Bemerkungen1, Art) " &
+                    "VALUES (@p0, 1, 0, 1, 'ART-1', 10, 0, 'K-1', @p1, 0, '', 'Verkaufsartikel')", Nr, Liefertermin)
+        TestDb.Exec("INSERT INTO Produktionsplan (Auftragsnummer, Auftragsposition, WunschKW, LieferKW) VALUES (@p0, 1, '202401', '202401')", Nr)
+        TestDb.Exec("INSERT INTO Artikelstamm (Artikelnummer, Bezeichnung1) VALUES ('ART-1', 'Hydraulikblock')")
+        TestDb.Exec("INSERT INTO Adressenstamm (Kunden_Nr, Name1) VALUES ('K-1', 'Kunde Eins')")
+    End Sub
+
+    ''' <summary>A pallet ticket: its quantity row and, as the tickets carry them, its number row with the other fields.</summary>
+    Private Shared Sub Palettenschein(Nr As String, Menge As String, Optional Auftrag As String = "T800000001", Optional Position As Integer = 1)
+        TestDb.Exec("INSERT INTO Palette (Nummer, Feld, Inhalt, Artikel, Auftrag, Position, Kunde, KZ, Gesperrt) VALUES (@p0, 'Palettenscheinmenge', @p1, 'ART-1', @p2, @p3, 'K-1', 'offen', 0)", Nr, Menge, Auftrag, Position)
+        TestDb.Exec("INSERT INTO Palette (Nummer, Feld, Inhalt, Artikel, Datum, Auftrag, Position, Kunde, KZ, Netto, Brutto, Gesperrt, Liefertermin) " &
+                    "VALUES (@p0, 'Palettenscheinnummer', @p0, 'ART-1', @p1, @p2, @p3, 'K-1', 'offen', 12.5, 14, 0, @p4)", Nr, New Date(2024, 3, 1), Auftrag, Position, New Date(2024, 4, 2))
+    End Sub
+#End Region
+
+#Region "Bestellung Kurzansicht (P7-60)"
+    <Fact>
+    Public Sub P7_60_Kurzansicht_zeigt_Kopf_und_Positionen_der_Bestellung()
+        TestDb.Exec("INSERT INTO Adressenstamm (Kunden_Nr, Name1, Ort1) VALUES ('L-1', 'Hydro AG', 'Ulm')")
+        TestDb.Exec("INSERT INTO Bestellungen (Belegnummer, Position, Belegdatum, Nummer, Artikelnummer, Bestelltext1, Bestelltext2, Bestellmenge, Rückstand) VALUES ('B-1', 1, @p0, 'L-1', 'MAT-1', 'Ventil', 'DN10', 8, 5)", New Date(2024, 2, 1))
+        TestDb.Exec("INSERT INTO Bestellungen (Belegnummer, Position, Belegdatum, Nummer, Artikelnummer, Bestellmenge, Rückstand) VALUES ('B-1', 2, @p0, 'L-1', 'MAT-2', 3, 3)", New Date(2024, 2, 1))
+        TestDb.Exec("INSERT INTO Bestellungen (Belegnummer, Position, Nummer, Artikelnummer, Bestellmenge) VALUES ('B-2', 1, 'L-1', 'MAT-3', 1)")
+
+        Dim f = Zeigen(New frmBestellungShortView With {.Belegnummer = "B-1"})
+        Assert.Equal(1, f.gvKopfdaten.RowCount)
+        Assert.Equal({"B-1", "Hydro AG", "Ulm"}, {CStr(f.gvKopfdaten.GetRowCellValue(0, "Belegnummer")), CStr(f.gvKopfdaten.GetRowCellValue(0, "Name1")), CStr(f.gvKopfdaten.GetRowCellValue(0, "Ort1"))})
+        Assert.True(f.gvKopfdaten.GetMasterRowExpanded(0))
+        Dim Positionen = CType(f.gvKopfdaten.GetDetailView(0, 0), GridView)
+        Assert.Equal({"MAT-1", "MAT-2"}, Werte(Positionen, "Artikelnummer"))
+        Assert.Equal("Ventil" & vbNewLine & "DN10" & vbNewLine & vbNewLine, CStr(Positionen.GetRowCellValue(0, "Text_Bestellung")))
+    End Sub
+#End Region
+
+#Region "Palettenliste und Umbuchungsprotokoll (P7-61, P7-61d)"
+    ''' <summary>The board's rows as it hands them to the pallet list: its table, with the line of the order.</summary>
+    Private Shared Function Tafelzeilen() As DataTable
+        Dim dt As New DataTable("Sheme")
+        dt.Columns.Add("Auftrag-Nr") : dt.Columns.Add("Auftragsposition", GetType(Integer)) : dt.Columns.Add("Artikel-Nr") : dt.Columns.Add("Kunde-Name1")
+        dt.Rows.Add("T800000001", 1, "ART-1", "Kunde Eins")
+        dt.Rows.Add("T800000002", 1, "ART-1", "Kunde Zwei")
+        Return dt
+    End Function
+
+    Private Shared Sub Paletten()
+        Auftrag("T800000001", New Date(2024, 6, 3))
+        Palettenschein("P-1", "40")
+        Palettenschein("P-2", "25")
+        Palettenschein("P-3", "7", "T800000002")
+        TestDb.Exec("INSERT INTO Lagerverwaltung (Artikelnummer, Lagerort, Chargennummer, Menge) VALUES ('ART-1', 'L01', 'P-1', 40)")
+        TestDb.Exec("INSERT INTO Lagerverwaltung (Artikelnummer, Lagerort, Chargennummer, Menge) VALUES ('ART-1', 'L02', 'P-7', 10)")
+        TestDb.Exec("INSERT INTO Lagerverwaltung (Artikelnummer, Lagerort, Chargennummer, Menge) VALUES ('MAT-1', 'L02', 'P-8', 3)")
+        ' P-2: placed on L04, then 5 taken from P-9 (on L03), later 2 given into P-8 (on L05)
+        For Each z In {("Lagerort zugewiesen: L04 (Halle 2)", New Date(2024, 5, 1, 8, 0, 0), 20.0),
+                       ("Umbuchen: 5 aus Palette P-9 (L03)", New Date(2024, 5, 6, 10, 0, 0), 25.0),
+                       ("Umbuchen: 2 in Palette P-8 (L05)", New Date(2024, 5, 7, 9, 30, 0), 23.0)}
+            TestDb.Exec("INSERT INTO PaletteLebenslauf (PalNr, Aktion, Datum, Auftrag, Position, Artikel, Benutzer, Kunde, Menge) VALUES ('P-2', @p0, @p1, 'T800000001', 1, 'ART-1', 'Lager Lutz', 'K-1', @p2)", z.Item1, z.Item2, z.Item3)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub P7_61_Palettenliste_zeigt_Paletten_der_Zeile_und_Bestand_des_Artikels()
+        Paletten()
+        Dim f = Zeigen(New frmPalettenliste("T800000001", "1", "ART-1", Tafelzeilen()))
+        Assert.Equal("Palettenliste - Auftrag: T800000001/1", f.Text)
+        Dim v = f.gvPalettenliste
+        Assert.Equal({"P-1", "P-2"}, Werte(v, "Palettenscheinnummer").OrderBy(Function(x) x))
+        Dim h = Enumerable.Range(0, v.RowCount).First(Function(i) CStr(v.GetRowCellValue(i, "Palettenscheinnummer")) = "P-1")
+        Assert.Equal({"40", "L01", "40", "Kunde Eins", "Hydraulikblock", "0"}, {"Palettenscheinmenge", "Lagerort", "Lagermenge", "Name1", "Bezeichnung1", "Umbuchung"}.Select(Function(c) CStr(v.GetRowCellValue(h, c))))
+        Assert.Equal(1, CInt(v.GetRowCellValue(1 - h, "Umbuchung")))
+        ' stock: every place of the article, with the pallet where it has one
+        Dim l = f.gvLagerbestand
+        Assert.Equal({"L01", "L02"}, Werte(l, "Lagerort").OrderBy(Function(x) x))
+        Assert.Equal({"P-1", ""}, {"L01", "L02"}.Select(Function(o) CStr(l.GetRowCellValue(Enumerable.Range(0, l.RowCount).First(Function(i) CStr(l.GetRowCellValue(i, "Lagerort")) = o), "Palettenscheinnummer") & "")))
+    End Sub
+
+    <Fact>
+    Public Sub P7_61d_Umbuchungsprotokoll_aus_PaletteLebenslauf_gedruckt()
+        Paletten()
+        Dim f = Zeigen(New frmPalettenliste("T800000001", "1", "ART-1", Tafelzeilen()))
+        Dim Datei = Temp(".txt")
+        OffenerDialog.Beantworten("Drucken", "OK", Sub(d) d.Controls("cbDrucker").Text = Datei)
+        OffenerDialog.Beantworten("Druckvorschau - Umbuchungsprotokoll", "Schließen", Sub(d) OffenerDialog.Klicken(d, "Drucken..."))
+        f.btnUmbuchungsprotokoll.PerformClick()
+        Dim Zeilen = File.ReadAllLines(Datei)
+        ' taken from P-9 on L03 into P-2, which stood on L04; given from P-2 (on L04) into P-8 on L05
+        Dim Aus = Zeilen.Single(Function(z) z.Contains("P-9"))
+        For Each w In {"06.05.2024 10:00", "5", "L03", "P-2", "L04", "Lager Lutz"}
+            Assert.Contains(w, Aus)
+        Next
+        Dim Ein = Zeilen.Single(Function(z) z.Contains("P-8"))
+        For Each w In {"07.05.2024 09:30", "2", "P-2", "L04", "L05"}
+            Assert.Contains(w, Ein)
+        Next
+        Assert.True(Array.FindIndex(Zeilen, Function(z) z.Contains("P-9")) < Array.FindIndex(Zeilen, Function(z) z.Contains("P-8")))
+    End Sub
+#End Region
+
+End Class
