@@ -254,6 +254,14 @@ Partial Public Class frmPlantafel
 
     Private Sub repPalettenscheine_ButtonClick(sender As Object, e As ButtonPressedEventArgs) Handles repPalettenscheine.ButtonClick
         Try
+            If e.Button.Caption = "Palettenschein" Then
+                ' The second button reserves pallet tickets for the focused order.
+                Dim frm_Schein As New frmPalettenschein With {.pAutragsnummer = NINS(gvPlantafel.GetRowCellValue(gvPlantafel.FocusedRowHandle, "Auftrag-Nr"), "", "")}
+                BearbeitungAn(Nothing, Nothing)
+                frm_Schein.ShowDialog()
+                BearbeitungAus()
+                Return
+            End If
             ' The grid's DataSource must be a DataTable. Otherwise CType throws and the error is
             ' logged.
             Dim frm_Paletten As New frmPalettenliste(NINS(gvPlantafel.GetRowCellValue(gvPlantafel.FocusedRowHandle, "Auftrag-Nr"), "", ""), NINS(gvPlantafel.GetRowCellValue(gvPlantafel.FocusedRowHandle, "Auftragsposition"), "", ""), NINS(gvPlantafel.GetRowCellValue(gvPlantafel.FocusedRowHandle, "Artikel-Nr"), "", ""), CType(gcPlantafel.DataSource, DataTable))

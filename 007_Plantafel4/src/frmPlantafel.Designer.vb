@@ -967,7 +967,7 @@ Partial Class frmPlantafel
         'repPalettenscheine
         '
         Me.repPalettenscheine.AutoHeight = False
-        Me.repPalettenscheine.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton()})
+        Me.repPalettenscheine.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(), New DevExpress.XtraEditors.Controls.EditorButton() With {.Caption = "Palettenschein"}})
         Me.repPalettenscheine.Name = "repPalettenscheine"
         Me.repPalettenscheine.TextEditStyle = DevExpress.XtraEditors.Controls.TextEditStyles.DisableTextEditor
         '

@@ -210,4 +210,46 @@ Public Class NebenfensterTests
     End Sub
 #End Region
 
+#Region "Palettenschein reservieren (P7-62)"
+    <Fact>
+    Public Sub P7_62_Angehakte_Palettenscheine_reserviert_abgehakte_freigegeben()
+        Auftrag("T800000001", New Date(2024, 6, 3))
+        For Each Nr In {"S-1", "S-2", "S-3", "S-4", "S-5"}
+            Palettenschein(Nr, "40")
+        Next
+        TestDb.Exec("UPDATE Palette SET KZ = 'fertig' WHERE Nummer = 'S-4'")
+        TestDb.Exec("UPDATE Palette SET Gesperrt = 1 WHERE Nummer = 'S-5'")
+        For Each z In {("S-2", "T800000001"), ("S-3", "T900000009")}
+            TestDb.Exec("INSERT INTO Palette (Nummer, Feld, Inhalt, KZ) VALUES (@p0, 'Platzhalter.Reservierung_Plantafel', @p1, 'offen')", z.Item1, z.Item2)
+        Next
+        TafelÖffnen()
+        Tafel.gvPlantafel.FocusedRowHandle = 0
+        Assert.Equal("T800000001", CStr(Tafel.gvPlantafel.GetFocusedRowCellValue("Auftrag-Nr")))
+
+        ' the order's "Reservierung" cell, its pallet-ticket button: the open, unlocked tickets, S-2 ticked as reserved for it
+        Dim Gesehen As List(Of String) = Nothing
+        OffenerDialog.Beantworten("Reservierung Palettenschein", "Schließen",
+                                  Sub(d)
+                                      Dim v = CType(d, frmPalettenschein).gvPaletten
+                                      OffenerDialog.Klicken(d, "Laden")
+                                      Gesehen = Enumerable.Range(0, v.RowCount).Select(Function(i) CStr(v.GetRowCellValue(i, "Palettenschein") & "=" & v.GetRowCellValue(i, "Reserviert") & "/" & v.GetRowCellValue(i, "Reserviert_Für"))).OrderBy(Function(x) x).ToList
+                                      For i = 0 To v.RowCount - 1
+                                          Select Case CStr(v.GetRowCellValue(i, "Palettenschein"))
+                                              Case "S-1" : v.SetRowCellValue(i, "Reserviert", "True")
+                                              Case "S-2" : v.SetRowCellValue(i, "Reserviert", "False")
+                                          End Select
+                                      Next
+                                      OffenerDialog.Beantworten("Speichern", "OK")
+                                      OffenerDialog.Klicken(d, "Speichern")
+                                  End Sub)
+        Zellknopf(Tafel.repPalettenscheine, 1)
+        Assert.Equal({"S-1=False/", "S-2=True/T800000001", "S-3=False/T900000009"}, Gesehen)
+
+        Dim Platzhalter = Function(Nr As String) TestDb.Scalar("SELECT Inhalt FROM Palette WHERE Nummer = @p0 AND Feld = 'Platzhalter.Reservierung_Plantafel'", Nr)
+        Assert.Equal({"T800000001", "", "T900000009"}, {"S-1", "S-2", "S-3"}.Select(Function(n) CStr(Platzhalter(n))))
+        ' the new placeholder copies the ticket's fields
+        Assert.Equal("ART-1|T800000001|1|12.5|2024-04-02", CStr(TestDb.Scalar("SELECT CONCAT(Artikel, '|', Auftrag, '|', Position, '|', Netto, '|', CAST(Liefertermin AS DATE)) FROM Palette WHERE Nummer = 'S-1' AND Feld = 'Platzhalter.Reservierung_Plantafel'")))
+    End Sub
+#End Region
+
 End Class
