@@ -252,4 +252,47 @@ Public Class NebenfensterTests
     End Sub
 #End Region
 
+#Region "Variable Termine (P7-63)"
+    <Fact>
+    Public Sub P7_63_Terminregel_gespeichert_wieder_gelesen_und_fuer_den_Auftrag_berechnet()
+        Auftrag("T800000001", New Date(2024, 6, 14))
+        TafelÖffnen()
+
+        ' a new rule in the dialog: ten days before the delivery date, for every deadline type
+        OffenerDialog.Beantworten("Variable Termine", "Speichern",
+                                  Sub(d)
+                                      Dim f = CType(d, frmVariableTermine)
+                                      f.gTermine.EmbeddedNavigator.PerformClick(f.gTermine.EmbeddedNavigator.Buttons.Append)
+                                      f.gvTermine.SetFocusedRowCellValue("Bezeichnung", "Material da")
+                                      f.gvTermine.SetFocusedRowCellValue("Basis", 1)
+                                      f.gvTermine.SetFocusedRowCellValue("PlusMinusTage", -10)
+                                  End Sub)
+        Link("VariablerTermin")
+        Warten(Function() Tafel.lblProgressBar.Text.StartsWith("Letzte Aktualisierung"))
+
+        Dim Regeln = New clVariablerTermin().dtTermine
+        Assert.Equal(1, Regeln.Rows.Count)
+        Assert.Equal({"Material da", "1", "-10", "Allgemein", "1"}, {"Bezeichnung", "Basis", "PlusMinusTage", "Typ", "Sortierung"}.Select(Function(c) CStr(Regeln.Rows(0)(c))))
+        ' the board shows the rule's date for the order
+        Assert.Equal(New Date(2024, 6, 4), CDate(Tafel.gvPlantafel.GetRowCellValue(0, "fieldMaterial da")))
+        Assert.Equal("Material da", Tafel.gvPlantafel.Columns("fieldMaterial da").Caption)
+    End Sub
+#End Region
+
+#Region "Terminänderungsprotokoll (P7-64)"
+    <Fact>
+    Public Sub P7_64_Aenderungen_der_Zeile_nach_Datum()
+        For Each z In {(1, New Date(2024, 3, 5), "Liefertermin", New Date(2024, 4, 1), New Date(2024, 4, 8)),
+                       (1, New Date(2024, 2, 1), "Wunschtermin", New Date(2024, 3, 1), New Date(2024, 3, 15)),
+                       (2, New Date(2024, 2, 20), "Liefertermin", New Date(2024, 3, 1), New Date(2024, 3, 2)),
+                       (1, New Date(2024, 4, 9), "Liefertermin", New Date(2024, 4, 8), New Date(2024, 4, 22))}
+            TestDb.Exec("INSERT INTO Terminänderungsprotokoll (Belegnummer, Position, Datum, Terminart, Benutzer, Terminalt, Terminneu) VALUES ('T800000001', @p0, @p1, @p2, 'Vera Verkauf', @p3, @p4)", z.Item1, z.Item2, z.Item3, z.Item4, z.Item5)
+        Next
+        Dim f = Zeigen(New frmTerminänderungsprotokoll("T800000001", 1))
+        Dim v = f.gvTerminänderungsprotokoll
+        Assert.Equal({New Date(2024, 2, 1), New Date(2024, 3, 5), New Date(2024, 4, 9)}, Enumerable.Range(0, v.RowCount).Select(Function(i) CDate(v.GetRowCellValue(i, "Änderungsdatum"))))
+        Assert.Equal({"Wunschtermin", "T800000001", "1", "Vera Verkauf", "2024-03-01", "2024-03-15"}, {"Terminart", "Auftragsnummer", "Position", "Benutzer", "Terminalt", "Terminneu"}.Select(Function(c) If(TypeOf v.GetRowCellValue(0, c) Is Date, CDate(v.GetRowCellValue(0, c)).ToString("yyyy-MM-dd"), CStr(v.GetRowCellValue(0, c)))))
+    End Sub
+#End Region
+
 End Class
