@@ -101,7 +101,7 @@ Public Class NebenfensterTests
     Private Sub Link(Tag As String)
         Tafel.lblProgressBar.Text = ""
         Tafel.nbFavos.Items.Cast(Of NavBarItem).First(Function(i) CStr(i.Tag) = Tag).PerformClick()
-        Warten(Function() Tafel.lblProgressBar.Text <> "")
+        Application.DoEvents()
     End Sub
 
     Private Sub Aktualisieren()
@@ -292,6 +292,40 @@ Public Class NebenfensterTests
         Dim v = f.gvTerminänderungsprotokoll
         Assert.Equal({New Date(2024, 2, 1), New Date(2024, 3, 5), New Date(2024, 4, 9)}, Enumerable.Range(0, v.RowCount).Select(Function(i) CDate(v.GetRowCellValue(i, "Änderungsdatum"))))
         Assert.Equal({"Wunschtermin", "T800000001", "1", "Vera Verkauf", "2024-03-01", "2024-03-15"}, {"Terminart", "Auftragsnummer", "Position", "Benutzer", "Terminalt", "Terminneu"}.Select(Function(c) If(TypeOf v.GetRowCellValue(0, c) Is Date, CDate(v.GetRowCellValue(0, c)).ToString("yyyy-MM-dd"), CStr(v.GetRowCellValue(0, c)))))
+    End Sub
+#End Region
+
+#Region "PPP (P7-65, P7-09)"
+    <Fact>
+    Public Sub P7_65_09_PPP_Pfad_gespeichert_und_beim_Aktualisieren_mit_Anmeldedaten_gestartet()
+        Auftrag("T800000001", New Date(2024, 6, 14))
+        ' the tool: a small script that notes its arguments
+        Dim Werkzeug = Temp(".exe"), Notiz = Temp(".txt")
+        File.WriteAllText(Werkzeug, "#!/bin/sh" & vbLf & "echo ""$@"" > '" & Notiz & "'" & vbLf)
+        Process.Start("chmod", "+x " & Werkzeug).WaitForExit()
+        ' connection settings as the login dialog keeps them (Sub Main without start parameters)
+        Dim Gespeichert = {"Type", "Server", "Database", "User", "Password"}.ToDictionary(Function(k) k, Function(k) INISRead("Connection", k, ""))
+        INISWrite("Connection", "Type", CInt(Universal4.Database.EnumConnectionType.SQLSERVER))
+        INISWrite("Connection", "Server", TestDb.Server) : INISWrite("Connection", "Database", TestDb.Database)
+        INISWrite("Connection", "User", TestDb.User) : INISWrite("Connection", "Password", TestDb.Password, , False)
+        Try
+            TafelÖffnen()
+            Assert.False(File.Exists(Notiz))
+
+            OffenerDialog.Beantworten("PPP Pfad", "Speichern", Sub(d) CType(d, frmPPPSettings).btnPPPPfad.Text = Werkzeug)
+            Link("PPP")
+            Assert.Equal(Werkzeug, CStr(INIRead(IniPfad, "PPP", "Pfad", "")))
+            ' shown again with the stored path; closing keeps it
+            OffenerDialog.Beantworten("PPP Pfad", "Schließen", Sub(d) Assert.Equal(Werkzeug, CType(d, frmPPPSettings).btnPPPPfad.Text))
+            Link("PPP")
+
+            Aktualisieren()
+            Assert.Equal("/Login=" & TestDb.User & " /Passwort=" & TestDb.Password & " /Benutzername=Nina Neben", File.ReadAllText(Notiz).Trim)
+        Finally
+            For Each k In Gespeichert
+                INISWrite("Connection", k.Key, k.Value, , False)
+            Next
+        End Try
     End Sub
 #End Region
 
