@@ -329,4 +329,38 @@ Public Class NebenfensterTests
     End Sub
 #End Region
 
+#Region "Statusverwaltung (P7-66)"
+    <Fact>
+    Public Sub P7_66_Status_anlegen_umbenennen_und_mit_Verwendungen_loeschen()
+        Dim f = Zeigen(New frmStatus)
+        Dim v = f.gvStatus
+        Dim Status = Function() String.Join(",", Enumerable.Range(0, CInt(TestDb.Scalar("SELECT COUNT(*) FROM pl_Status"))).Select(Function(i) CStr(TestDb.Scalar("SELECT CONCAT(ID, '=', Status) FROM pl_Status ORDER BY ID LIMIT 1 OFFSET " & i))))
+
+        ' the first status gets ID 0; a name typed in is kept when the next one is added
+        f.btnHinzufügen.PerformClick()
+        Assert.Equal("0=", Status())
+        v.SetRowCellValue(0, "Status", "Warten auf Kunde")
+        f.btnHinzufügen.PerformClick()
+        Assert.Equal("0=Warten auf Kunde,1=", Status())
+        Assert.Equal(2, v.RowCount)
+        v.SetRowCellValue(1, "Status", "Material's da")
+        OffenerDialog.Beantworten("Speichern", "OK")
+        f.btnSpeichern.PerformClick()
+        Assert.Equal("0=Warten auf Kunde,1=Material's da", Status())
+
+        ' status 0 is used by two order lines: asked, then deleted with its uses
+        TestDb.Exec("INSERT INTO pl_AuftragsStatus (Auftragsnummer, Auftragsposition, StatusID) VALUES ('T800000001', 1, 0), ('T800000002', 1, 0), ('T800000003', 1, 1)")
+        v.FocusedRowHandle = 0
+        OffenerDialog.Beantworten("Löschen", "No")
+        f.btnLöschen.PerformClick()
+        Assert.Equal("0=Warten auf Kunde,1=Material's da", Status())
+        v.FocusedRowHandle = 0
+        OffenerDialog.Beantworten("Löschen", "Yes")
+        f.btnLöschen.PerformClick()
+        Assert.Equal("1=Material's da", Status())
+        Assert.Equal(1, CInt(TestDb.Scalar("SELECT COUNT(*) FROM pl_AuftragsStatus")))
+        Assert.Equal({"Material's da"}, Werte(v, "Status"))
+    End Sub
+#End Region
+
 End Class
