@@ -363,4 +363,41 @@ Public Class NebenfensterTests
     End Sub
 #End Region
 
+#Region "Externe Dokumente (P7-67)"
+    <Fact>
+    Public Sub P7_67_Dokumente_von_Artikel_Kunde_und_Auftrag_gelistet_und_geoeffnet()
+        ' an order's document opens with its program: here a small script that notes it ran
+        Dim Dokument = Temp(".sh"), Notiz = Temp(".txt")
+        File.WriteAllText(Dokument, "#!/bin/sh" & vbLf & "echo geoeffnet > '" & Notiz & "'" & vbLf)
+        Process.Start("chmod", "+x " & Dokument).WaitForExit()
+        For Each z In {("Artikelstamm", "ART-1", """C:\Dokumente\Zeichnung ART-1.pdf"" ", "Zeichnung"),
+                       ("Artikelstamm", "ART-2", "C:\Dokumente\Anderes.pdf", "fremd"),
+                       ("Adressenstamm", "K-1", "\\server\kunden\Vertrag.docx", "Vertrag"),
+                       ("Formulare", "T800 000001", "C:\Formulare\AB.pdf", "Auftragsbestätigung"),
+                       ("Auftrag", "T800000001", Dokument, "Prüfplan"),
+                       ("Auftrag", "T800000002", "C:\x.pdf", "fremd")}
+            TestDb.Exec("INSERT INTO ExterneDokumente (Art, Nummer, Pfad, Bezeichnung, Benutzer, Datum) VALUES (@p0, @p1, @p2, @p3, 'Doris Dok', @p4)", z.Item1, z.Item2, z.Item3, z.Item4, New Date(2024, 1, 15))
+        Next
+        ' as the board fills it for the focused line
+        Dim f As New frmExterneDokumente
+        f.ExterneDokumente_Artikel("ART-1")
+        f.ExterneDokumente_Adresse("K-1")
+        f.ExterneDokumente_Formulare("T800000001")
+        Zeigen(f)
+
+        Assert.Equal({"Artikel ART-1", "Kunde K-1", "Auftrag T800000001"}, {f.xtpArtikel.Text, f.xtpKunde.Text, f.xtpFormular.Text})
+        Assert.Equal({"Zeichnung|Zeichnung ART-1.pdf|C:\Dokumente\Zeichnung ART-1.pdf"}, Zeilen(f.gvArtikel))
+        Assert.Equal({"Vertrag|Vertrag.docx|\\server\kunden\Vertrag.docx"}, Zeilen(f.gvKunde))
+        Assert.Equal({"Auftragsbestätigung|AB.pdf|C:\Formulare\AB.pdf", "Prüfplan||" & Dokument}, Zeilen(f.gvFormulare).OrderBy(Function(x) x))
+
+        f.gvFormulare.FocusedRowHandle = Enumerable.Range(0, f.gvFormulare.RowCount).First(Function(i) CStr(f.gvFormulare.GetRowCellValue(i, "Pfad")) = Dokument)
+        Zellknopf(f.RepositoryItemButtonEdit2)
+        Warten(Function() File.Exists(Notiz), 10)
+    End Sub
+
+    Private Shared Function Zeilen(v As GridView) As List(Of String)
+        Return Enumerable.Range(0, v.RowCount).Select(Function(i) String.Join("|", {"Bezeichnung", "Datei", "Pfad"}.Select(Function(c) CStr(v.GetRowCellValue(i, c))))).ToList
+    End Function
+#End Region
+
 End Class
