@@ -117,7 +117,7 @@ Public Class frmHierarchieReservierung
                 DBSRead(xTable, xSQL, Nothing, False, True)
 
                 If Not xTable Is Nothing Then
-                    xTable.Columns.Add("ID", GetType(Double)) : xTable.Columns.Add("ParentID", GetType(Double)) : xTable.Columns.Add("Ebene", GetType(Double))
+                    xTable.Columns.Add("ID", dtTreeView.Columns("ID").DataType) : xTable.Columns.Add("ParentID", GetType(Double)) : xTable.Columns.Add("Ebene", dtTreeView.Columns("Ebene").DataType)
                     For x As Integer = 0 To xTable.Rows.Count - 1
                         'Sondernr.-Liste wird hier einfach mit ID immer höher werdenden Zahlen versehen
                         iMaxID = iMaxID + 1 : xTable.Rows(x)("ID") = iMaxID : xTable.Rows(x)("ParentID") = -1 : xTable.Rows(x)("Ebene") = -1

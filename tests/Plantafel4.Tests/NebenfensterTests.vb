@@ -400,4 +400,56 @@ Public Class NebenfensterTests
     End Function
 #End Region
 
+#Region "Hierarchiebaum (P7-68)"
+    <Fact>
+    Public Sub P7_68_Baum_des_Auftrags_und_Einkauf_Bestand_des_fokussierten_Knotens()
+        ' the sold product, an assembly with a bought valve, a second part; picking store KL-1 holds an unreserved MAT-9
+        For Each z In {(0, 1, "ART-1", "Verkaufsartikel"), (1, 2, "BG-1", "Baugruppe"), (2, 3, "MAT-1", "Einkaufsartikel"), (3, 2, "MAT-2", "Einkaufsartikel")}
+            TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer, Art, Auftragsmenge, Einzelbedarf, Verfügbar, Ablieferung) VALUES ('T800000001', 1, @p0, @p1, @p2, @p3, 4, 2, 3, 0)", z.Item1, z.Item2, z.Item3, z.Item4)
+        Next
+        TestDb.Exec("INSERT INTO Reservierungen (Auftragsnummer, Auftragsposition, Position, Ebene, Artikelnummer) VALUES ('T800000001', 2, 0, 1, 'ART-2')")
+        For Each a In {"ART-1", "BG-1", "MAT-1", "MAT-2", "MAT-9"}
+            TestDb.Exec("INSERT INTO Artikelstamm (Artikelnummer, Bezeichnung1, Art) VALUES (@p0, @p1, 'Einkaufsartikel')", a, "Teil " & a)
+        Next
+        TestDb.Exec("INSERT INTO KommLager (Belegnummer, Position, Lagerort) VALUES ('T800000001', 1, 'KL-1')")
+        For Each z In {("MAT-9", "KL-1", 5.0), ("MAT-1", "KL-1", 2.0), ("MAT-1", "L01", 7.0)}
+            TestDb.Exec("INSERT INTO Lagerverwaltung (Artikelnummer, Lagerort, Menge) VALUES (@p0, @p1, @p2)", z.Item1, z.Item2, z.Item3)
+        Next
+        ' B-1 is ordered for this line, B-2 free, B-3 ordered for another order
+        For Each b In {"B-1", "B-2", "B-3"}
+            TestDb.Exec("INSERT INTO Bestellungen (Belegnummer, Position, Nummer, Lieferant, Artikelnummer, Bestellmenge, Rückstand) VALUES (@p0, 1, 'L-1', 'Hydro AG', 'MAT-1', 8, 8)", b)
+        Next
+        TestDb.Exec("INSERT INTO BestellungAuftrag (Belegnummer, Belegposition, Auftragsnummer, Auftragsposition, Menge) VALUES ('B-1', 1, 'T800000001', 1, 4), ('B-3', 1, 'T800000009', 1, 8)")
+        TestDb.Exec("INSERT INTO Einkaufsdaten (Nummer, EK_Sonstiges1) VALUES ('MAT-1', 'Rahmenvertrag')")
+
+        Dim f = Zeigen(New frmHierarchieReservierung("T800000001", 1))
+        Dim Knoten = f.tlAuftrag.GetNodeList
+        Assert.Equal({"ART-1", "BG-1", "MAT-1", "MAT-2", "MAT-9"}, Knoten.Select(Function(n) CStr(n("Artikelnummer"))).OrderBy(Function(x) x))
+        Dim Ventil = Knoten.Single(Function(n) CStr(n("Artikelnummer")) = "MAT-1")
+        Assert.Equal("BG-1", CStr(Ventil.ParentNode("Artikelnummer")))
+        Assert.Equal("KL-1", CStr(Knoten.Single(Function(n) CStr(n("Artikelnummer")) = "MAT-9")("Lagerort")))
+
+        ' the valve: its reservation with orders for the line, free orders, stock and purchase data
+        f.tlAuftrag.FocusedNode = Ventil
+        Dim v = f.Mainview
+        Assert.Equal(1, v.RowCount)
+        Assert.Equal({"MAT-1", "4", "2", "3"}, {"Artikelnummer", "Auftragsmenge", "Einzelbedarf", "Verfügbar"}.Select(Function(c) CStr(v.GetRowCellValue(0, c))))
+        Assert.Equal({"B-1"}, Detail(v, "BestellungZuAuftrag", "Belegnummer"))
+        Assert.Equal({"B-2"}, Detail(v, "BestellungenFrei", "Belegnummer"))
+        Assert.Equal({"KL-1=2", "L01=7"}, Detail(v, "Lagerbestand", "Lagerort", "Menge"))
+        Assert.Equal({"Rahmenvertrag"}, Detail(v, "Einkaufsdaten", "EK_Sonstiges1"))
+
+        ' stock on the picking store without reservation: the article's data and its stock
+        f.tlAuftrag.FocusedNode = Knoten.Single(Function(n) CStr(n("Artikelnummer")) = "MAT-9")
+        Assert.Equal("Teil MAT-9", CStr(v.GetRowCellValue(0, "Bezeichnung1")))
+        Assert.Equal({"KL-1=5"}, Detail(v, "Lagerbestand", "Lagerort", "Menge"))
+    End Sub
+
+    ''' <summary>The data rows of a master row's detail (relation), sorted (the purchase details are grouped by supplier).</summary>
+    Private Shared Function Detail(v As GridView, Relation As String, ParamArray Felder() As String) As List(Of String)
+        Dim d = CType(v.GetDetailView(0, v.GetRelationIndex(0, Relation)), GridView)
+        Return Enumerable.Range(0, d.DataRowCount).Select(Function(i) String.Join("=", Felder.Select(Function(c) CStr(d.GetRowCellValue(i, c))))).OrderBy(Function(x) x).ToList
+    End Function
+#End Region
+
 End Class
