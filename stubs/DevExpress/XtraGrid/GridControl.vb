@@ -222,6 +222,15 @@ Partial Public Class GridControl
         If cv IsNot Nothing AndAlso cv._table IsNot Nothing AndAlso cv._table.CanFocus Then cv._table.Focus()
     End Sub
 
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            For Each v In _views.Concat(ViewCollection).OfType(Of ColumnView).ToList
+                v.SetListSilently(Nothing)
+            Next
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
     Public Event ViewRegistered As ViewOperationEventHandler
     Public Event ViewRemoved As ViewOperationEventHandler
 

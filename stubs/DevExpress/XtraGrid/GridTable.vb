@@ -207,6 +207,7 @@ Friend Class GridTable
             End If
             Dim gv = TryCast(View.S, GridView)
             ColumnHeadersVisible = gv Is Nothing OrElse gv.OptionsView.ShowColumnHeaders
+            RowHeadersVisible = gv Is Nothing OrElse gv.OptionsView.ShowIndicator OrElse View.IsGrouped OrElse View.IsMasterRow(0)
             For i = 0 To _cols.Count - 1
                 Dim c = _cols(i), dc = Columns(i)
                 dc.HeaderText = c.GetCaption()

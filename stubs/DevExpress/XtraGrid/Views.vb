@@ -431,6 +431,7 @@ Public Class ColumnView
         _groupState.Clear()
         _expandAll = False
         _focusedRow = Nothing
+        _focused = GridControl.InvalidRowHandle
         If list IsNot Nothing AndAlso Columns.Count = 0 Then PopulateColumns(list.Table)
         _dirty = True
         LayoutChanged()
@@ -1070,7 +1071,7 @@ Public Class ColumnView
         If TypeOf EventView Is GridView Then CType(EventView, GridView).OnMasterRowCollapsed(Me, New CustomMasterRowEventArgs(GetRowHandle(d._masterRow), If(d._relation Is Nothing, -1, d._masterRow.Table.ChildRelations.IndexOf(d._relation))))
         LayoutChanged()
     End Sub
-    Private Sub SetListSilently(list As DataView)
+    Friend Sub SetListSilently(list As DataView)
         If _list IsNot Nothing Then RemoveHandler _list.ListChanged, AddressOf List_Changed
         _list = list
     End Sub
