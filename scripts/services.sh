@@ -15,7 +15,7 @@ export MDB_PORT TDS_PORT DB_NAME DB_USER DB_PASS MONO_REGISTRY_PATH
 
 services_install() {
   local need=()
-  for p in mono-complete xvfb xauth mariadb-server openssh-server; do
+  for p in mono-complete xvfb xauth mariadb-server openssh-server openssl; do
     dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
   done
   if [ ${#need[@]} -gt 0 ]; then
