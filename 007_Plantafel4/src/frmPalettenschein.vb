@@ -248,8 +248,8 @@ Public Class frmPalettenschein
                                             strSQL += "'" & SQLText(Database.NINS(dtScheine.Rows(s).Item("Kunde"))) & "',"
                                             strSQL += "'" & SQLText(Database.NINS(dtScheine.Rows(s).Item("InhaltMemo"))) & "',"
                                             strSQL += "'" & SQLText(Database.NINS(dtScheine.Rows(s).Item("KZ"))) & "',"
-                                            strSQL += CStr(Database.NIND(dtScheine.Rows(s).Item("Netto"))) & ","
-                                            strSQL += CStr(Database.NIND(dtScheine.Rows(s).Item("Brutto"))) & ","
+                                            strSQL += Str(Database.NIND(dtScheine.Rows(s).Item("Netto"))).Trim & ","
+                                            strSQL += Str(Database.NIND(dtScheine.Rows(s).Item("Brutto"))).Trim & ","
                                             strSQL += "'" & SQLText(Database.NINS(dtScheine.Rows(s).Item("Lieferschein"))) & "',"
 
                                             ' From HoechsteNr onward, DBNull is kept as SQL NULL
@@ -257,7 +257,7 @@ Public Class frmPalettenschein
                                             If IsDBNull(dtScheine.Rows(s).Item("HoechsteNr")) Then
                                                 strSQL += "NULL,"
                                             Else
-                                                strSQL += CStr(Database.NIND(dtScheine.Rows(s).Item("HoechsteNr"))) & ","
+                                                strSQL += Str(Database.NIND(dtScheine.Rows(s).Item("HoechsteNr"))).Trim & ","
                                             End If
 
                                             If IsDBNull(dtScheine.Rows(s).Item("Bestellung")) Then
@@ -306,7 +306,7 @@ Public Class frmPalettenschein
                                             If IsDBNull(dtScheine.Rows(s).Item("AnzahlLeergut")) Then
                                                 strSQL += "NULL,"
                                             Else
-                                                strSQL += CStr(Database.NIND(dtScheine.Rows(s).Item("AnzahlLeergut"))) & ","
+                                                strSQL += Str(Database.NIND(dtScheine.Rows(s).Item("AnzahlLeergut"))).Trim & ","
                                             End If
 
                                             If IsDBNull(dtScheine.Rows(s).Item("Gedruckt")) Then
