@@ -5,7 +5,7 @@ set -uo pipefail
 ROOT=$(cd "$(dirname "$0")" && pwd); cd "$ROOT"
 source scripts/services.sh
 services_install || exit 1
-export MONO_IOMAP=all LANG=${LANG:-C.UTF-8}
+export MONO_IOMAP=all LANG=${LANG:-C.UTF-8} DOTNET_CLI_UI_LANGUAGE=en VSLANG=1033
 dotnet build Plantafel4.sln -nologo -v q 2>&1 | tee "$RUN.build.log" | grep -E ' error |Warn|Error' | grep -v warning | tail -40
 rc=${PIPESTATUS[0]}
 [ "$rc" = 0 ] || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
