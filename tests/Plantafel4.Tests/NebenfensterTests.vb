@@ -64,15 +64,6 @@ Public Class NebenfensterTests
         Return d
     End Function
 
-    Private Shared Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 30)
-        Dim Ende = Now.AddSeconds(Sekunden)
-        While Not Bedingung() AndAlso Now < Ende
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.True(Bedingung(), "Zeit abgelaufen")
-    End Sub
-
     ''' <summary>Shows a window as the board does (the board shows them modally; here beside the test) and lets it settle.</summary>
     Private Shared Function Zeigen(Of T As Form)(f As T) As T
         f.Show()

@@ -82,3 +82,17 @@ Friend NotInheritable Class OffenerDialog
     End Function
 
 End Class
+
+''' <summary>Lets the UI thread work until the condition holds; fails the test after the given seconds.</summary>
+Friend Module Warteschleife
+
+    Friend Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 30)
+        Dim Ende = Now.AddSeconds(Sekunden)
+        While Not Bedingung() AndAlso Now < Ende
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(Bedingung(), "Zeit abgelaufen")
+    End Sub
+
+End Module

@@ -60,15 +60,6 @@ Public Class PlantafelTests
         End Get
     End Property
 
-    Private Shared Sub Warten(Bedingung As Func(Of Boolean), Optional Sekunden As Integer = 30)
-        Dim Ende = Now.AddSeconds(Sekunden)
-        While Not Bedingung() AndAlso Now < Ende
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.True(Bedingung(), "Zeit abgelaufen")
-    End Sub
-
     ''' <summary>Opens the board as Sub Main does and waits for the first refresh after the start timer.</summary>
     Private Function Öffnen() As frmPlantafelInternational
         Tafel = New frmPlantafelInternational
