@@ -1,4 +1,4 @@
-' 007 planning board (frmPlantafelInternational / frmPlantafel, P7-06 … P7-59, P7-10 … P7-12), opened as Sub Main
+﻿' 007 planning board (frmPlantafelInternational / frmPlantafel, P7-06 … P7-59, P7-10 … P7-12), opened as Sub Main
 ' opens it after a passed licence check: connected, LoginData set, _frmMain the window. Rows are made here.
 Imports System.IO
 Imports System.Reflection
@@ -491,7 +491,28 @@ Public Class PlantafelTests
     End Sub
 #End Region
 
-#Region "FTP (P7-10 … P7-12)"
+#Region "Schließen (P7-28)"
+    <Fact>
+    Public Sub P7_28_Schliessen_speichert_Last_Used_und_merkt_Layout_und_Ansicht()
+        Stammdaten()
+        Auftrag("T700000001")
+        Öffnen()
+        Ansicht.OptionsView.ShowGroupPanel = Not Ansicht.OptionsView.ShowGroupPanel
+        Dim Gruppenfeld = Ansicht.OptionsView.ShowGroupPanel
+        Dim Formular = Tafel.Name
+        Assert.Contains(Fenster(Sub() Tafel.Close(), DialogResult.Yes), Function(n) n.EndsWith("MessageBoxForm"))
+        Tafel = Nothing
+        Assert.NotEqual("", CStr(INIRead(IniPfad, "NavBar", "Expand", "")))
+        Dim Programm = Plantafel4.My.MyProject.Application.Info.ProductName
+        Assert.Equal(1, CInt(TestDb.Scalar("SELECT COUNT(*) FROM GridLayouts WHERE UserID = @p0 AND LayoutName = 'Last Used Paul Plan'", BenutzerID)))
+        Assert.Equal("Last Used Paul Plan", BAU_Layout4.BAULayout.GetLastLayoutName(BenutzerID, Programm, Formular, "gcPlantafel"))
+        Dim Status, Größe As Integer, Filter, Köpfe As Boolean, Gruppen = Not Gruppenfeld
+        BAU_Layout4.BAULayout.GetLastLayoutSettings(BenutzerID, Programm, Formular, "gcPlantafel", Status, Größe, Filter, Köpfe, Gruppen)
+        Assert.Equal(Gruppenfeld, Gruppen)
+    End Sub
+#End Region
+
+#Region "FTP (P7-10 … P7-13)"
     Private Sub FtpFelder(Server As SshdFixture, Kennwort As String, Fingerprint As String)
         Tafel.ceVerwenden.Checked = True
         Tafel.teServer.Text = Server.Host
@@ -542,16 +563,20 @@ Public Class PlantafelTests
     End Sub
 
     <Fact>
-    Public Sub P7_11_12_FTP_Einstellungen_gespeichert_und_wieder_gelesen()
+    Public Sub P7_11_13_FTP_Einstellungen_gespeichert_und_wieder_gelesen()
         Stammdaten()
         Öffnen()
         Link("FTP")
         Tafel.ceVerwenden.Checked = True
+        Assert.True(Tafel.teServer.Enabled)
         Tafel.teServer.Text = "sftp.example.test"
         Tafel.sePort.EditValue = 2222
         Tafel.teBenutzer.Text = "tafel"
         Tafel.teKennwort.Text = "Geh eim!"
-        Tafel.tePfad.Text = "/export/plan"
+        ' the remote path is normalised when the field is left
+        Tafel.tePfad.Text = "  export/plan/ "
+        GetType(Control).GetMethod("OnValidated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Tafel.tePfad, {EventArgs.Empty})
+        Assert.Equal("/export/plan", Tafel.tePfad.Text)
         Tafel.teFingerprint.Text = "SHA256:abc"
         Klick(Tafel.lblSpeichern)
         Assert.False(Tafel.groupFTP.Visible)
@@ -559,6 +584,7 @@ Public Class PlantafelTests
 
         Link("FTP")
         Tafel.ceVerwenden.Checked = False
+        Assert.False(Tafel.teServer.Enabled)
         For Each t In {Tafel.teServer, Tafel.teBenutzer, Tafel.teKennwort, Tafel.tePfad, Tafel.teFingerprint}
             t.Text = ""
         Next

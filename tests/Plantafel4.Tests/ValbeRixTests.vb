@@ -1,5 +1,6 @@
 ' Tests of 002 ValbeRix (module licences P2-01 … P2-11, start logon P7-05) against the SQL Server stand-in.
 ' The licence crypto refuses, so no licence can pass: the tests check the refusals and the jobs around them.
+Imports System.IO
 Imports System.Reflection
 Imports System.Runtime.InteropServices
 Imports ValbeRix
@@ -293,14 +294,16 @@ Public Class ValbeRixTests
 
 #End Region
 
-#Region "P7-05 Lizenzschritt beim Programmstart"
+#Region "P7-05 Lizenzschritt beim Programmstart, P7-04 Zeitmessung"
 
     <Fact>
     Public Sub Programmstart_OhneLizenz_EndetBeimSchliessenDesLizenzdialogs()
         Dim b64 = Function(n As String, v As String) "-sp_" & n & "=@@@" & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(v))
         Dim Args = String.Join(" ", {"Plantafel4.exe", b64("server", TestDb.Server), b64("datenbank", TestDb.Database), b64("benutzer", TestDb.User),
                                      b64("passwort", TestDb.Password), b64("wws_benutzerid", "7"), b64("wws_benutzername", "Maier"),
-                                     b64("firmenid", "001"), b64("firmenname", "Testfirma")})
+                                     b64("firmenid", "001"), b64("firmenname", "Testfirma"), "Zeiten=3"})
+        Dim Protokoll = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Zeitmessung3.log")
+        File.Delete(Protokoll)
         Dim Alt = X11.Fenster("Lizenz gefunden")   ' closed dialogs of this test process keep their X window
         Using p = Process.Start(New ProcessStartInfo("mono", Args) With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory})
             Try
@@ -319,6 +322,10 @@ Public Class ValbeRixTests
             End Try
         End Using
         Assert.Equal(0, Anzahl("SELECT COUNT(*) FROM Module_Mitarbeiter"))
+        ' P7-04: with Zeiten=3 the steps up to the licence logon are timed in Zeitmessung3.log
+        Dim Zeilen = File.ReadAllLines(Protokoll)
+        File.Delete(Protokoll)
+        Assert.Equal({"DatabaseConnect (Start)", "DatabaseConnect (Ende)", "UserLogin (Start)"}, Zeilen.Select(Function(z) z.Substring(z.IndexOf("] ") + 2)))
     End Sub
 
     ''' <summary>Finds a window of the display by its title and closes it like its close box (WM_DELETE_WINDOW).</summary>
