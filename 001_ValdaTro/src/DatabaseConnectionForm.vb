@@ -24,7 +24,7 @@ Public Class DatabaseConnectionForm
     Private ReadOnly btnCancel As New Button With {.Name = "btnCancel", .Text = "Abbrechen", .DialogResult = DialogResult.Cancel}
 
     ''' <summary>Angebotene Datenbanktypen (die der Verbindungsaufbau in DatabaseConnection kennt).</summary>
-    Private Shared ReadOnly Typen As EnumConnectionType() = {EnumConnectionType.SQLSERVER, EnumConnectionType.ACCESS}
+    Private Shared ReadOnly Typen As EnumConnectionType() = {EnumConnectionType.SQLSERVER, EnumConnectionType.ACCESS, EnumConnectionType.MySQL, EnumConnectionType.POSTGRESQL}
 
     Public Sub New()
         Text = "Datenbankverbindung"
@@ -45,7 +45,7 @@ Public Class DatabaseConnectionForm
         Knöpfe.Controls.AddRange({btnCancel, btnOK})
         Tabelle.Controls.Add(Knöpfe, 1, 7)
         Controls.Add(Tabelle)
-        cbTyp.Items.AddRange({"SQL Server", "Access"})
+        cbTyp.Items.AddRange({"SQL Server", "Access", "MySQL", "PostgreSQL"})
         AcceptButton = btnOK
         CancelButton = btnCancel
         AddHandler btnOK.Click, AddressOf btnOK_Click

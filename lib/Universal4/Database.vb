@@ -104,8 +104,12 @@ Namespace Universal4
                         Neu = New SqlConnection(csb.ConnectionString)
                     Case EnumConnectionType.ACCESS
                         Neu = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ServerOrFile & ";")
+                    Case EnumConnectionType.MySQL
+                        Neu = New MySqlConnector.MySqlConnection(New MySqlConnector.MySqlConnectionStringBuilder With {.Server = ServerOrFile, .Database = NINS(Database), .UserID = NINS(User), .Password = NINS(Password), .ApplicationName = AppName()}.ConnectionString)
+                    Case EnumConnectionType.POSTGRESQL
+                        Neu = New Npgsql.NpgsqlConnection(New Npgsql.NpgsqlConnectionStringBuilder With {.Host = ServerOrFile, .Database = NINS(Database), .Username = NINS(User), .Password = NINS(Password), .ApplicationName = AppName()}.ConnectionString)
                     Case Else
-                        ' MySQL, Oracle, PostgreSQL: kein Anbieter vorhanden
+                        ' Oracle: kein Anbieter für .NET Framework vorhanden
                         Return EnumConnectionType.NONE
                 End Select
                 Neu.Open()
@@ -168,8 +172,13 @@ Namespace Universal4
             Dim Par As IDbDataParameter
             If IstOleDb(Connection) Then
                 Par = New OleDbParameter(PName, Type)
-            Else
+            ElseIf Connection Is Nothing OrElse TypeOf Connection Is SqlConnection Then
                 Par = New SqlParameter(PName, SqlTyp(Type))
+            Else
+                ' MySQL, PostgreSQL: Parameter des Anbieters, Typ wie für SQL Server
+                Par = Connection.CreateCommand().CreateParameter()
+                Par.ParameterName = PName
+                Par.DbType = New SqlParameter(PName, SqlTyp(Type)).DbType
             End If
             If Size > 0 Then Par.Size = Size
             Par.Value = Value
@@ -236,7 +245,14 @@ Namespace Universal4
             Try
                 cmd = Befehl(Connection, SQL, Parameters, Nothing)
                 Dim da As Common.DbDataAdapter
-                If IstOleDb(Connection) Then da = New OleDbDataAdapter(DirectCast(cmd, OleDbCommand)) Else da = New SqlDataAdapter(DirectCast(cmd, SqlCommand))
+                If IstOleDb(Connection) Then
+                    da = New OleDbDataAdapter(DirectCast(cmd, OleDbCommand))
+                ElseIf TypeOf cmd Is SqlCommand Then
+                    da = New SqlDataAdapter(DirectCast(cmd, SqlCommand))
+                Else
+                    da = Common.DbProviderFactories.GetFactory(DirectCast(Connection, Common.DbConnection)).CreateDataAdapter()
+                    da.SelectCommand = DirectCast(cmd, Common.DbCommand)
+                End If
                 Using da
                     da.Fill(Table)
                 End Using

@@ -52,4 +52,26 @@ Public Class Universal4DbTests
         Assert.False(DBSRead(dt, "SELECT * FROM U4_Fehlt"))
     End Sub
 
+    <Fact>
+    Public Sub DBConnect_MySQL_liest_und_schreibt_mit_Parametern_des_Anbieters()
+        TestDb.Exec("DROP TABLE IF EXISTS U4_MySql")
+        TestDb.Exec("CREATE TABLE U4_MySql (ID int NOT NULL, Name nvarchar(50) NULL, Datum datetime NULL)")
+        ' MariaDB itself, on its default port, as a MySQL server
+        Dim Verbindung As IDbConnection = Nothing
+        Assert.Equal(EnumConnectionType.NONE, DBConnect(Verbindung, "127.0.0.1", TestDb.Database, TestDb.User, "falsch", EnumConnectionType.MySQL))
+        Assert.Equal(EnumConnectionType.MySQL, DBConnect(Verbindung, "127.0.0.1", TestDb.Database, TestDb.User, TestDb.Password, EnumConnectionType.MySQL))
+        Dim Neu As New ArrayList
+        DBParameterAdd(Verbindung, Neu, 7, "ID", OleDbType.Integer)
+        DBParameterAdd(Verbindung, Neu, "Ölpumpe", "Name", OleDbType.VarChar, 50)
+        DBParameterAdd(Verbindung, Neu, New Date(2025, 1, 2, 3, 4, 5), "Datum", OleDbType.DBTimeStamp)
+        DBInsert(Verbindung, "U4_MySql", Neu)
+        Dim Filter As New ArrayList
+        DBParameterAdd(Verbindung, Filter, 7, "ID", OleDbType.Integer)
+        Dim dt As DataTable = Nothing
+        Assert.True(DBRead(Verbindung, dt, "SELECT Name, Datum FROM U4_MySql WHERE ID = " & DBParameter(Filter).ValueList, Filter))
+        Assert.Equal("Ölpumpe", NINS(dt.Rows.Cast(Of DataRow).Single()("Name")))
+        Assert.Equal(New Date(2025, 1, 2, 3, 4, 5), NINT(dt.Rows(0)("Datum"), Nothing, EnumTimeType.DateTime))
+        Verbindung.Dispose()
+    End Sub
+
 End Class
