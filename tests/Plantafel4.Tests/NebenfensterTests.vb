@@ -1,4 +1,4 @@
-' 007 secondary windows of the board (P7-60 … P7-68, P7-09), opened as the board opens them after a passed
+﻿' 007 secondary windows of the board (P7-60 … P7-68, P7-09), opened as the board opens them after a passed
 ' licence check: connected, LoginData set. Rows are made here.
 Imports System.IO
 Imports System.Reflection
@@ -72,11 +72,6 @@ Public Class NebenfensterTests
     End Function
 
     ''' <summary>The click on a cell's editor button as the grid hands it on: the repository item's ButtonClick.</summary>
-    Private Shared Sub Zellknopf(r As RepositoryItemButtonEdit, Optional Index As Integer = 0)
-        Dim d = CType(GetType(RepositoryItemButtonEdit).GetField("ButtonClickEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(r), [Delegate])
-        d.DynamicInvoke(r, New ButtonPressedEventArgs(r.Buttons(Index)))
-    End Sub
-
     Private Shared Function Werte(v As GridView, Feld As String) As List(Of String)
         Return Enumerable.Range(0, v.RowCount).Select(Function(i) CStr(v.GetRowCellValue(v.GetVisibleRowHandle(i), Feld))).ToList
     End Function
@@ -233,7 +228,7 @@ Public Class NebenfensterTests
                                       OffenerDialog.Beantworten("Speichern", "OK")
                                       OffenerDialog.Klicken(d, "Speichern")
                                   End Sub)
-        Zellknopf(Tafel.repPalettenscheine, 1)
+        Zellklick(Tafel.gvPlantafel, "Palettenscheine")
         Assert.Equal({"S-1=False/", "S-2=True/T800000001", "S-3=False/T900000009"}, Gesehen)
 
         Dim Platzhalter = Function(Nr As String) TestDb.Scalar("SELECT Inhalt FROM Palette WHERE Nummer = @p0 AND Feld = 'Platzhalter.Reservierung_Plantafel'", Nr)
@@ -382,7 +377,8 @@ Public Class NebenfensterTests
         Assert.Equal({"Auftragsbestätigung|AB.pdf|C:\Formulare\AB.pdf", "Prüfplan||" & Dokument}, Zeilen(f.gvFormulare).OrderBy(Function(x) x))
 
         f.gvFormulare.FocusedRowHandle = Enumerable.Range(0, f.gvFormulare.RowCount).First(Function(i) CStr(f.gvFormulare.GetRowCellValue(i, "Pfad")) = Dokument)
-        Zellknopf(f.RepositoryItemButtonEdit2)
+        f.xtcExtDok.SelectedTabPage = f.xtpFormular
+        Zellklick(f.gvFormulare, "Pfad")
         Warten(Function() File.Exists(Notiz), 10)
     End Sub
 

@@ -96,3 +96,17 @@ Friend Module Warteschleife
     End Sub
 
 End Module
+
+''' <summary>Clicks as the user does in a grid's table.</summary>
+Friend Module Gitterklick
+
+    ''' <summary>Into the focused row's cell of the field, X pixels from its left edge; without X on the cell's rightmost button.</summary>
+    Friend Sub Zellklick(v As DevExpress.XtraGrid.Views.Grid.GridView, Feld As String, Optional X As Integer = -1)
+        Application.DoEvents()
+        Dim Tabelle = v.GridControl.Controls.OfType(Of DataGridView).First(Function(t) t.Visible)
+        Dim Spalte = Tabelle.Columns(v.VisibleColumns.IndexOf(v.Columns(Feld)))
+        Dim e As New DataGridViewCellMouseEventArgs(Spalte.Index, v.GetVisibleIndex(v.FocusedRowHandle), If(X < 0, Spalte.Width - 5, X), 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Tabelle, {e})
+    End Sub
+
+End Module

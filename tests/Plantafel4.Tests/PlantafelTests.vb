@@ -286,7 +286,7 @@ Public Class PlantafelTests
     End Sub
 
     <Fact>
-    Public Sub P7_18_Fokussierte_Zeile_zeigt_ihre_Bestellungen()
+    Public Sub P7_18_19_Fokussierte_Zeile_zeigt_ihre_Bestellungen_Klick_oeffnet_die_Kurzansicht()
         Stammdaten()
         Auftrag("T700000001")
         Auftrag("T700000002")
@@ -298,6 +298,10 @@ Public Class PlantafelTests
         Dim dt = CType(Tafel.repBestellungen.DataSource, DataTable)
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal({"B-1", "Hydro AG", "6", "5", "3"}, {CStr(dt.Rows(0)("Belegnummer")), CStr(dt.Rows(0)("Lieferant")), CStr(dt.Rows(0)("Zugeteilte Menge")), CStr(dt.Rows(0)("Rückstand")), CStr(dt.Rows(0)("Geliefert"))})
+        ' P7-19: the cell's drop-down lists them; a click on the order opens its short view
+        Zellklick(Ansicht, "Bestellungen")
+        Warten(Function() Tafel.repViewBestellungen.GridControl IsNot Nothing AndAlso Tafel.repViewBestellungen.GridControl.FindForm.Visible)
+        Assert.Contains(Fenster(Sub() Zellklick(Tafel.repViewBestellungen, "Belegnummer", 5)), Function(n) n.EndsWith("frmBestellungShortView"))
         Fokus("T700000002")
         Assert.Equal(0, CType(Tafel.repBestellungen.DataSource, DataTable).Rows.Count)
     End Sub

@@ -38,6 +38,11 @@ Public Class RepositoryItemButtonEdit
     Public ReadOnly Property Buttons As New EditorButtonCollection
     Public Event ButtonClick As ButtonPressedEventHandler
     Public Property TextEditStyle As TextEditStyles
+
+    ''' <summary>A button of a grid cell that shows this editor was clicked.</summary>
+    Friend Sub RaiseButtonClick(sender As Object, b As EditorButton)
+        RaiseEvent ButtonClick(sender, New ButtonPressedEventArgs(b))
+    End Sub
 End Class
 
 Public Class RepositoryItemCalcEdit

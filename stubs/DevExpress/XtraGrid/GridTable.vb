@@ -3,6 +3,8 @@ Imports System.ComponentModel
 Imports DevExpress.Data
 Imports DevExpress.Utils
 Imports DevExpress.XtraEditors
+Imports DevExpress.XtraEditors.Controls
+Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraGrid.Columns
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraGrid.Views.Card
@@ -356,6 +358,57 @@ Friend Class GridTable
         Dim gv = TryCast(View.EventView, GridView)
         Dim c = _cols(e.ColumnIndex)
         If gv IsNot Nothing AndAlso View.IsDataRow(h) Then gv.OnRowCellClick(View, New RowCellClickEventArgs(New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, 0), h, c, View.GetRowCellValue(h, c)))
+        If e.Button <> MouseButtons.Left OrElse Not View.IsDataRow(h) Then Return
+        For Each b In CellButtons(c, Columns(e.ColumnIndex).Width)
+            If Not b.Value.Contains(e.X, e.Y) Then Continue For
+            If TypeOf c.ColumnEdit Is RepositoryItemGridLookUpEdit Then
+                ShowLookUp(CType(c.ColumnEdit, RepositoryItemGridLookUpEdit), e.ColumnIndex, e.RowIndex)
+            Else
+                CType(c.ColumnEdit, RepositoryItemButtonEdit).RaiseButtonClick(Me, b.Key)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The drop-down of a grid lookup cell: its view over the lookup's rows under the cell, closed when it loses the focus.</summary>
+    Private Sub ShowLookUp(r As RepositoryItemGridLookUpEdit, ColumnIndex As Integer, RowIndex As Integer)
+        If r.PopupView Is Nothing Then Return
+        Dim Zelle = GetCellDisplayRectangle(ColumnIndex, RowIndex, False)
+        Dim Popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
+            .Size = If(r.PopupFormSize.IsEmpty, New Size(Math.Max(Zelle.Width, 300), 200), r.PopupFormSize), .Location = PointToScreen(New Point(Zelle.Left, Zelle.Bottom))}
+        Dim Liste As New GridControl With {.Dock = DockStyle.Fill}
+        Liste.MainView = r.PopupView
+        Liste.DataSource = r.DataSource
+        Popup.Controls.Add(Liste)
+        AddHandler Popup.Deactivate, Sub() If Not Popup.IsDisposed Then Popup.BeginInvoke(New Action(AddressOf Popup.Close))
+        Popup.Show(FindForm())
+    End Sub
+
+    ''' <summary>The visible buttons of a ButtonEdit column and where they stand in a cell of that width, at its right edge.</summary>
+    Private Function CellButtons(c As GridColumn, Width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
+        Dim res As New List(Of KeyValuePair(Of EditorButton, Rectangle))
+        Dim r = TryCast(c.ColumnEdit, RepositoryItemButtonEdit)
+        If r Is Nothing Then Return res
+        Dim x = Width - 1
+        For Each b In r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).Reverse()
+            Dim w = If(String.IsNullOrEmpty(b.Caption), 18, TextRenderer.MeasureText(b.Caption, Font).Width + 8)
+            x -= w
+            res.Insert(0, New KeyValuePair(Of EditorButton, Rectangle)(b, New Rectangle(x, 1, w, RowTemplate.Height - 3)))
+        Next
+        Return res
+    End Function
+
+    Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
+        MyBase.OnCellPainting(e)
+        If View Is Nothing OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= _cols.Count OrElse Not View.IsDataRow(HandleAt(e.RowIndex)) Then Return
+        Dim Knöpfe = CellButtons(_cols(e.ColumnIndex), e.CellBounds.Width)
+        If Knöpfe.Count = 0 Then Return
+        e.Paint(e.ClipBounds, DataGridViewPaintParts.All)
+        For Each b In Knöpfe
+            Dim r = b.Value
+            r.Offset(e.CellBounds.Location)
+            ButtonRenderer.DrawButton(e.Graphics, r, If(String.IsNullOrEmpty(b.Key.Caption), "...", b.Key.Caption), Font, False, VisualStyles.PushButtonState.Normal)
+        Next
+        e.Handled = True
     End Sub
 
     Protected Overrides Sub OnColumnHeaderMouseClick(e As DataGridViewCellMouseEventArgs)
