@@ -2,7 +2,7 @@ Imports DevExpress.XtraEditors.Controls
 
 ''' <summary>
 ''' Eigene Eingabeaufforderung von ValdaTro: zeigt den Text mit einem Eingabefeld (vorbelegt mit
-''' DefaultResponse) und gibt bei OK die Eingabe zurück, bei Abbrechen einen leeren Text.
+''' DefaultResponse) und gibt bei OK die Eingabe zurück, bei Abbrechen Nothing.
 ''' </summary>
 Public Class InputBox
 
@@ -24,7 +24,7 @@ Public Class InputBox
             If MaxLength > 0 Then frm.Eingabe.MaxLength = MaxLength
             frm.ActiveControl = frm.Eingabe
             If frm.ShowDialog() = DialogResult.OK Then Return frm.Eingabe.Text
-            Return ""
+            Return Nothing
         End Using
     End Function
 

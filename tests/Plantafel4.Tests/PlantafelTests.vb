@@ -364,6 +364,13 @@ Public Class PlantafelTests
         Link("Layout")
         Assert.True(Tafel.btnSpeichern.Visible)
 
+        ' the name dialog cancelled: nothing saved
+        Dim Vorher = Liste()
+        OffenerDialog.Beantworten("Layout Speichern", "Abbrechen")
+        Tafel.btnSpeichern.PerformClick()
+        Assert.Equal(Vorher, Liste())
+        Assert.Equal(Vorher.Count, CInt(TestDb.Scalar("SELECT COUNT(*) FROM GridLayouts WHERE UserID = @p0", BenutzerID)))
+
         ' the user's view: customer name 2 hidden, saved under a name
         Ansicht.Columns("Kunde-Name2").Visible = False
         OffenerDialog.Beantworten("Layout Speichern", "OK", Sub(f) f.Controls.Find("txtEingabe", True)(0).Text = "Meine Sicht")
