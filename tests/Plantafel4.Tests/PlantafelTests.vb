@@ -261,9 +261,10 @@ Public Class PlantafelTests
     End Sub
 
     <Fact>
-    Public Sub P7_17_Bemerkung_im_Grid_wird_eingefuegt_dann_geaendert_und_wieder_geladen()
+    Public Sub P7_17_Bemerkung_und_Termintyp_im_Grid_eingefuegt_geaendert_und_wieder_geladen()
         Stammdaten()
         Auftrag("T700000001")
+        INIWrite(IniPfad, "TERMINTYP", "Typen", "Allgemein;Montage")
         Öffnen()
         Dim Anzahl = Function(Typ As String) CInt(TestDb.Scalar("SELECT COUNT(*) FROM BemerkungenAuftrag WHERE Auftragsnummer = 'T700000001' AND Auftragsposition = 1 AND Artikelnummer = 'ART-1' AND Kundennummer = 'K-1' AND Programmtyp = @p0", Typ))
         Dim Text = Function(Typ As String) CStr(TestDb.Scalar("SELECT Bemerkung FROM BemerkungenAuftrag WHERE Auftragsnummer = 'T700000001' AND Programmtyp = @p0", Typ))
@@ -280,9 +281,20 @@ Public Class PlantafelTests
         Assert.Equal(1, Anzahl("Plantafel_Bem2"))
         Assert.Equal("Material da", Text("Plantafel"))
 
+        ' the deadline type is not typed but chosen from the types of the settings
+        Ansicht.Columns("Bemerkung_TerminTyp").Visible = True
+        Fokus("T700000001")
+        Zellklick(Ansicht, "Bemerkung_TerminTyp")
+        Dim Typen = Application.OpenForms.Cast(Of Form).Last.Controls.OfType(Of ListBox).Single
+        Assert.Equal({"Allgemein", "Montage"}, Typen.Items.Cast(Of String))
+        Typen.SelectedIndex = 1
+        Klick(Typen)
+        Assert.Equal("Montage", Text("Plantafel_TerminTyp"))
+
         Aktualisieren()
         Assert.Equal("Material da", CStr(Wert("T700000001", "Bemerkung")))
         Assert.Equal("Lackieren", CStr(Wert("T700000001", "Bemerkung2")))
+        Assert.Equal("Montage", CStr(Wert("T700000001", "Bemerkung_TerminTyp")))
     End Sub
 
     <Fact>

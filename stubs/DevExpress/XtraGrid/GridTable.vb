@@ -268,6 +268,9 @@ Friend Class GridTable
     Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
         MyBase.OnCellBeginEdit(e)
         If View Is Nothing OrElse Not View.IsDataRow(HandleAt(e.RowIndex)) OrElse e.ColumnIndex >= _cols.Count OrElse Not View.CanEdit(_cols(e.ColumnIndex)) Then e.Cancel = True
+        ' an editor without a text field is used through its buttons only
+        Dim r = If(e.ColumnIndex < _cols.Count, TryCast(_cols(e.ColumnIndex).ColumnEdit, RepositoryItemButtonEdit), Nothing)
+        If r IsNot Nothing AndAlso r.TextEditStyle = TextEditStyles.DisableTextEditor Then e.Cancel = True
     End Sub
 
     Protected Overrides Sub OnCurrentCellDirtyStateChanged(e As EventArgs)
@@ -363,33 +366,59 @@ Friend Class GridTable
             If Not b.Value.Contains(e.X, e.Y) Then Continue For
             If TypeOf c.ColumnEdit Is RepositoryItemGridLookUpEdit Then
                 ShowLookUp(CType(c.ColumnEdit, RepositoryItemGridLookUpEdit), e.ColumnIndex, e.RowIndex)
+            ElseIf TypeOf c.ColumnEdit Is RepositoryItemComboBox Then
+                ShowItems(c, h, e.ColumnIndex, e.RowIndex)
             Else
                 CType(c.ColumnEdit, RepositoryItemButtonEdit).RaiseButtonClick(Me, b.Key)
             End If
         Next
     End Sub
 
-    ''' <summary>The drop-down of a grid lookup cell: its view over the lookup's rows under the cell, closed when it loses the focus.</summary>
+    ''' <summary>The drop-down of a grid lookup cell: its view over the lookup's rows.</summary>
     Private Sub ShowLookUp(r As RepositoryItemGridLookUpEdit, ColumnIndex As Integer, RowIndex As Integer)
         If r.PopupView Is Nothing Then Return
-        Dim Zelle = GetCellDisplayRectangle(ColumnIndex, RowIndex, False)
-        Dim Popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
-            .Size = If(r.PopupFormSize.IsEmpty, New Size(Math.Max(Zelle.Width, 300), 200), r.PopupFormSize), .Location = PointToScreen(New Point(Zelle.Left, Zelle.Bottom))}
         Dim Liste As New GridControl With {.Dock = DockStyle.Fill}
         Liste.MainView = r.PopupView
         Liste.DataSource = r.DataSource
-        Popup.Controls.Add(Liste)
-        AddHandler Popup.Deactivate, Sub() If Not Popup.IsDisposed Then Popup.BeginInvoke(New Action(AddressOf Popup.Close))
-        Popup.Show(FindForm())
+        DropDown(Liste, ColumnIndex, RowIndex, If(r.PopupFormSize.IsEmpty, New Size(300, 200), r.PopupFormSize))
     End Sub
 
-    ''' <summary>The visible buttons of a ButtonEdit column and where they stand in a cell of that width, at its right edge.</summary>
+    ''' <summary>The drop-down of a combo box cell that can be edited: its items; the one clicked is the cell's new value.</summary>
+    Private Sub ShowItems(c As GridColumn, h As Integer, ColumnIndex As Integer, RowIndex As Integer)
+        If Not View.CanEdit(c) Then Return
+        Dim ic = TryCast(c.ColumnEdit, RepositoryItemImageComboBox)
+        Dim Einträge = If(ic IsNot Nothing, ic.Items.Select(Function(i) New KeyValuePair(Of String, Object)(If(i.Description, Convert.ToString(i.Value)), i.Value)),
+                          CType(c.ColumnEdit, RepositoryItemComboBox).Items.Select(Function(i) New KeyValuePair(Of String, Object)(Convert.ToString(i), i))).ToList
+        Dim Liste As New ListBox With {.Dock = DockStyle.Fill, .IntegralHeight = False}
+        Liste.Items.AddRange(Einträge.Select(Function(i) CObj(i.Key)).ToArray)
+        Dim Popup = DropDown(Liste, ColumnIndex, RowIndex, New Size(150, Math.Min(200, 8 + Liste.ItemHeight * Einträge.Count)))
+        AddHandler Liste.Click, Sub()
+                                    If Liste.SelectedIndex < 0 Then Return
+                                    View.EditCell(h, c, Einträge(Liste.SelectedIndex).Value)
+                                    Popup.Close()
+                                End Sub
+    End Sub
+
+    ''' <summary>A window under the cell, at least as wide as the cell, holding the content; it closes when it loses the focus.</summary>
+    Private Function DropDown(Inhalt As Control, ColumnIndex As Integer, RowIndex As Integer, Größe As Size) As Form
+        Dim Zelle = GetCellDisplayRectangle(ColumnIndex, RowIndex, False)
+        Dim Popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
+            .Size = New Size(Math.Max(Zelle.Width, Größe.Width), Größe.Height), .Location = PointToScreen(New Point(Zelle.Left, Zelle.Bottom))}
+        Popup.Controls.Add(Inhalt)
+        AddHandler Popup.Deactivate, Sub() If Not Popup.IsDisposed Then Popup.BeginInvoke(New Action(AddressOf Popup.Close))
+        Popup.Show(FindForm())
+        Return Popup
+    End Function
+
+    ''' <summary>The visible buttons of a ButtonEdit column (a combo box has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
     Private Function CellButtons(c As GridColumn, Width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim res As New List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim r = TryCast(c.ColumnEdit, RepositoryItemButtonEdit)
         If r Is Nothing Then Return res
         Dim x = Width - 1
-        For Each b In r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).Reverse()
+        Dim Knöpfe = r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).ToList
+        If Knöpfe.Count = 0 AndAlso TypeOf r Is RepositoryItemComboBox AndAlso View.CanEdit(c) Then Knöpfe.Add(New EditorButton(ButtonPredefines.Combo))
+        For Each b In Knöpfe.AsEnumerable.Reverse()
             Dim w = If(String.IsNullOrEmpty(b.Caption), 18, TextRenderer.MeasureText(b.Caption, Font).Width + 8)
             x -= w
             res.Insert(0, New KeyValuePair(Of EditorButton, Rectangle)(b, New Rectangle(x, 1, w, RowTemplate.Height - 3)))
@@ -406,7 +435,7 @@ Friend Class GridTable
         For Each b In Knöpfe
             Dim r = b.Value
             r.Offset(e.CellBounds.Location)
-            ButtonRenderer.DrawButton(e.Graphics, r, If(String.IsNullOrEmpty(b.Key.Caption), "...", b.Key.Caption), Font, False, VisualStyles.PushButtonState.Normal)
+            ButtonRenderer.DrawButton(e.Graphics, r, If(String.IsNullOrEmpty(b.Key.Caption), If(b.Key.Kind = ButtonPredefines.Combo, "v", "..."), b.Key.Caption), Font, False, VisualStyles.PushButtonState.Normal)
         Next
         e.Handled = True
     End Sub
