@@ -383,21 +383,26 @@ Public Class PlantafelTests
         Assert.Equal(Vorher, Liste())
         Assert.Equal(Vorher.Count, CInt(TestDb.Scalar("SELECT COUNT(*) FROM GridLayouts WHERE UserID = @p0", BenutzerID)))
 
-        ' the user's view: customer name 2 hidden, saved under a name
-        Ansicht.Columns("Kunde-Name2").Visible = False
+        ' the user's view: the first three columns only, saved under a name
+        For Each c In Ansicht.VisibleColumns.Skip(3).ToList
+            c.Visible = False
+        Next
         OffenerDialog.Beantworten("Layout Speichern", "OK", Sub(f) f.Controls.Find("txtEingabe", True)(0).Text = "Meine Sicht")
         Tafel.btnSpeichern.PerformClick()
         Assert.Contains("Meine Sicht", Liste())
         Assert.Equal(1, CInt(TestDb.Scalar("SELECT COUNT(*) FROM GridLayouts WHERE UserID = @p0 AND LayoutName = 'Meine Sicht'", BenutzerID)))
 
-        ' applied from the list
-        Ansicht.Columns("Kunde-Name2").Visible = True
-        Tafel.ListBoxControl1.SelectedItem = "Meine Sicht"
-        Klick(Tafel.ListBoxControl1)
-        Assert.False(Ansicht.Columns("Kunde-Name2").Visible)
+        ' applied from the list, also while the table shows its last columns
         Tafel.ListBoxControl1.SelectedItem = "STANDARDLAYOUT"
         Klick(Tafel.ListBoxControl1)
         Assert.True(Ansicht.Columns("Kunde-Name2").Visible)
+        Ansicht.FocusedColumn = Ansicht.VisibleColumns.Last
+        Application.DoEvents()
+        Tafel.ListBoxControl1.SelectedItem = "Meine Sicht"
+        Klick(Tafel.ListBoxControl1)
+        Assert.Equal(3, Ansicht.VisibleColumns.Count)
+        Tafel.Refresh()
+        Assert.True(Tafel.Visible)
 
         Tafel.ListBoxControl1.SelectedItem = "Meine Sicht"
         Tafel.btnLöschen.PerformClick()

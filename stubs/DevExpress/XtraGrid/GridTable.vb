@@ -161,6 +161,7 @@ End Class
 Friend Class GridTable
     Inherits DataGridView
 
+    Private Shared ReadOnly FirstShownColumn As Reflection.FieldInfo = GetType(DataGridView).GetField("first_col_index", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
     Private ReadOnly _grid As GridControl
     Private _cols As New List(Of GridColumn)
     Private _syncing As Boolean
@@ -200,6 +201,10 @@ Friend Class GridTable
             If Not vc.SequenceEqual(_cols) OrElse vc.Any(Function(c) CBool(IsCheck(c)) <> TypeOf Columns(_cols.IndexOf(c)) Is DataGridViewCheckBoxColumn) Then
                 RowCount = 0
                 Columns.Clear()
+                ' Mono's table keeps the index of its first shown column when the columns change and then paints past
+                ' the new ones: back to the left edge
+                HorizontalScrollingOffset = 0
+                If FirstShownColumn IsNot Nothing Then FirstShownColumn.SetValue(Me, 0)
                 For Each c In vc
                     Dim dc As DataGridViewColumn = If(IsCheck(c), CType(New DataGridViewCheckBoxColumn, DataGridViewColumn), New DataGridViewTextBoxColumn)
                     dc.SortMode = DataGridViewColumnSortMode.Programmatic
@@ -368,6 +373,8 @@ Friend Class GridTable
                 ShowLookUp(CType(c.ColumnEdit, RepositoryItemGridLookUpEdit), e.ColumnIndex, e.RowIndex)
             ElseIf TypeOf c.ColumnEdit Is RepositoryItemComboBox Then
                 ShowItems(c, h, e.ColumnIndex, e.RowIndex)
+            ElseIf TypeOf c.ColumnEdit Is RepositoryItemMemoExEdit Then
+                ShowMemo(c, h, e.ColumnIndex, e.RowIndex)
             Else
                 CType(c.ColumnEdit, RepositoryItemButtonEdit).RaiseButtonClick(Me, b.Key)
             End If
@@ -399,6 +406,13 @@ Friend Class GridTable
                                 End Sub
     End Sub
 
+    ''' <summary>The drop-down of a memo cell: its whole text on several lines; an edited text is the cell's new value when it closes.</summary>
+    Private Sub ShowMemo(c As GridColumn, h As Integer, ColumnIndex As Integer, RowIndex As Integer)
+        Dim Alt = Convert.ToString(View.GetRowCellValue(h, c))
+        Dim Memo As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Text = Alt, .ReadOnly = c.ColumnEdit.ReadOnly OrElse Not View.CanEdit(c)}
+        AddHandler DropDown(Memo, ColumnIndex, RowIndex, New Size(300, 150)).FormClosed, Sub() If Not Memo.ReadOnly AndAlso Memo.Text <> Alt Then View.EditCell(h, c, Memo.Text)
+    End Sub
+
     ''' <summary>A window under the cell, at least as wide as the cell, holding the content; it closes when it loses the focus.</summary>
     Private Function DropDown(Inhalt As Control, ColumnIndex As Integer, RowIndex As Integer, Größe As Size) As Form
         Dim Zelle = GetCellDisplayRectangle(ColumnIndex, RowIndex, False)
@@ -410,14 +424,14 @@ Friend Class GridTable
         Return Popup
     End Function
 
-    ''' <summary>The visible buttons of a ButtonEdit column (a combo box has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
+    ''' <summary>The visible buttons of a ButtonEdit column (a combo box or memo has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
     Private Function CellButtons(c As GridColumn, Width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim res As New List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim r = TryCast(c.ColumnEdit, RepositoryItemButtonEdit)
         If r Is Nothing Then Return res
         Dim x = Width - 1
         Dim Knöpfe = r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).ToList
-        If Knöpfe.Count = 0 AndAlso TypeOf r Is RepositoryItemComboBox AndAlso View.CanEdit(c) Then Knöpfe.Add(New EditorButton(ButtonPredefines.Combo))
+        If Knöpfe.Count = 0 AndAlso ((TypeOf r Is RepositoryItemComboBox AndAlso View.CanEdit(c)) OrElse TypeOf r Is RepositoryItemMemoExEdit) Then Knöpfe.Add(New EditorButton(ButtonPredefines.Combo))
         For Each b In Knöpfe.AsEnumerable.Reverse()
             Dim w = If(String.IsNullOrEmpty(b.Caption), 18, TextRenderer.MeasureText(b.Caption, Font).Width + 8)
             x -= w
