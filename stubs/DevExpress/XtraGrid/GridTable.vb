@@ -186,7 +186,14 @@ Friend Class GridTable
         View = v
         If v IsNot Nothing Then v._table = Me
         _cols = New List(Of GridColumn)
-        Columns.Clear()
+        ClearColumns(Me)
+    End Sub
+
+    ''' <summary>Removes the columns of a table. Mono's table keeps the index of its first shown column and then paints past the new ones: back to the left edge.</summary>
+    Friend Shared Sub ClearColumns(Table As DataGridView)
+        Table.Columns.Clear()
+        Table.HorizontalScrollingOffset = 0
+        If FirstShownColumn IsNot Nothing Then FirstShownColumn.SetValue(Table, 0)
     End Sub
 
     ''' <summary>Rebuilds the columns when the view's visible columns changed, then the row count and the current cell.</summary>
@@ -200,11 +207,7 @@ Friend Class GridTable
             Dim vc = View.GetVisibleColumns()
             If Not vc.SequenceEqual(_cols) OrElse vc.Any(Function(c) CBool(IsCheck(c)) <> TypeOf Columns(_cols.IndexOf(c)) Is DataGridViewCheckBoxColumn) Then
                 RowCount = 0
-                Columns.Clear()
-                ' Mono's table keeps the index of its first shown column when the columns change and then paints past
-                ' the new ones: back to the left edge
-                HorizontalScrollingOffset = 0
-                If FirstShownColumn IsNot Nothing Then FirstShownColumn.SetValue(Me, 0)
+                ClearColumns(Me)
                 For Each c In vc
                     Dim dc As DataGridViewColumn = If(IsCheck(c), CType(New DataGridViewCheckBoxColumn, DataGridViewColumn), New DataGridViewTextBoxColumn)
                     dc.SortMode = DataGridViewColumnSortMode.Programmatic

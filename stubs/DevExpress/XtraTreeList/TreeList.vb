@@ -270,7 +270,7 @@ Public Class TreeList
         _Spalten = Columns.Where(Function(c) c.Visible).OrderBy(Function(c) If(c.VisibleIndex < 0, Integer.MaxValue, c.VisibleIndex)).ToList()
         _Baut = True
         Try
-            _Gitter.Columns.Clear()
+            XtraGrid.GridTable.ClearColumns(_Gitter)
             For Each c As TreeListColumn In _Spalten
                 _Gitter.Columns.Add(New DataGridViewTextBoxColumn() With {.HeaderText = If(String.IsNullOrEmpty(c.Caption), c.FieldName, c.Caption), .Name = c.Name, .Width = Math.Max(c.Width, 20), .Tag = c, .SortMode = DataGridViewColumnSortMode.NotSortable})
             Next
