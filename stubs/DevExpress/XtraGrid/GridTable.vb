@@ -190,10 +190,10 @@ Friend Class GridTable
     End Sub
 
     ''' <summary>Removes the columns of a table. Mono's table keeps the index of its first shown column and then paints past the new ones: back to the left edge.</summary>
-    Friend Shared Sub ClearColumns(Table As DataGridView)
-        Table.Columns.Clear()
-        Table.HorizontalScrollingOffset = 0
-        If FirstShownColumn IsNot Nothing Then FirstShownColumn.SetValue(Table, 0)
+    Friend Shared Sub ClearColumns(table As DataGridView)
+        table.Columns.Clear()
+        table.HorizontalScrollingOffset = 0
+        If FirstShownColumn IsNot Nothing Then FirstShownColumn.SetValue(table, 0)
     End Sub
 
     ''' <summary>Rebuilds the columns when the view's visible columns changed, then the row count and the current cell.</summary>
@@ -385,57 +385,57 @@ Friend Class GridTable
     End Sub
 
     ''' <summary>The drop-down of a grid lookup cell: its view over the lookup's rows.</summary>
-    Private Sub ShowLookUp(r As RepositoryItemGridLookUpEdit, ColumnIndex As Integer, RowIndex As Integer)
+    Private Sub ShowLookUp(r As RepositoryItemGridLookUpEdit, columnIndex As Integer, rowIndex As Integer)
         If r.PopupView Is Nothing Then Return
-        Dim Liste As New GridControl With {.Dock = DockStyle.Fill}
-        Liste.MainView = r.PopupView
-        Liste.DataSource = r.DataSource
-        DropDown(Liste, ColumnIndex, RowIndex, If(r.PopupFormSize.IsEmpty, New Size(300, 200), r.PopupFormSize))
+        Dim list As New GridControl With {.Dock = DockStyle.Fill}
+        list.MainView = r.PopupView
+        list.DataSource = r.DataSource
+        DropDown(list, columnIndex, rowIndex, If(r.PopupFormSize.IsEmpty, New Size(300, 200), r.PopupFormSize))
     End Sub
 
     ''' <summary>The drop-down of a combo box cell that can be edited: its items; the one clicked is the cell's new value.</summary>
-    Private Sub ShowItems(c As GridColumn, h As Integer, ColumnIndex As Integer, RowIndex As Integer)
+    Private Sub ShowItems(c As GridColumn, h As Integer, columnIndex As Integer, rowIndex As Integer)
         If Not View.CanEdit(c) Then Return
         Dim ic = TryCast(c.ColumnEdit, RepositoryItemImageComboBox)
-        Dim Einträge = If(ic IsNot Nothing, ic.Items.Select(Function(i) New KeyValuePair(Of String, Object)(If(i.Description, Convert.ToString(i.Value)), i.Value)),
+        Dim entries = If(ic IsNot Nothing, ic.Items.Select(Function(i) New KeyValuePair(Of String, Object)(If(i.Description, Convert.ToString(i.Value)), i.Value)),
                           CType(c.ColumnEdit, RepositoryItemComboBox).Items.Select(Function(i) New KeyValuePair(Of String, Object)(Convert.ToString(i), i))).ToList
-        Dim Liste As New ListBox With {.Dock = DockStyle.Fill, .IntegralHeight = False}
-        Liste.Items.AddRange(Einträge.Select(Function(i) CObj(i.Key)).ToArray)
-        Dim Popup = DropDown(Liste, ColumnIndex, RowIndex, New Size(150, Math.Min(200, 8 + Liste.ItemHeight * Einträge.Count)))
-        AddHandler Liste.Click, Sub()
-                                    If Liste.SelectedIndex < 0 Then Return
-                                    View.EditCell(h, c, Einträge(Liste.SelectedIndex).Value)
-                                    Popup.Close()
+        Dim list As New ListBox With {.Dock = DockStyle.Fill, .IntegralHeight = False}
+        list.Items.AddRange(entries.Select(Function(i) CObj(i.Key)).ToArray)
+        Dim popup = DropDown(list, columnIndex, rowIndex, New Size(150, Math.Min(200, 8 + list.ItemHeight * entries.Count)))
+        AddHandler list.Click, Sub()
+                                    If list.SelectedIndex < 0 Then Return
+                                    View.EditCell(h, c, entries(list.SelectedIndex).Value)
+                                    popup.Close()
                                 End Sub
     End Sub
 
     ''' <summary>The drop-down of a memo cell: its whole text on several lines; an edited text is the cell's new value when it closes.</summary>
-    Private Sub ShowMemo(c As GridColumn, h As Integer, ColumnIndex As Integer, RowIndex As Integer)
-        Dim Alt = Convert.ToString(View.GetRowCellValue(h, c))
-        Dim Memo As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Text = Alt, .ReadOnly = c.ColumnEdit.ReadOnly OrElse Not View.CanEdit(c)}
-        AddHandler DropDown(Memo, ColumnIndex, RowIndex, New Size(300, 150)).FormClosed, Sub() If Not Memo.ReadOnly AndAlso Memo.Text <> Alt Then View.EditCell(h, c, Memo.Text)
+    Private Sub ShowMemo(c As GridColumn, h As Integer, columnIndex As Integer, rowIndex As Integer)
+        Dim old = Convert.ToString(View.GetRowCellValue(h, c))
+        Dim memo As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ScrollBars = ScrollBars.Vertical, .Text = old, .ReadOnly = c.ColumnEdit.ReadOnly OrElse Not View.CanEdit(c)}
+        AddHandler DropDown(memo, columnIndex, rowIndex, New Size(300, 150)).FormClosed, Sub() If Not memo.ReadOnly AndAlso memo.Text <> old Then View.EditCell(h, c, memo.Text)
     End Sub
 
     ''' <summary>A window under the cell, at least as wide as the cell, holding the content; it closes when it loses the focus.</summary>
-    Private Function DropDown(Inhalt As Control, ColumnIndex As Integer, RowIndex As Integer, Größe As Size) As Form
-        Dim Zelle = GetCellDisplayRectangle(ColumnIndex, RowIndex, False)
-        Dim Popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
-            .Size = New Size(Math.Max(Zelle.Width, Größe.Width), Größe.Height), .Location = PointToScreen(New Point(Zelle.Left, Zelle.Bottom))}
-        Popup.Controls.Add(Inhalt)
-        AddHandler Popup.Deactivate, Sub() If Not Popup.IsDisposed Then Popup.BeginInvoke(New Action(AddressOf Popup.Close))
-        Popup.Show(FindForm())
-        Return Popup
+    Private Function DropDown(content As Control, columnIndex As Integer, rowIndex As Integer, popupSize As Size) As Form
+        Dim cell = GetCellDisplayRectangle(columnIndex, rowIndex, False)
+        Dim popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
+            .Size = New Size(Math.Max(cell.Width, popupSize.Width), popupSize.Height), .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
+        popup.Controls.Add(content)
+        AddHandler popup.Deactivate, Sub() If Not popup.IsDisposed Then popup.BeginInvoke(New Action(AddressOf popup.Close))
+        popup.Show(FindForm())
+        Return popup
     End Function
 
     ''' <summary>The visible buttons of a ButtonEdit column (a combo box or memo has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
-    Private Function CellButtons(c As GridColumn, Width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
+    Private Function CellButtons(c As GridColumn, width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim res As New List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim r = TryCast(c.ColumnEdit, RepositoryItemButtonEdit)
         If r Is Nothing Then Return res
-        Dim x = Width - 1
-        Dim Knöpfe = r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).ToList
-        If Knöpfe.Count = 0 AndAlso ((TypeOf r Is RepositoryItemComboBox AndAlso View.CanEdit(c)) OrElse TypeOf r Is RepositoryItemMemoExEdit) Then Knöpfe.Add(New EditorButton(ButtonPredefines.Combo))
-        For Each b In Knöpfe.AsEnumerable.Reverse()
+        Dim x = width - 1
+        Dim buttons = r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).ToList
+        If buttons.Count = 0 AndAlso ((TypeOf r Is RepositoryItemComboBox AndAlso View.CanEdit(c)) OrElse TypeOf r Is RepositoryItemMemoExEdit) Then buttons.Add(New EditorButton(ButtonPredefines.Combo))
+        For Each b In buttons.AsEnumerable.Reverse()
             Dim w = If(String.IsNullOrEmpty(b.Caption), 18, TextRenderer.MeasureText(b.Caption, Font).Width + 8)
             x -= w
             res.Insert(0, New KeyValuePair(Of EditorButton, Rectangle)(b, New Rectangle(x, 1, w, RowTemplate.Height - 3)))
@@ -446,10 +446,10 @@ Friend Class GridTable
     Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
         MyBase.OnCellPainting(e)
         If View Is Nothing OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= _cols.Count OrElse Not View.IsDataRow(HandleAt(e.RowIndex)) Then Return
-        Dim Knöpfe = CellButtons(_cols(e.ColumnIndex), e.CellBounds.Width)
-        If Knöpfe.Count = 0 Then Return
+        Dim buttons = CellButtons(_cols(e.ColumnIndex), e.CellBounds.Width)
+        If buttons.Count = 0 Then Return
         e.Paint(e.ClipBounds, DataGridViewPaintParts.All)
-        For Each b In Knöpfe
+        For Each b In buttons
             Dim r = b.Value
             r.Offset(e.CellBounds.Location)
             ButtonRenderer.DrawButton(e.Graphics, r, If(String.IsNullOrEmpty(b.Key.Caption), If(b.Key.Kind = ButtonPredefines.Combo, "v", "..."), b.Key.Caption), Font, False, VisualStyles.PushButtonState.Normal)
