@@ -18,6 +18,22 @@ Public Class DXCollection(Of T)
         Next
     End Sub
 
+    ''' <summary>Run after each insert, removal and clearing, where the owner shows what the collection holds (a view's format rules).</summary>
+    Friend AfterChange As Action
+
+    Protected Overrides Sub InsertItem(index As Integer, item As T)
+        MyBase.InsertItem(index, item)
+        AfterChange?.Invoke()
+    End Sub
+    Protected Overrides Sub RemoveItem(index As Integer)
+        MyBase.RemoveItem(index)
+        AfterChange?.Invoke()
+    End Sub
+    Protected Overrides Sub ClearItems()
+        MyBase.ClearItems()
+        AfterChange?.Invoke()
+    End Sub
+
 End Class
 
 End Namespace

@@ -19,23 +19,10 @@ End Class
 
 Public Class GridFormatRuleCollection
     Inherits DevExpress.Utils.DXCollection(Of GridFormatRule)
-    Private ReadOnly _view As ColumnView
     Public Sub New()
     End Sub
     Friend Sub New(view As ColumnView)
-        _view = view
-    End Sub
-    Protected Overrides Sub InsertItem(index As Integer, item As GridFormatRule)
-        MyBase.InsertItem(index, item)
-        If _view IsNot Nothing Then _view.SettingsChanged(False)
-    End Sub
-    Protected Overrides Sub RemoveItem(index As Integer)
-        MyBase.RemoveItem(index)
-        If _view IsNot Nothing Then _view.SettingsChanged(False)
-    End Sub
-    Protected Overrides Sub ClearItems()
-        MyBase.ClearItems()
-        If _view IsNot Nothing Then _view.SettingsChanged(False)
+        AfterChange = Sub() view.SettingsChanged(False)
     End Sub
 End Class
 
@@ -56,23 +43,10 @@ End Class
 
 Public Class StyleFormatConditionCollection
     Inherits DevExpress.Utils.DXCollection(Of Global.DevExpress.XtraGrid.StyleFormatCondition)
-    Private ReadOnly _view As ColumnView
     Public Sub New()
     End Sub
     Friend Sub New(view As ColumnView)
-        _view = view
-    End Sub
-    Protected Overrides Sub InsertItem(index As Integer, item As StyleFormatCondition)
-        MyBase.InsertItem(index, item)
-        If _view IsNot Nothing Then _view.SettingsChanged(False)
-    End Sub
-    Protected Overrides Sub RemoveItem(index As Integer)
-        MyBase.RemoveItem(index)
-        If _view IsNot Nothing Then _view.SettingsChanged(False)
-    End Sub
-    Protected Overrides Sub ClearItems()
-        MyBase.ClearItems()
-        If _view IsNot Nothing Then _view.SettingsChanged(False)
+        AfterChange = Sub() view.SettingsChanged(False)
     End Sub
 End Class
 
