@@ -1,9 +1,6 @@
-﻿' 007 secondary windows of the board (P7-60 … P7-68, P7-09), opened as the board opens them after a passed
+' 007 secondary windows of the board (P7-60 … P7-68, P7-09), opened as the board opens them after a passed
 ' licence check: connected, LoginData set. Rows are made here.
 Imports System.IO
-Imports System.Reflection
-Imports DevExpress.XtraEditors.Controls
-Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.XtraGrid.Views.Grid
 Imports DevExpress.XtraNavBar
 Imports Universal4.FileIO
@@ -71,7 +68,6 @@ Public Class NebenfensterTests
         Return f
     End Function
 
-    ''' <summary>The click on a cell's editor button as the grid hands it on: the repository item's ButtonClick.</summary>
     Private Shared Function Werte(v As GridView, Feld As String) As List(Of String)
         Return Enumerable.Range(0, v.RowCount).Select(Function(i) CStr(v.GetRowCellValue(v.GetVisibleRowHandle(i), Feld))).ToList
     End Function

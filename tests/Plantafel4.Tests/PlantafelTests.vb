@@ -1,4 +1,4 @@
-﻿' 007 planning board (frmPlantafelInternational / frmPlantafel, P7-06 … P7-59, P7-10 … P7-12), opened as Sub Main
+' 007 planning board (frmPlantafelInternational / frmPlantafel, P7-06 … P7-59, P7-10 … P7-13), opened as Sub Main
 ' opens it after a passed licence check: connected, LoginData set, _frmMain the window. Rows are made here.
 Imports System.IO
 Imports System.Reflection
