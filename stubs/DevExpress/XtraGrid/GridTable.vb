@@ -422,7 +422,7 @@ Friend Class GridTable
         Dim popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
             .Size = New Size(Math.Max(cell.Width, popupSize.Width), popupSize.Height), .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
         popup.Controls.Add(content)
-        AddHandler popup.Deactivate, Sub() If Not popup.IsDisposed Then popup.BeginInvoke(New Action(AddressOf popup.Close))
+        AddHandler popup.Deactivate, Sub() popup.BeginInvoke(New Action(Sub() If Not popup.IsDisposed Then popup.Close()))
         popup.Show(FindForm())
         Return popup
     End Function
