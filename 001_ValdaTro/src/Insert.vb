@@ -29,7 +29,7 @@ Public Class Insert
 						ElseIf column.DataType Is GetType(Integer) Then
 							TerminalCommand = TerminalCommand & "" & dt.Rows(intRows).Item(column.Caption)
 						ElseIf column.DataType Is GetType(Double) Then
-							TerminalCommand = TerminalCommand & CDbl(dt.Rows(intRows).Item(column.Caption))
+							TerminalCommand = TerminalCommand & Str(CDbl(dt.Rows(intRows).Item(column.Caption))).Trim
 						Else 'auf jeden fall String
 							TerminalCommand = TerminalCommand & "'" & CStr(dt.Rows(intRows).Item(column.Caption)).Replace("'", "''") & "'"
 						End If
@@ -76,7 +76,7 @@ Public Class Insert
 					ElseIf column.DataType Is GetType(Integer) Then
 						TerminalCommand = TerminalCommand & "" & dr.Item(column.Caption)
 					ElseIf column.DataType Is GetType(Double) Then
-						TerminalCommand = TerminalCommand & CDbl(dr.Item(column.Caption))
+						TerminalCommand = TerminalCommand & Str(CDbl(dr.Item(column.Caption))).Trim
 					Else 'auf jeden fall String
 						TerminalCommand = TerminalCommand & "'" & CStr(dr.Item(column.Caption)).Replace("'", "''") & "'"
 					End If

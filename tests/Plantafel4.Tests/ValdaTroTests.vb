@@ -193,21 +193,33 @@ Public Class ValdaTroTests
     End Sub
 
     <Fact>
-    Public Sub P1_14_InsertDT_schreibt_jede_Zeile()
+    Public Sub P1_14_InsertDT_und_InsertDR_schreiben_jede_Zeile_unter_de_DE()
         Anmelden()
         TestDb.Exec("DROP TABLE IF EXISTS TestInsert")
-        TestDb.Exec("CREATE TABLE TestInsert (ID int NULL, Name nvarchar(50) NULL)")
+        TestDb.Exec("CREATE TABLE TestInsert (ID int NULL, Name nvarchar(50) NULL, Menge float NULL)")
         Dim dt As New DataTable
         dt.Columns.Add("ID", GetType(Integer))
         dt.Columns.Add("Name", GetType(String))
-        dt.Rows.Add(1, "O'Neil")
-        dt.Rows.Add(2, DBNull.Value)
+        dt.Columns.Add("Menge", GetType(Double))
+        dt.Rows.Add(1, "O'Neil", 12.5)
+        dt.Rows.Add(2, DBNull.Value, DBNull.Value)
+        Dim Zeile = dt.NewRow
+        Zeile.ItemArray = {3, "Säge", 3.25}
+        ' Users run under de-DE, where 12.5 reads "12,5".
+        Dim Kultur = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Dim Fehler As String = "", Zeilen As Integer
-        Insert.InsertDT(dt, "TestInsert", Fehler, Zeilen)
+        Try
+            Insert.InsertDT(dt, "TestInsert", Fehler, Zeilen)
+            Insert.InsertDR(Zeile, "TestInsert", Fehler)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Kultur
+        End Try
         Assert.Equal("", Fehler)
         Assert.Equal(2, Zeilen)
         Assert.Equal("O'Neil", TestDb.Scalar("SELECT Name FROM TestInsert WHERE ID = 1"))
         Assert.Equal(DBNull.Value, TestDb.Scalar("SELECT Name FROM TestInsert WHERE ID = 2"))
+        Assert.Equal(15.75, CDbl(TestDb.Scalar("SELECT SUM(Menge) FROM TestInsert")))
     End Sub
 
     <Fact>
