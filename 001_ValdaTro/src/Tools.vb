@@ -184,7 +184,7 @@ Public Class Tools
 			' selects log files. Only the first row is used, so if there are several log files
 			' only one is shrunk.
 			SQLString = "SELECT name AS LogName FROM sys.master_files WHERE database_id = db_id() AND type = 1"
-			ExecuteSelect.ExecuteSelectSQL(cn, dt, SQLString, True)
+			ExecuteSelect.ExecuteSelectSQL(cn, dt, SQLString, False)
 			If Not IsNothing(dt) Then
 				If dt.Rows.Count > 0 Then
 					LogName = dt.Rows(0)("LogName")
@@ -216,7 +216,7 @@ Public Class Tools
 				SQLString = "Server=" & DBParam.Server & ";database= " & DBParam.Database & " ;User ID =" & DBParam.User & ";Application Name=" & My.Application.Info.AssemblyName
 			End If
 			SQLString = "SELECT name AS LogName FROM sys.master_files WHERE database_id = db_id() AND type = 1"
-			ExecuteSelect.ExecuteSelectSQL(cn, dt, SQLString, True)
+			ExecuteSelect.ExecuteSelectSQL(DBConnection, dt, SQLString, True)
 			If Not IsNothing(dt) Then
 				If dt.Rows.Count > 0 Then
 					LogName = dt.Rows(0)("LogName")

@@ -330,8 +330,14 @@ Public Class ValdaTroTests
     End Sub
 
     <Fact>
-    Public Sub P1_16_Sicherung_schreibt_Datei()
+    Public Sub P1_16_Sicherung_schreibt_Datei_und_Log_wird_abgeschnitten()
         Anmelden()
+        ' The overload with a connection first, while the shared connection of the others is not yet set.
+        Dim Verbindung As IDbConnection = New SqlConnection(TestDb.ConnectionString)
+        Dim LogFehler As String = ""
+        Assert.True(Tools.LogAbschneidenDB(Verbindung, TestDb.Database, LogFehler), LogFehler)
+        Verbindung.Close()
+        Assert.True(Tools.LogAbschneidenDB(TestDb.Database))
         Dim Datei = Path.Combine(Path.GetTempPath, "ValdaTroTest_" & Guid.NewGuid.ToString("N") & ".bak")
         Try
             Dim Fehler As String = ""
