@@ -448,6 +448,8 @@ Partial Public Class frmPlantafel
         Try
 
             Me.ListBoxControl1.SelectedIndex = 0
+            ' Setting the index raises no click, so the layout is loaded as a click on it does.
+            ListBoxControl1_Click(Me.ListBoxControl1, EventArgs.Empty)
 
         Catch ex As Exception
 

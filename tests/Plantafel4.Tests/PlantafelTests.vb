@@ -403,6 +403,9 @@ Public Class PlantafelTests
         Assert.Equal(3, Ansicht.VisibleColumns.Count)
         Tafel.Refresh()
         Assert.True(Tafel.Visible)
+        ' "Zurücksetzen" applies the standard layout again
+        Tafel.btnZurücksetzen.PerformClick()
+        Assert.True(Ansicht.Columns("Kunde-Name2").Visible)
 
         Tafel.ListBoxControl1.SelectedItem = "Meine Sicht"
         Tafel.btnLöschen.PerformClick()
