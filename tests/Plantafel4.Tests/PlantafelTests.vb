@@ -628,4 +628,23 @@ Public Class PlantafelTests
     End Sub
 #End Region
 
+    <Fact>
+    Public Sub P7_48_Fertigungspapiere_drucken_zeigt_die_fokussierte_Zeile_mit_ihren_Schritten()
+        Stammdaten()
+        Auftrag("T700000001")
+        Auftrag("T700000002", Artikel:="MAT-1")
+        Öffnen()
+        Fokus("T700000001")
+        Dim Datei = Path.Combine(Path.GetTempPath(), "p748_" & Guid.NewGuid.ToString("N") & ".txt")
+        OffenerDialog.Beantworten("Drucken", "OK", Sub(f) f.Controls("cbDrucker").Text = Datei)
+        OffenerDialog.Beantworten("Druckvorschau - Fertigungspapiere", "Schließen", Sub(f) OffenerDialog.Klicken(f, "Drucken..."))
+        Link("FertigungspapiereDrucken")
+        Dim Text = File.ReadAllText(Datei)
+        File.Delete(Datei)
+        For Each Inhalt In {"T700000001", "Hydraulikblock", "Säge", "Montage"}
+            Assert.Contains(Inhalt, Text)
+        Next
+        Assert.DoesNotContain("T700000002", Text)
+    End Sub
+
 End Class
