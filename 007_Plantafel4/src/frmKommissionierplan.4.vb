@@ -394,9 +394,9 @@ Partial Public Class frmKommissionierplan
 				Case False
 					sRepxDatei = "Kommissionsplan_Buchungen"
 					dsKomplan = _Kommissionsplan.Copy
-					' In the non-detail view the passed version is replaced by the current saved
-					' version, so a version above 0 loads the plan rows from the database below.
-					Alte_Versionsnummer = _Kommissionsplan_Version
+					' Without a passed version ("Speichern && Drucken" passes -1) the current saved version
+					' is printed, a chosen one as it is; either loads the plan rows from the database below.
+					If Alte_Versionsnummer <= 0 Then Alte_Versionsnummer = _Kommissionsplan_Version
 				Case True
 					sRepxDatei = "Kommissionsplan_MasterDetail"
 					dsKomplan = _Kommissionsplan.Copy

@@ -134,9 +134,10 @@ Public Class KommissionierplanTests
             Assert.Equal({"T-1 HL-01 6 -1", "T-1 HL-02 4 -1", "T-4 HL-03 2 -1"}, Gespeichert(1))
             Assert.Equal("2", f.txtKommissionsplan_Version.Text)
             Assert.Equal({"2"}, f.cbAlteKommplanVersion.Items.Cast(Of Object))
-
-            ' version 1 printed with its own bookings (the chosen version counts in the master-detail view)
-            f.ckMasterDetailAnsicht.Checked = True
+        End Using
+        ' opened again (its version is the next, unsaved one): version 1 printed with its own bookings
+        Using f As New frmKommissionierplan(Auftrag, 1)
+            f.Show()
             f.beiCbAlteKommplanVersion.EditValue = "1"
             Dim Text = Gedruckt("Kommissionsplan_Buchungen", AddressOf f.btnAltenKommplanDrucken.PerformClick)
             For Each Wert In {Plan, "HL-01", "HL-02", "HL-03", "Z-T4"}
