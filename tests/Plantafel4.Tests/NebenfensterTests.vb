@@ -246,7 +246,11 @@ Public Class NebenfensterTests
                                       Dim f = CType(d, frmVariableTermine)
                                       f.gTermine.EmbeddedNavigator.PerformClick(f.gTermine.EmbeddedNavigator.Buttons.Append)
                                       f.gvTermine.SetFocusedRowCellValue("Bezeichnung", "Material da")
-                                      f.gvTermine.SetFocusedRowCellValue("Basis", 1)
+                                      ' the base picked in its cell's list, as the user does
+                                      Zellklick(f.gvTermine, "Basis")
+                                      Dim Liste = Application.OpenForms.Cast(Of Form).Last.Controls.OfType(Of ListBox).Single
+                                      Liste.SelectedItem = "Liefertermin"
+                                      GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Liste, {EventArgs.Empty})
                                       f.gvTermine.SetFocusedRowCellValue("PlusMinusTage", -10)
                                   End Sub)
         Link("VariablerTermin")

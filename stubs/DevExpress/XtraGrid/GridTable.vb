@@ -276,9 +276,9 @@ Friend Class GridTable
     Protected Overrides Sub OnCellBeginEdit(e As DataGridViewCellCancelEventArgs)
         MyBase.OnCellBeginEdit(e)
         If View Is Nothing OrElse Not View.IsDataRow(HandleAt(e.RowIndex)) OrElse e.ColumnIndex >= _cols.Count OrElse Not View.CanEdit(_cols(e.ColumnIndex)) Then e.Cancel = True
-        ' an editor without a text field is used through its buttons only
+        ' an editor without a text field, or one whose value is picked from its list, is used through its buttons only
         Dim r = If(e.ColumnIndex < _cols.Count, TryCast(_cols(e.ColumnIndex).ColumnEdit, RepositoryItemButtonEdit), Nothing)
-        If r IsNot Nothing AndAlso r.TextEditStyle = TextEditStyles.DisableTextEditor Then e.Cancel = True
+        If r IsNot Nothing AndAlso (r.TextEditStyle = TextEditStyles.DisableTextEditor OrElse TypeOf r Is RepositoryItemImageComboBox OrElse TypeOf r Is RepositoryItemGridLookUpEditBase) Then e.Cancel = True
     End Sub
 
     Protected Overrides Sub OnCurrentCellDirtyStateChanged(e As EventArgs)
@@ -373,7 +373,7 @@ Friend Class GridTable
         For Each b In CellButtons(c, Columns(e.ColumnIndex).Width)
             If Not b.Value.Contains(e.X, e.Y) Then Continue For
             If TypeOf c.ColumnEdit Is RepositoryItemGridLookUpEdit Then
-                ShowLookUp(CType(c.ColumnEdit, RepositoryItemGridLookUpEdit), e.ColumnIndex, e.RowIndex)
+                ShowLookUp(CType(c.ColumnEdit, RepositoryItemGridLookUpEdit), c, h, e.ColumnIndex, e.RowIndex)
             ElseIf TypeOf c.ColumnEdit Is RepositoryItemComboBox Then
                 ShowItems(c, h, e.ColumnIndex, e.RowIndex)
             ElseIf TypeOf c.ColumnEdit Is RepositoryItemMemoExEdit Then
@@ -384,13 +384,22 @@ Friend Class GridTable
         Next
     End Sub
 
-    ''' <summary>The drop-down of a grid lookup cell: its view over the lookup's rows.</summary>
-    Private Sub ShowLookUp(r As RepositoryItemGridLookUpEdit, columnIndex As Integer, rowIndex As Integer)
+    ''' <summary>The drop-down of a grid lookup cell: its view over the lookup's rows; in a cell that can be edited the row clicked gives the cell its value member.</summary>
+    Private Sub ShowLookUp(r As RepositoryItemGridLookUpEdit, c As GridColumn, h As Integer, columnIndex As Integer, rowIndex As Integer)
         If r.PopupView Is Nothing Then Return
         Dim list As New GridControl With {.Dock = DockStyle.Fill}
         list.MainView = r.PopupView
         list.DataSource = r.DataSource
-        DropDown(list, columnIndex, rowIndex, If(r.PopupFormSize.IsEmpty, New Size(300, 200), r.PopupFormSize))
+        Dim popup = DropDown(list, columnIndex, rowIndex, If(r.PopupFormSize.IsEmpty, New Size(300, 200), r.PopupFormSize))
+        If r.View Is Nothing OrElse String.IsNullOrEmpty(r.ValueMember) OrElse Not View.CanEdit(c) Then Return
+        Dim pick As RowCellClickEventHandler = Sub(s, e)
+                                                   Dim row = r.View.GetDataRow(e.RowHandle)
+                                                   If row Is Nothing OrElse Not row.Table.Columns.Contains(r.ValueMember) Then Return
+                                                   View.EditCell(h, c, row(r.ValueMember))
+                                                   popup.BeginInvoke(New Action(Sub() If Not popup.IsDisposed Then popup.Close()))
+                                               End Sub
+        AddHandler r.View.RowCellClick, pick
+        AddHandler popup.FormClosed, Sub() RemoveHandler r.View.RowCellClick, pick
     End Sub
 
     ''' <summary>The drop-down of a combo box cell that can be edited: its items; the one clicked is the cell's new value.</summary>
@@ -427,14 +436,14 @@ Friend Class GridTable
         Return popup
     End Function
 
-    ''' <summary>The visible buttons of a ButtonEdit column (a combo box or memo has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
+    ''' <summary>The visible buttons of a ButtonEdit column (a combo box, grid lookup or memo has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
     Private Function CellButtons(c As GridColumn, width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim res As New List(Of KeyValuePair(Of EditorButton, Rectangle))
         Dim r = TryCast(c.ColumnEdit, RepositoryItemButtonEdit)
         If r Is Nothing Then Return res
         Dim x = width - 1
         Dim buttons = r.Buttons.Cast(Of EditorButton).Where(Function(k) k.Visible).ToList
-        If buttons.Count = 0 AndAlso ((TypeOf r Is RepositoryItemComboBox AndAlso View.CanEdit(c)) OrElse TypeOf r Is RepositoryItemMemoExEdit) Then buttons.Add(New EditorButton(ButtonPredefines.Combo))
+        If buttons.Count = 0 AndAlso (((TypeOf r Is RepositoryItemComboBox OrElse TypeOf r Is RepositoryItemGridLookUpEditBase) AndAlso View.CanEdit(c)) OrElse TypeOf r Is RepositoryItemMemoExEdit) Then buttons.Add(New EditorButton(ButtonPredefines.Combo))
         For Each b In buttons.AsEnumerable.Reverse()
             Dim w = If(String.IsNullOrEmpty(b.Caption), 18, TextRenderer.MeasureText(b.Caption, Font).Width + 8)
             x -= w

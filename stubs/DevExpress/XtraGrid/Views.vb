@@ -359,7 +359,7 @@ Public Class ColumnView
         If ob IsNot Nothing AndAlso (Not ob.Editable OrElse ob.ReadOnly) Then Return False
         If Not col.OptionsColumn.AllowEdit OrElse col.OptionsColumn.ReadOnly OrElse Not col.OptionsColumn.AllowFocus Then Return False
         If col.ColumnEdit IsNot Nothing AndAlso col.ColumnEdit.ReadOnly Then Return False
-        Return Not (TypeOf col.ColumnEdit Is RepositoryItemImageComboBox OrElse TypeOf col.ColumnEdit Is RepositoryItemGridLookUpEditBase)
+        Return True
     End Function
 #End Region
 
