@@ -62,6 +62,8 @@ Partial Class frmPlantafel
               VariablerTermin.TermineEinfügen(gvPlantafel, SaveBemerkung.Bemerkung)
             End Select
           End If
+        ElseIf .FocusedColumn.FieldName = "InternerStatus" AndAlso .FocusedRowHandle >= 0 Then
+          UpdateAuftragsStatus(NINS(.GetFocusedRowCellValue("Auftrag-Nr")).Trim, NINI(.GetFocusedRowCellValue("Auftragsposition")), e.Value)
         End If
       End With
     Catch ex As Exception
@@ -149,6 +151,21 @@ Partial Class frmPlantafel
           DBSParameterAdd(ParamList, "Plantafel", "Programmtyp", OleDbType.VarChar, 255)
         End Select
         DBSInsert("BemerkungenAuftrag", ParamList)
+      End If
+    Catch ex As Exception
+      WriteErrorLog(ex)
+    End Try
+  End Sub
+
+  ''' <summary>Stores the internal status picked for an order line: its row of pl_AuftragsStatus is updated, or inserted when there is none.</summary>
+  Private Sub UpdateAuftragsStatus(Auftragsnummer As String, Auftragsposition As Integer, StatusID As Object)
+    Try
+      Dim ParamList As New ArrayList
+      DBSParameterAdd(ParamList, StatusID, "StatusID", OleDbType.Integer)
+      DBSParameterAdd(ParamList, Auftragsnummer, "Auftragsnummer", OleDbType.VarChar, 50)
+      DBSParameterAdd(ParamList, Auftragsposition, "Auftragsposition", OleDbType.Integer)
+      If DBSExecute("UPDATE pl_AuftragsStatus " & DBParameter(ParamList, False, 0, 0).SetList & " WHERE Auftragsnummer = " & DBParameter(ParamList, False, 1, 1).ValueList & " AND Auftragsposition = " & DBParameter(ParamList, False, 2, 2).ValueList, ParamList) = 0 Then
+        DBSInsert("pl_AuftragsStatus", ParamList)
       End If
     Catch ex As Exception
       WriteErrorLog(ex)

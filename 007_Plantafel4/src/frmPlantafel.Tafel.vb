@@ -186,7 +186,7 @@ Partial Public Class frmPlantafel
             dtSheme = New DataTable("Sheme")
             Abteilungsliste = New List(Of String)
 
-            ColumnAdd(dtSheme, gvPlantafel, "InternerStatus", False, , , GetType(Integer), repInternalStatus)
+            ColumnAdd(dtSheme, gvPlantafel, "InternerStatus", True, , , GetType(Integer), repInternalStatus)
             ColumnAdd(dtSheme, gvPlantafel, "Auftrag-Nr", False, , , GetType(String))
             ColumnAdd(dtSheme, gvPlantafel, "Auftragsposition", False, , , GetType(Integer))
             ColumnAdd(dtSheme, gvPlantafel, "WunschKW", False, , , GetType(String))

@@ -625,4 +625,39 @@ Public Class PlantafelTests
     End Sub
 #End Region
 
+#Region "Interner Status (P7-54)"
+    <Fact>
+    Public Sub P7_54_Interner_Status_in_der_Zelle_gewaehlt_gespeichert_und_wieder_gezeigt()
+        Stammdaten()
+        Auftrag("T700000001")
+        TestDb.Exec("INSERT INTO pl_Status (ID, Status) VALUES (0, 'Warten auf Kunde'), (1, 'Material da')")
+        Öffnen()
+        Dim Wählen = Sub(Status As String)
+                         Fokus("T700000001")
+                         Zellklick(Ansicht, "InternerStatus")
+                         Dim Liste = Tafel.repInternalStatus.View
+                         Warten(Function() Liste.GridControl IsNot Nothing AndAlso Liste.GridControl.FindForm IsNot Nothing AndAlso Liste.GridControl.FindForm.Visible)
+                         Liste.FocusedRowHandle = Enumerable.Range(0, Liste.RowCount).First(Function(i) CStr(Liste.GetRowCellValue(i, "Status")) = Status)
+                         Zellklick(Liste, "Status", 5)
+                     End Sub
+        Dim Gespeichert = Function() CStr(TestDb.Scalar("SELECT GROUP_CONCAT(StatusID) FROM pl_AuftragsStatus WHERE Auftragsnummer = 'T700000001' AND Auftragsposition = 1"))
+
+        ' the line's row is inserted, then updated
+        Wählen("Material da")
+        Assert.Equal("1", Gespeichert())
+        Aktualisieren()
+        Assert.Equal(1, CInt(Wert("T700000001", "InternerStatus")))
+        Wählen("Warten auf Kunde")
+        Assert.Equal("0", Gespeichert())
+
+        ' after a restart the line shows it
+        SilentClose = True
+        Tafel.Close()
+        SilentClose = False
+        Öffnen()
+        Fokus("T700000001")
+        Assert.Equal("Warten auf Kunde", Ansicht.GetRowCellDisplayText(Ansicht.FocusedRowHandle, "InternerStatus"))
+    End Sub
+#End Region
+
 End Class
