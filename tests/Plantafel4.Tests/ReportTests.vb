@@ -77,6 +77,16 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub P3_02_NoPrint_Vorschau_ohne_Drucken_und_PDF()
+        Dim Knöpfe As List(Of String) = Nothing
+        OffenerDialog.Beantworten("Druckvorschau - Umbuchungsprotokoll", "Schließen", Sub(f) Knöpfe = f.Controls.OfType(Of ToolStrip).Single.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList)
+        Report.ShowDialog(Umbuchungen(), "Umbuchungsprotokoll", NoPrint:=True)
+        Assert.Contains("Seite 1 von 1", Knöpfe)
+        Assert.DoesNotContain("Drucken...", Knöpfe)
+        Assert.DoesNotContain("PDF...", Knöpfe)
+    End Sub
+
+    <Fact>
     Public Sub P3_03_05_Print_und_PrintOnPrinter_drucken_die_Zeilen_des_Aufrufers()
         Dim Standard = Drucker()
         Dim Vorher = Environment.GetEnvironmentVariable("PRINTER")

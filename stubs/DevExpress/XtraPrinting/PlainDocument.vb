@@ -47,6 +47,8 @@ Friend Class PlainDocument
     Public PaperName As String
     Public Title As String = "Dokument"
     Public ReadOnly Options As ExportOptions
+    ''' <summary>The preview commands set by PrintingSystemBase.SetCommandVisibility; CommandVisibility.None hides one.</summary>
+    Public ReadOnly Commands As Dictionary(Of PrintingSystemCommand, CommandVisibility)
     Public ReadOnly HeaderBricks As New List(Of PageInfoBrick)
     Public ReadOnly FooterBricks As New List(Of PageInfoBrick)
     ''' <summary>Lines on the first page above the page header (report header).</summary>
@@ -56,8 +58,9 @@ Friend Class PlainDocument
     Public ReadOnly Body As New List(Of PlainLine)
     Private _Pages As New List(Of List(Of PlainLine))
 
-    Public Sub New(options As ExportOptions)
-        Me.Options = options
+    Public Sub New(ps As PrintingSystemBase)
+        Options = ps.ExportOptions
+        Commands = ps.CommandVisibility
     End Sub
 
     Private Shared Function CreateMeasure() As Graphics
@@ -378,7 +381,8 @@ Friend Class PlainDocument
 #End Region
 End Class
 
-''' <summary>The preview window: one page at a time, page buttons, print (with the printer dialog), PDF, close.</summary>
+''' <summary>The preview window: one page at a time, page buttons, print (with the printer dialog), PDF, close; print and PDF
+''' only where their commands (Print, ExportPdf) are not hidden.</summary>
 Friend Class PlainPreviewForm
     Inherits Form
     Private ReadOnly _Doc As PlainDocument
@@ -392,8 +396,9 @@ Friend Class PlainPreviewForm
         Text = "Druckvorschau - " & doc.Title
         Size = New Size(1220, 940)
         Dim bar As New ToolStrip With {.Name = "tsVorschau"}
-        bar.Items.Add(New ToolStripButton("Drucken...", Nothing, Sub() Versuche(Sub() doc.PrintDialog(Me))) With {.Name = "btnDrucken"})
-        bar.Items.Add(New ToolStripButton("PDF...", Nothing, Sub() Versuche(AddressOf ExportPdf)) With {.Name = "btnPdf"})
+        Dim sichtbar = Function(c As PrintingSystemCommand) Not doc.Commands.ContainsKey(c) OrElse doc.Commands(c) <> CommandVisibility.None
+        If sichtbar(PrintingSystemCommand.Print) Then bar.Items.Add(New ToolStripButton("Drucken...", Nothing, Sub() Versuche(Sub() doc.PrintDialog(Me))) With {.Name = "btnDrucken"})
+        If sichtbar(PrintingSystemCommand.ExportPdf) Then bar.Items.Add(New ToolStripButton("PDF...", Nothing, Sub() Versuche(AddressOf ExportPdf)) With {.Name = "btnPdf"})
         bar.Items.Add(New ToolStripButton("<", Nothing, Sub() Zeige(_Index - 1)) With {.Name = "btnZurueck"})
         bar.Items.Add(_Seite)
         bar.Items.Add(New ToolStripButton(">", Nothing, Sub() Zeige(_Index + 1)) With {.Name = "btnWeiter"})

@@ -131,8 +131,11 @@ Public Enum PdfJpegImageQuality
     Low
 End Enum
 
+''' <summary>The commands the preview has, by their numbers in the control suite.</summary>
 Public Enum PrintingSystemCommand
     None
+    Print = 6
+    ExportPdf = 30
 End Enum
 
 Public Enum SaveMode
@@ -160,7 +163,7 @@ Public Class LinkBase
             Dim ps As New PrintingSystem
             ps.Links.Add(Me)
         End If
-        Dim d As New PlainDocument(PrintingSystem.ExportOptions) With {.Landscape = Landscape, .Margins = Margins, .PaperName = PaperName}
+        Dim d As New PlainDocument(PrintingSystem) With {.Landscape = Landscape, .Margins = Margins, .PaperName = PaperName}
         d.PaperSize = PlainDocument.SizeOf(PaperKind, CustomPaperSize)
         RaiseEvent CreateMarginalHeaderArea(Me, New CreateAreaEventArgs With {.Graph = New BrickGraphics(d.HeaderBricks)})
         RaiseEvent CreateMarginalFooterArea(Me, New CreateAreaEventArgs With {.Graph = New BrickGraphics(d.FooterBricks)})

@@ -137,7 +137,7 @@ Public Class XtraReport
     ''' <summary>Lays out the bands with the rows of the DataSource.</summary>
     Public Sub CreateDocument()
         Dim root As XElement = If(Layout, New XElement("XtraReport"))
-        Dim d As New PlainDocument(PrintingSystem.ExportOptions) With {.Title = If(Name, "Bericht")}
+        Dim d As New PlainDocument(PrintingSystem) With {.Title = If(Name, "Bericht")}
         Dim m As New Margins(100, 100, 100, 100)
         For Each b As Band In Bands
             If TypeOf b Is TopMarginBand AndAlso b.Height > 0 Then m.Top = CInt(b.Height)
