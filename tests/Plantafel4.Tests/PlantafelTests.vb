@@ -625,4 +625,29 @@ Public Class PlantafelTests
     End Sub
 #End Region
 
+#Region "Favoriten (P7-50)"
+    <Fact>
+    Public Sub P7_50_Gezogener_Link_in_Favoriten_gespeichert_und_nach_Neustart_wieder_da()
+        Stammdaten()
+        Öffnen()
+        OffenerDialog.Klicken(Tafel.nbFavos, ">>")
+        ' "Drucken" pressed in its group and let go on the button of the group "Favoriten"
+        Dim Von = Tafel.nbFavos.Controls.OfType(Of LinkLabel).First(Function(l) l.Text = Tafel.nbiPrint.Caption)
+        Dim Ziel = Von.PointToClient(Tafel.nbFavos.Controls.OfType(Of Button).First(Function(b) b.Text = Tafel.nbgFavos.Caption).PointToScreen(New Point(20, 10)))
+        For Each Schritt In {("OnMouseDown", New Point(5, 5)), ("OnMouseMove", Ziel), ("OnMouseUp", Ziel)}
+            GetType(Control).GetMethod(Schritt.Item1, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Von, {New MouseEventArgs(MouseButtons.Left, 1, Schritt.Item2.X, Schritt.Item2.Y, 0)})
+        Next
+        Application.DoEvents()
+        Assert.Contains(Tafel.nbgHauptfunktionen.ItemLinks.Cast(Of NavBarItemLink), Function(l) l.Item Is Tafel.nbiPrint)
+        Link("SaveFavos")
+
+        SilentClose = True
+        Tafel.Close()
+        Tafel.Dispose()
+        SilentClose = False
+        Öffnen()
+        Assert.Contains(Tafel.nbgFavos.ItemLinks.Cast(Of NavBarItemLink), Function(l) l.Item Is Tafel.nbiPrint)
+    End Sub
+#End Region
+
 End Class

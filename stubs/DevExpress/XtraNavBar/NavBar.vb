@@ -1,7 +1,8 @@
 ' Stand-in for DevExpress DevExpress.XtraNavBar (the control suite cannot be had here): navigation bar.
 ' A plain panel: expanded, each group is a header button with one LinkLabel per link below it;
 ' collapsed (navigation pane), each group is a narrow button that pops up its links as a menu.
-' Clicking a link, or NavBarItemLink.PerformClick(), raises LinkClicked with the link.
+' Clicking a link, or NavBarItemLink.PerformClick(), raises LinkClicked with the link. A link dragged with the mouse
+' onto another group's button is added to that group (drag and drop allowed, as the suite's default).
 Imports DevExpress.Utils
 
 Namespace DevExpress.XtraNavBar
@@ -99,6 +100,7 @@ Public Class NavBarControl
                 Dim link As NavBarItemLink = l
                 Dim ll As New LinkLabel() With {.Height = 20, .AutoEllipsis = True, .TextAlign = ContentAlignment.MiddleLeft}
                 AddHandler ll.LinkClicked, Sub() link.PerformClick()
+                AddHandler ll.MouseUp, Sub(s, e) Ablegen(link, ll, e)
                 l.Item.Melde(ll, Tipp)
                 Platzieren(ll, y, 10)
             Next
@@ -111,6 +113,15 @@ Public Class NavBarControl
         c.Anchor = AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
         Controls.Add(c)
         y += c.Height
+    End Sub
+
+    ''' <summary>The mouse let go after pressing on a link: over another group's button the link is added to that group, the item stays where it was.</summary>
+    Private Sub Ablegen(link As NavBarItemLink, von As Control, e As MouseEventArgs)
+        Dim ziel As Control = GetChildAtPoint(PointToClient(von.PointToScreen(e.Location)))
+        Dim gruppe As NavBarGroup = Groups.FirstOrDefault(Function(g) g.Ansichten.Contains(ziel))
+        If e.Button <> MouseButtons.Left OrElse gruppe Is Nothing OrElse gruppe Is link.Group Then Return
+        gruppe.ItemLinks.Add(New NavBarItemLink(link.Item))
+        BeginInvoke(New MethodInvoker(AddressOf Aufbauen))
     End Sub
 
     ''' <summary>Collapsed pane: the group's links as a pop-up menu beside its button.</summary>
