@@ -145,6 +145,12 @@ Public Class PlantafelTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A mouse event (OnMouseDown, OnMouseUp) of the left button at this point of the control, as the user makes it.</summary>
+    Private Shared Sub Maus(c As Control, Ereignis As String, Punkt As Point)
+        GetType(Control).GetMethod(Ereignis, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, Punkt.X, Punkt.Y, 0)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Runs Aktion while the modal windows it opens are noted (type name) and closed one by one.</summary>
     Private Shared Function Fenster(Aktion As Action, Optional Antwort As DialogResult = DialogResult.Cancel) As List(Of String)
         Dim Gesehen As New List(Of String)
@@ -457,18 +463,39 @@ Public Class PlantafelTests
         Link("FehlteillisteAnzeigen")
         Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is frmFehlteilliste AndAlso f.Visible)
 
-        ' view options, through the nav bar and through the navigator
+        ' view options, through the nav bar and through the navigator, shown at once
+        Dim Tabelle = Tabellen(Tafel.gcPlantafel).First(Function(t) t.Visible)
+        Dim Streifen = Tafel.gcPlantafel.Controls.OfType(Of Panel).Where(Function(p) p.Dock = DockStyle.Top).ToList
+        Dim Gruppenfeld = Streifen.OfType(Of FlowLayoutPanel).Single, Filterzeile = Streifen.Single(Function(p) p IsNot Gruppenfeld)
         Dim Vorher = Ansicht.OptionsView.ShowGroupPanel
         Link("Group")
-        Assert.Equal(Not Vorher, Ansicht.OptionsView.ShowGroupPanel)
+        Assert.Equal({Not Vorher, Not Vorher}, {Ansicht.OptionsView.ShowGroupPanel, Gruppenfeld.Visible})
         Knopf("Group")
-        Assert.Equal(Vorher, Ansicht.OptionsView.ShowGroupPanel)
+        Assert.Equal({Vorher, Vorher}, {Ansicht.OptionsView.ShowGroupPanel, Gruppenfeld.Visible})
         Vorher = Ansicht.OptionsView.ShowAutoFilterRow
         Link("Filter")
-        Assert.Equal(Not Vorher, Ansicht.OptionsView.ShowAutoFilterRow)
+        Assert.Equal({Not Vorher, Not Vorher}, {Ansicht.OptionsView.ShowAutoFilterRow, Filterzeile.Visible})
         Vorher = Ansicht.OptionsView.ShowColumnHeaders
         Knopf("Header")
-        Assert.Equal(Not Vorher, Ansicht.OptionsView.ShowColumnHeaders)
+        Assert.Equal({Not Vorher, Not Vorher}, {Ansicht.OptionsView.ShowColumnHeaders, Tabelle.ColumnHeadersVisible})
+        Knopf("Header")
+        ' P7-37: text typed into a column's cell of the filter row filters on it; emptied, the filter is gone
+        Knopf("Filter")
+        Dim Zelle = Filterzeile.Controls.OfType(Of TextBox).Single(Function(t) t.Tag Is Ansicht.Columns("Auftrag-Nr"))
+        Zelle.Text = "T700000009"
+        Assert.Empty(Aufträge())
+        Zelle.Text = "T7"
+        Assert.Equal({"T700000001"}, Aufträge())
+        Zelle.Text = ""
+        Assert.Equal("", Ansicht.ActiveFilterString)
+        ' P7-36: a header dropped on the group panel groups (the board then expands the groups); its name released there ungroups
+        Dim Kopf = Tabelle.GetColumnDisplayRectangle(Ansicht.VisibleColumns.IndexOf(Ansicht.Columns("Auftrag-Nr")), False)
+        Maus(Tabelle, "OnMouseDown", New Point(Kopf.Left + Kopf.Width \ 2, 5))
+        Maus(Tabelle, "OnMouseUp", Tabelle.PointToClient(Gruppenfeld.PointToScreen(New Point(20, 10))))
+        Assert.Equal(0, Ansicht.Columns("Auftrag-Nr").GroupIndex)
+        Assert.Equal({"T700000001"}, Aufträge())
+        Maus(Gruppenfeld.Controls.OfType(Of Label).Single(Function(l) l.Tag Is Ansicht.Columns("Auftrag-Nr")), "OnMouseUp", New Point(5, 5))
+        Assert.Equal(-1, Ansicht.Columns("Auftrag-Nr").GroupIndex)
         Link("ColumnChooser")
         Assert.True(Ansicht.CustomizationForm IsNot Nothing AndAlso Ansicht.CustomizationForm.Visible)
         Link("ColumnChooser")

@@ -20,6 +20,9 @@ Partial Public Class GridControl
     Private _navPanel As FlowLayoutPanel
     Private _navLabel As Label
     Private _refreshPending As Boolean
+    Private _groupPanel As FlowLayoutPanel
+    Private _filterRow As Panel
+    Private _filterSyncing As Boolean
 
     Private Sub InitDisplay()
         _table = New GridTable(Me) With {.Dock = DockStyle.Fill}
@@ -33,6 +36,11 @@ Partial Public Class GridControl
         Controls.Add(_detailTabs)
         Controls.Add(_footer)
         Controls.Add(_navPanel)
+        _filterRow = New Panel With {.Dock = DockStyle.Top, .Height = 22, .Visible = False}
+        _groupPanel = New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 26, .Visible = False, .WrapContents = False, .BackColor = SystemColors.ControlDark}
+        Controls.Add(_filterRow)
+        Controls.Add(_groupPanel)
+        AddHandler _table.Scroll, Sub() PlaceFilterCells()
     End Sub
 
     ''' <summary>Repaints the grid once the current work is done (nothing while the grid has no window).</summary>
@@ -85,6 +93,8 @@ Partial Public Class GridControl
         _footer.Text = String.Join("   ", sums)
         _footer.Visible = sums.Count > 0
         UpdateNavigator(mv)
+        UpdateGroupPanel(gv)
+        UpdateFilterRow(gv)
     End Sub
 
     Private Sub UpdateNavigator(mv As ColumnView)
@@ -155,6 +165,78 @@ Partial Public Class GridControl
         Next
         Return res
     End Function
+
+    ''' <summary>The group panel of the main grid view: the names of the grouped columns in group order (a name released ungroups its column), else the hint.</summary>
+    Private Sub UpdateGroupPanel(gv As GridView)
+        _groupPanel.Visible = gv IsNot Nothing AndAlso gv.OptionsView.ShowGroupPanel
+        If Not _groupPanel.Visible Then Return
+        Dim grouped = gv.SortInfo.Take(gv.GroupCountInternal).Select(Function(x) x.Column).ToList
+        If grouped.Count = 0 Then grouped.Add(Nothing)
+        If Not _groupPanel.Controls.Cast(Of Control).Select(Function(l) CType(l.Tag, GridColumn)).SequenceEqual(grouped) Then
+            For Each l In _groupPanel.Controls.Cast(Of Control).ToList
+                l.Dispose()
+            Next
+            For Each c In grouped
+                Dim l As New Label With {.Tag = c, .AutoSize = True, .Margin = New Padding(4, 5, 4, 0), .BackColor = If(c Is Nothing, Color.Empty, SystemColors.Control), .BorderStyle = If(c Is Nothing, BorderStyle.None, BorderStyle.FixedSingle)}
+                If c IsNot Nothing Then AddHandler l.MouseUp, Sub() SetGroupIndex(gv, c, -1)
+                _groupPanel.Controls.Add(l)
+            Next
+        End If
+        For Each l As Control In _groupPanel.Controls
+            l.Text = If(l.Tag Is Nothing, If(String.IsNullOrEmpty(gv.GroupPanelText), "Drag a column header here to group by that column", gv.GroupPanelText), CType(l.Tag, GridColumn).GetCaption())
+        Next
+    End Sub
+
+    ''' <summary>A column header of the main view released at this screen point: on the group panel it groups by that column.</summary>
+    Friend Sub DropHeader(c As GridColumn, screenPoint As Point)
+        Dim gv = TryCast(_mainView, GridView)
+        If gv Is Nothing OrElse c.View IsNot gv OrElse c.GroupIndex >= 0 OrElse Not _groupPanel.Visible Then Return
+        If _groupPanel.RectangleToScreen(_groupPanel.ClientRectangle).Contains(screenPoint) Then SetGroupIndex(gv, c, gv.GroupCountInternal)
+    End Sub
+
+    Private Shared Sub SetGroupIndex(gv As GridView, c As GridColumn, index As Integer)
+        c.GroupIndex = index
+        gv.OnEndGrouping()
+    End Sub
+
+    ''' <summary>The filter row of the main grid view: a text box above each shown column; its text is the column's filter. A filter changed elsewhere empties its cell.</summary>
+    Private Sub UpdateFilterRow(gv As GridView)
+        _filterRow.Visible = gv IsNot Nothing AndAlso gv.OptionsView.ShowAutoFilterRow
+        If Not _filterRow.Visible Then Return
+        Dim vc = gv.GetVisibleColumns()
+        If Not _filterRow.Controls.Cast(Of Control).Select(Function(t) CType(t.Tag, GridColumn)).SequenceEqual(vc) Then
+            For Each t In _filterRow.Controls.Cast(Of Control).ToList
+                t.Dispose()
+            Next
+            For Each c In vc
+                Dim t As New TextBox With {.Tag = c}
+                AddHandler t.TextChanged, Sub() If Not _filterSyncing Then c.FilterInfo = If(t.Text = "", Nothing, New ColumnFilterInfo(AutoFilterString(gv, c, t.Text)))
+                _filterRow.Controls.Add(t)
+            Next
+        End If
+        _filterSyncing = True
+        For Each t As Control In _filterRow.Controls
+            If t.Text <> "" AndAlso CType(t.Tag, GridColumn).FilterInfo.FilterString <> AutoFilterString(gv, CType(t.Tag, GridColumn), t.Text) Then t.Text = ""
+        Next
+        _filterSyncing = False
+        PlaceFilterCells()
+    End Sub
+
+    ''' <summary>The filter a text typed into the filter row stands for: text columns begin with it, others equal it.</summary>
+    Private Shared Function AutoFilterString(gv As GridView, c As GridColumn, text As String) As String
+        Dim value = "'" & text.Replace("'", "''") & "'"
+        If gv.FieldType(c.FieldName) Is GetType(String) Then Return "StartsWith([" & c.FieldName & "], " & value & ")"
+        Return "[" & c.FieldName & "] = " & value
+    End Function
+
+    ''' <summary>Puts each filter cell above its column of the table (hidden while its column is scrolled away).</summary>
+    Private Sub PlaceFilterCells()
+        For i = 0 To _filterRow.Controls.Count - 1
+            Dim r = If(i < _table.ColumnCount, _table.GetColumnDisplayRectangle(i, False), Rectangle.Empty)
+            _filterRow.Controls(i).SetBounds(r.Left, 0, r.Width, _filterRow.Height)
+            _filterRow.Controls(i).Visible = r.Width > 0
+        Next
+    End Sub
 End Class
 
 ''' <summary>The plain table a view is shown in.</summary>
@@ -165,6 +247,7 @@ Friend Class GridTable
     Private ReadOnly _grid As GridControl
     Private _cols As New List(Of GridColumn)
     Private _syncing As Boolean
+    Private _dragColumn As GridColumn
     Friend View As ColumnView
 
     Public Sub New(grid As GridControl)
@@ -517,12 +600,17 @@ Friend Class GridTable
 
     Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
         MyBase.OnMouseDown(e)
+        Dim hit = HitTest(e.X, e.Y)
+        _dragColumn = If(e.Button = MouseButtons.Left AndAlso hit.Type = DataGridViewHitTestType.ColumnHeader AndAlso hit.ColumnIndex >= 0 AndAlso hit.ColumnIndex < _cols.Count, _cols(hit.ColumnIndex), Nothing)
         If View Is Nothing Then Return
         View.EventView.OnMouseDown(View, e)
         _grid.RaiseControlMouse(Me, e, 0)
     End Sub
     Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
         MyBase.OnMouseUp(e)
+        ' a header dragged onto the group panel
+        If _dragColumn IsNot Nothing Then _grid.DropHeader(_dragColumn, PointToScreen(e.Location))
+        _dragColumn = Nothing
         If View Is Nothing Then Return
         View.EventView.OnMouseUp(View, e)
         _grid.RaiseControlMouse(Me, e, 1)

@@ -10,7 +10,7 @@ Public Class GridView
     Public Sub New()
     End Sub
     Public ReadOnly Property Appearance As New GridViewAppearances
-    Public ReadOnly Property OptionsView As New GridOptionsView
+    Public ReadOnly Property OptionsView As New GridOptionsView(Me)
     Public ReadOnly Property OptionsBehavior As New GridOptionsBehavior
     Public ReadOnly Property OptionsPrint As New GridOptionsPrint
     Public ReadOnly Property OptionsSelection As New GridOptionsSelection
@@ -79,6 +79,9 @@ Public Class GridView
     End Sub
     Friend Sub OnMasterRowCollapsed(sender As Object, e As CustomMasterRowEventArgs)
         RaiseEvent MasterRowCollapsed(sender, e)
+    End Sub
+    Friend Sub OnEndGrouping()
+        RaiseEvent EndGrouping(Me, EventArgs.Empty)
     End Sub
 End Class
 

@@ -49,10 +49,46 @@ End Class
 
 Public Class GridOptionsView
     Inherits ColumnViewOptionsView
-    Public Property ShowGroupPanel As Boolean = True
+    Private ReadOnly _view As ColumnView
+    Private _showGroupPanel As Boolean = True
+    Private _showAutoFilterRow As Boolean
+    Private _showColumnHeaders As Boolean = True
+    Public Sub New()
+    End Sub
+    Friend Sub New(view As ColumnView)
+        _view = view
+    End Sub
+    ''' <summary>The group panel above the headers; shown or hidden at once.</summary>
+    Public Property ShowGroupPanel As Boolean
+        Get
+            Return _showGroupPanel
+        End Get
+        Set(value As Boolean)
+            _showGroupPanel = value
+            Changed()
+        End Set
+    End Property
+    ''' <summary>The filter row above the data; shown or hidden at once.</summary>
     Public Property ShowAutoFilterRow As Boolean
+        Get
+            Return _showAutoFilterRow
+        End Get
+        Set(value As Boolean)
+            _showAutoFilterRow = value
+            Changed()
+        End Set
+    End Property
     Public Property ColumnAutoWidth As Boolean = True
-    Public Property ShowColumnHeaders As Boolean = True
+    ''' <summary>The column headers; shown or hidden at once.</summary>
+    Public Property ShowColumnHeaders As Boolean
+        Get
+            Return _showColumnHeaders
+        End Get
+        Set(value As Boolean)
+            _showColumnHeaders = value
+            Changed()
+        End Set
+    End Property
     Public Property ShowFooter As Boolean
     Public Property ShowGroupedColumns As Boolean
     Public Property ShowIndicator As Boolean = True
@@ -60,6 +96,9 @@ Public Class GridOptionsView
     Public Property ShowHorizontalLines As DefaultBoolean
     Public Property AllowCellMerge As Boolean
     Public Property RowAutoHeight As Boolean
+    Private Sub Changed()
+        If _view IsNot Nothing Then _view.SettingsChanged(False)
+    End Sub
 End Class
 
 Public Class GridViewAppearances
