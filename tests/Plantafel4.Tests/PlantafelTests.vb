@@ -145,7 +145,7 @@ Public Class PlantafelTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>A mouse event (OnMouseDown, OnMouseUp) of the left button at this point of the control, as the user makes it.</summary>
+    ''' <summary>A mouse event (OnMouseDown, OnMouseMove, OnMouseUp) of the left button at this point of the control, as the user makes it.</summary>
     Private Shared Sub Maus(c As Control, Ereignis As String, Punkt As Point)
         GetType(Control).GetMethod(Ereignis, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, Punkt.X, Punkt.Y, 0)})
         Application.DoEvents()
@@ -718,10 +718,9 @@ Public Class PlantafelTests
         ' "Drucken" pressed in its group and let go on the button of the group "Favoriten"
         Dim Von = Tafel.nbFavos.Controls.OfType(Of LinkLabel).First(Function(l) l.Text = Tafel.nbiPrint.Caption)
         Dim Ziel = Von.PointToClient(Tafel.nbFavos.Controls.OfType(Of Button).First(Function(b) b.Text = Tafel.nbgFavos.Caption).PointToScreen(New Point(20, 10)))
-        For Each Schritt In {("OnMouseDown", New Point(5, 5)), ("OnMouseMove", Ziel), ("OnMouseUp", Ziel)}
-            GetType(Control).GetMethod(Schritt.Item1, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Von, {New MouseEventArgs(MouseButtons.Left, 1, Schritt.Item2.X, Schritt.Item2.Y, 0)})
-        Next
-        Application.DoEvents()
+        Maus(Von, "OnMouseDown", New Point(5, 5))
+        Maus(Von, "OnMouseMove", Ziel)
+        Maus(Von, "OnMouseUp", Ziel)
         Assert.Contains(Tafel.nbgHauptfunktionen.ItemLinks.Cast(Of NavBarItemLink), Function(l) l.Item Is Tafel.nbiPrint)
         Link("SaveFavos")
 
