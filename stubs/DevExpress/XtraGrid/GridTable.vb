@@ -172,16 +172,11 @@ Partial Public Class GridControl
         If Not _groupPanel.Visible Then Return
         Dim grouped = gv.SortInfo.Take(gv.GroupCountInternal).Select(Function(x) x.Column).ToList
         If grouped.Count = 0 Then grouped.Add(Nothing)
-        If Not _groupPanel.Controls.Cast(Of Control).Select(Function(l) CType(l.Tag, GridColumn)).SequenceEqual(grouped) Then
-            For Each l In _groupPanel.Controls.Cast(Of Control).ToList
-                l.Dispose()
-            Next
-            For Each c In grouped
-                Dim l As New Label With {.Tag = c, .AutoSize = True, .Margin = New Padding(4, 5, 4, 0), .BackColor = If(c Is Nothing, Color.Empty, SystemColors.Control), .BorderStyle = If(c Is Nothing, BorderStyle.None, BorderStyle.FixedSingle)}
-                If c IsNot Nothing Then AddHandler l.MouseUp, Sub() SetGroupIndex(gv, c, -1)
-                _groupPanel.Controls.Add(l)
-            Next
-        End If
+        SetPanelControls(_groupPanel, grouped, Function(c)
+                                                   Dim l As New Label With {.Tag = c, .AutoSize = True, .Margin = New Padding(4, 5, 4, 0), .BackColor = If(c Is Nothing, Color.Empty, SystemColors.Control), .BorderStyle = If(c Is Nothing, BorderStyle.None, BorderStyle.FixedSingle)}
+                                                   If c IsNot Nothing Then AddHandler l.MouseUp, Sub() SetGroupIndex(gv, c, -1)
+                                                   Return l
+                                               End Function)
         For Each l As Control In _groupPanel.Controls
             l.Text = If(l.Tag Is Nothing, If(String.IsNullOrEmpty(gv.GroupPanelText), "Drag a column header here to group by that column", gv.GroupPanelText), CType(l.Tag, GridColumn).GetCaption())
         Next
@@ -194,6 +189,17 @@ Partial Public Class GridControl
         If _groupPanel.RectangleToScreen(_groupPanel.ClientRectangle).Contains(screenPoint) Then SetGroupIndex(gv, c, gv.GroupCountInternal)
     End Sub
 
+    ''' <summary>Gives the panel one control per column, made by make with the column as its Tag, unless its controls already stand for these columns.</summary>
+    Private Shared Sub SetPanelControls(panel As Control, columns As List(Of GridColumn), make As Func(Of GridColumn, Control))
+        If panel.Controls.Cast(Of Control).Select(Function(x) CType(x.Tag, GridColumn)).SequenceEqual(columns) Then Return
+        For Each x In panel.Controls.Cast(Of Control).ToList
+            x.Dispose()
+        Next
+        For Each c In columns
+            panel.Controls.Add(make(c))
+        Next
+    End Sub
+
     Private Shared Sub SetGroupIndex(gv As GridView, c As GridColumn, index As Integer)
         c.GroupIndex = index
         gv.OnEndGrouping()
@@ -203,17 +209,11 @@ Partial Public Class GridControl
     Private Sub UpdateFilterRow(gv As GridView)
         _filterRow.Visible = gv IsNot Nothing AndAlso gv.OptionsView.ShowAutoFilterRow
         If Not _filterRow.Visible Then Return
-        Dim vc = gv.GetVisibleColumns()
-        If Not _filterRow.Controls.Cast(Of Control).Select(Function(t) CType(t.Tag, GridColumn)).SequenceEqual(vc) Then
-            For Each t In _filterRow.Controls.Cast(Of Control).ToList
-                t.Dispose()
-            Next
-            For Each c In vc
-                Dim t As New TextBox With {.Tag = c}
-                AddHandler t.TextChanged, Sub() If Not _filterSyncing Then c.FilterInfo = If(t.Text = "", Nothing, New ColumnFilterInfo(AutoFilterString(gv, c, t.Text)))
-                _filterRow.Controls.Add(t)
-            Next
-        End If
+        SetPanelControls(_filterRow, gv.GetVisibleColumns(), Function(c)
+                                                                 Dim t As New TextBox With {.Tag = c}
+                                                                 AddHandler t.TextChanged, Sub() If Not _filterSyncing Then c.FilterInfo = If(t.Text = "", Nothing, New ColumnFilterInfo(AutoFilterString(gv, c, t.Text)))
+                                                                 Return t
+                                                             End Function)
         _filterSyncing = True
         For Each t As Control In _filterRow.Controls
             If t.Text <> "" AndAlso CType(t.Tag, GridColumn).FilterInfo.FilterString <> AutoFilterString(gv, CType(t.Tag, GridColumn), t.Text) Then t.Text = ""
