@@ -479,7 +479,7 @@ Friend Class GridTable
                                                    Dim row = r.View.GetDataRow(e.RowHandle)
                                                    If row Is Nothing OrElse Not row.Table.Columns.Contains(r.ValueMember) Then Return
                                                    View.EditCell(h, c, row(r.ValueMember))
-                                                   popup.BeginInvoke(New Action(Sub() If Not popup.IsDisposed Then popup.Close()))
+                                                   CloseLater(popup)
                                                End Sub
         AddHandler r.View.RowCellClick, pick
         AddHandler popup.FormClosed, Sub() RemoveHandler r.View.RowCellClick, pick
@@ -514,10 +514,15 @@ Friend Class GridTable
         Dim popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
             .Size = New Size(Math.Max(cell.Width, popupSize.Width), popupSize.Height), .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
         popup.Controls.Add(content)
-        AddHandler popup.Deactivate, Sub() popup.BeginInvoke(New Action(Sub() If Not popup.IsDisposed Then popup.Close()))
+        AddHandler popup.Deactivate, Sub() CloseLater(popup)
         popup.Show(FindForm())
         Return popup
     End Function
+
+    ''' <summary>Closes the drop-down once the current event is done, unless it is gone by then.</summary>
+    Private Shared Sub CloseLater(popup As Form)
+        popup.BeginInvoke(New Action(Sub() If Not popup.IsDisposed Then popup.Close()))
+    End Sub
 
     ''' <summary>The visible buttons of a ButtonEdit column (a combo box, grid lookup or memo has its drop-down button) and where they stand in a cell of that width, at its right edge.</summary>
     Private Function CellButtons(c As GridColumn, width As Integer) As List(Of KeyValuePair(Of EditorButton, Rectangle))
