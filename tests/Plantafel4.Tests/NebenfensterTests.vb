@@ -250,7 +250,7 @@ Public Class NebenfensterTests
                                       Zellklick(f.gvTermine, "Basis")
                                       Dim Liste = Application.OpenForms.Cast(Of Form).Last.Controls.OfType(Of ListBox).Single
                                       Liste.SelectedItem = "Liefertermin"
-                                      GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Liste, {EventArgs.Empty})
+                                      Klick(Liste)
                                       f.gvTermine.SetFocusedRowCellValue("PlusMinusTage", -10)
                                   End Sub)
         Link("VariablerTermin")

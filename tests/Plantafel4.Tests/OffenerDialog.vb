@@ -97,8 +97,14 @@ Friend Module Warteschleife
 
 End Module
 
-''' <summary>Clicks as the user does in a grid's table.</summary>
+''' <summary>Clicks as the user does on a control and in a grid's table.</summary>
 Friend Module Gitterklick
+
+    ''' <summary>A click as the user makes it on a control without PerformClick (label, list box).</summary>
+    Friend Sub Klick(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>Into the focused row's cell of the field, X pixels from its left edge; without X on the cell's rightmost button.</summary>
     Friend Sub Zellklick(v As DevExpress.XtraGrid.Views.Grid.GridView, Feld As String, Optional X As Integer = -1)

@@ -139,12 +139,6 @@ Public Class PlantafelTests
         Return Liste
     End Function
 
-    ''' <summary>A click as the user makes it on a control without PerformClick (label, list box).</summary>
-    Private Shared Sub Klick(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>A mouse event (OnMouseDown, OnMouseMove, OnMouseUp) of the left button at this point of the control, as the user makes it.</summary>
     Private Shared Sub Maus(c As Control, Ereignis As String, Punkt As Point)
         GetType(Control).GetMethod(Ereignis, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, Punkt.X, Punkt.Y, 0)})
