@@ -246,10 +246,13 @@ Public Class NebenfensterTests
                                       Dim f = CType(d, frmVariableTermine)
                                       f.gTermine.EmbeddedNavigator.PerformClick(f.gTermine.EmbeddedNavigator.Buttons.Append)
                                       f.gvTermine.SetFocusedRowCellValue("Bezeichnung", "Material da")
-                                      ' the base picked in its cell's list, as the user does
+                                      ' the base picked in its cell's list by a click on its second entry, as the user does
                                       Zellklick(f.gvTermine, "Basis")
                                       Dim Liste = Application.OpenForms.Cast(Of Form).Last.Controls.OfType(Of ListBox).Single
-                                      Liste.SelectedItem = "Liefertermin"
+                                      Dim Zweiter = Liste.GetItemRectangle(1)
+                                      Dim Punkt As New Point(Zweiter.Left + 5, Zweiter.Top + Zweiter.Height \ 2)
+                                      Maus(Liste, "OnMouseDown", Punkt)
+                                      Maus(Liste, "OnMouseUp", Punkt)
                                       Klick(Liste)
                                       f.gvTermine.SetFocusedRowCellValue("PlusMinusTage", -10)
                                   End Sub)

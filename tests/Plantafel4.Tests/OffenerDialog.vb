@@ -106,6 +106,12 @@ Friend Module Gitterklick
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A mouse event (OnMouseDown, OnMouseMove, OnMouseUp) of the left button at this point of the control, as the user makes it.</summary>
+    Friend Sub Maus(c As Control, Ereignis As String, Punkt As Point)
+        GetType(Control).GetMethod(Ereignis, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, Punkt.X, Punkt.Y, 0)})
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Into the focused row's cell of the field, X pixels from its left edge; without X on the cell's rightmost button.</summary>
     Friend Sub Zellklick(v As DevExpress.XtraGrid.Views.Grid.GridView, Feld As String, Optional X As Integer = -1)
         Application.DoEvents()

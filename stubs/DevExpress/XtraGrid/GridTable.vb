@@ -508,11 +508,11 @@ Friend Class GridTable
         AddHandler DropDown(memo, columnIndex, rowIndex, New Size(300, 150)).FormClosed, Sub() If Not memo.ReadOnly AndAlso memo.Text <> old Then View.EditCell(h, c, memo.Text)
     End Sub
 
-    ''' <summary>A window under the cell, at least as wide as the cell, holding the content; it closes when it loses the focus.</summary>
+    ''' <summary>A window under the cell, at least as wide as the cell, holding the content in an inside of the size asked for; it closes when it loses the focus.</summary>
     Private Function DropDown(content As Control, columnIndex As Integer, rowIndex As Integer, popupSize As Size) As Form
         Dim cell = GetCellDisplayRectangle(columnIndex, rowIndex, False)
         Dim popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
-            .Size = New Size(Math.Max(cell.Width, popupSize.Width), popupSize.Height), .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
+            .ClientSize = New Size(Math.Max(cell.Width, popupSize.Width), popupSize.Height), .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
         popup.Controls.Add(content)
         AddHandler popup.Deactivate, Sub() CloseLater(popup)
         popup.Show(FindForm())
