@@ -139,12 +139,6 @@ Public Class PlantafelTests
         Return Liste
     End Function
 
-    ''' <summary>A mouse event (OnMouseDown, OnMouseMove, OnMouseUp) of the left button at this point of the control, as the user makes it.</summary>
-    Private Shared Sub Maus(c As Control, Ereignis As String, Punkt As Point)
-        GetType(Control).GetMethod(Ereignis, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 1, Punkt.X, Punkt.Y, 0)})
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>Runs Aktion while the modal windows it opens are noted (type name) and closed one by one.</summary>
     Private Shared Function Fenster(Aktion As Action, Optional Antwort As DialogResult = DialogResult.Cancel) As List(Of String)
         Dim Gesehen As New List(Of String)
@@ -724,6 +718,23 @@ Public Class PlantafelTests
         SilentClose = False
         Öffnen()
         Assert.Contains(Tafel.nbgFavos.ItemLinks.Cast(Of NavBarItemLink), Function(l) l.Item Is Tafel.nbiPrint)
+    End Sub
+
+    <Fact>
+    Public Sub P7_50_Favoriten_loeschen_nimmt_die_Links_sofort_aus_dem_Bereich()
+        Stammdaten()
+        ' "Drucken" kept in the favourites as "Favoriten speichern" keeps it
+        INIWrite(IniPfad, "NavBar", "Favoriten", "Drucken")
+        Öffnen()
+        OffenerDialog.Klicken(Tafel.nbFavos, ">>")
+        OffenerDialog.Klicken(Tafel.nbFavos, Tafel.nbgFavos.Caption)
+        Dim Favoriten = Function() Tafel.nbFavos.Controls.OfType(Of Button).First(Function(b) b.Text = Tafel.nbgFavos.Caption).Top
+        Dim Platz = Tafel.nbFavos.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = Tafel.nbiPrint.Caption AndAlso l.Top > Favoriten()).Location + New Size(5, 5)
+        Link("DelFavos")
+
+        Assert.DoesNotContain(Tafel.nbFavos.Controls.OfType(Of LinkLabel), Function(l) l.Text = Tafel.nbiPrint.Caption AndAlso l.Top > Favoriten())
+        ' nothing stands where the link stood: a click there opens nothing
+        Assert.Null(Tafel.nbFavos.GetChildAtPoint(Platz))
     End Sub
 #End Region
 

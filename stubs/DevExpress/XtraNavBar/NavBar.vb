@@ -307,6 +307,17 @@ Public Class NavLinkCollection
         item.Group = _Group
         If item.Item IsNot Nothing Then item.Item.Links.Add(item)
     End Sub
+    ''' <summary>A removed link leaves its item and the group's pane (laid out again once the current click is done).</summary>
+    Protected Overrides Sub RemoveItem(index As Integer)
+        Dim item As NavBarItemLink = Me(index)
+        MyBase.RemoveItem(index)
+        If item Is Nothing Then Return
+        item.Group = Nothing
+        If item.Item IsNot Nothing Then item.Item.Links.Remove(item)
+        Dim bar As NavBarControl = _Group.NavBar
+        If bar Is Nothing Then Return
+        If bar.IsHandleCreated Then bar.BeginInvoke(New MethodInvoker(AddressOf bar.Aufbauen)) Else bar.Aufbauen()
+    End Sub
 End Class
 
 Public Class OptionsNavPane
