@@ -512,7 +512,8 @@ Friend Class GridTable
     Private Function DropDown(content As Control, columnIndex As Integer, rowIndex As Integer, popupSize As Size) As Form
         Dim cell = GetCellDisplayRectangle(columnIndex, rowIndex, False)
         Dim popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
-            .ClientSize = New Size(Math.Max(cell.Width, popupSize.Width), popupSize.Height), .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
+            .ClientSize = popupSize, .Location = PointToScreen(New Point(cell.Left, cell.Bottom))}
+        popup.Width = Math.Max(cell.Width, popup.Width)
         popup.Controls.Add(content)
         AddHandler popup.Deactivate, Sub() CloseLater(popup)
         popup.Show(FindForm())
