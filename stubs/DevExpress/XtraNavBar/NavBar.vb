@@ -121,7 +121,12 @@ Public Class NavBarControl
         Dim gruppe As NavBarGroup = Groups.FirstOrDefault(Function(g) g.Ansichten.Contains(ziel))
         If e.Button <> MouseButtons.Left OrElse gruppe Is Nothing OrElse gruppe Is link.Group Then Return
         gruppe.ItemLinks.Add(New NavBarItemLink(link.Item))
-        BeginInvoke(New MethodInvoker(AddressOf Aufbauen))
+        AufbauenDanach()
+    End Sub
+
+    ''' <summary>Rebuilds once the current click is done, since its link may be among those rebuilt (at once while there is no window).</summary>
+    Friend Sub AufbauenDanach()
+        If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf Aufbauen)) Else Aufbauen()
     End Sub
 
     ''' <summary>Collapsed pane: the group's links as a pop-up menu beside its button.</summary>
@@ -314,9 +319,7 @@ Public Class NavLinkCollection
         If item Is Nothing Then Return
         item.Group = Nothing
         If item.Item IsNot Nothing Then item.Item.Links.Remove(item)
-        Dim bar As NavBarControl = _Group.NavBar
-        If bar Is Nothing Then Return
-        If bar.IsHandleCreated Then bar.BeginInvoke(New MethodInvoker(AddressOf bar.Aufbauen)) Else bar.Aufbauen()
+        If _Group.NavBar IsNot Nothing Then _Group.NavBar.AufbauenDanach()
     End Sub
 End Class
 
