@@ -733,6 +733,8 @@ Public Class PlantafelTests
         Link("DelFavos")
 
         Assert.DoesNotContain(Tafel.nbFavos.Controls.OfType(Of LinkLabel), Function(l) l.Text = Tafel.nbiPrint.Caption AndAlso l.Top > Favoriten())
+        ' "Drucken" keeps only its link in its own group
+        Assert.Equal({Tafel.nbgHauptfunktionen}, Tafel.nbiPrint.Links.Select(Function(l) l.Group))
         ' nothing stands where the link stood: a click there opens nothing
         Assert.Null(Tafel.nbFavos.GetChildAtPoint(Platz))
     End Sub
