@@ -732,7 +732,8 @@ Public Class PlantafelTests
         Dim Platz = Tafel.nbFavos.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = Tafel.nbiPrint.Caption AndAlso l.Top > Favoriten()).Location + New Size(5, 5)
         Link("DelFavos")
 
-        Assert.DoesNotContain(Tafel.nbFavos.Controls.OfType(Of LinkLabel), Function(l) l.Text = Tafel.nbiPrint.Caption AndAlso l.Top > Favoriten())
+        ' the pane shows only the group's own links below "Favoriten"
+        Assert.Equal({Tafel.nbiSaveFavos.Caption, Tafel.nbiDeleteFavos.Caption}, Tafel.nbFavos.Controls.OfType(Of LinkLabel).Where(Function(l) l.Top > Favoriten()).OrderBy(Function(l) l.Top).Select(Function(l) l.Text))
         ' "Drucken" keeps only its link in its own group
         Assert.Equal({Tafel.nbgHauptfunktionen}, Tafel.nbiPrint.Links.Select(Function(l) l.Group))
         ' nothing stands where the link stood: a click there opens nothing
