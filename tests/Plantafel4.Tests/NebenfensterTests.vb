@@ -254,6 +254,8 @@ Public Class NebenfensterTests
                                       Maus(Liste, "OnMouseDown", Punkt)
                                       Maus(Liste, "OnMouseUp", Punkt)
                                       Klick(Liste)
+                                      ' the table has the keyboard back, so the days can be typed next
+                                      Assert.True(f.gTermine.Controls.OfType(Of DataGridView).First(Function(t) t.Visible).Focused)
                                       f.gvTermine.SetFocusedRowCellValue("PlusMinusTage", -10)
                                   End Sub)
         Link("VariablerTermin")

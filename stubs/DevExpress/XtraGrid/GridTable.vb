@@ -508,7 +508,7 @@ Friend Class GridTable
         AddHandler DropDown(memo, columnIndex, rowIndex, New Size(300, 150)).FormClosed, Sub() If Not memo.ReadOnly AndAlso memo.Text <> old Then View.EditCell(h, c, memo.Text)
     End Sub
 
-    ''' <summary>A window under the cell, at least as wide as the cell, holding the content in an inside of the size asked for; it closes when it loses the focus.</summary>
+    ''' <summary>A window under the cell, at least as wide as the cell, holding the content in an inside of the size asked for; it closes when it loses the focus, and gives it back to the table unless another control of the form took it.</summary>
     Private Function DropDown(content As Control, columnIndex As Integer, rowIndex As Integer, popupSize As Size) As Form
         Dim cell = GetCellDisplayRectangle(columnIndex, rowIndex, False)
         Dim popup As New Form With {.FormBorderStyle = FormBorderStyle.SizableToolWindow, .ShowInTaskbar = False, .StartPosition = FormStartPosition.Manual,
@@ -516,7 +516,9 @@ Friend Class GridTable
         popup.Width = Math.Max(cell.Width, popup.Width)
         popup.Controls.Add(content)
         AddHandler popup.Deactivate, Sub() CloseLater(popup)
-        popup.Show(FindForm())
+        Dim owner = FindForm()
+        AddHandler popup.FormClosed, Sub() If Not owner.ContainsFocus Then Focus()
+        popup.Show(owner)
         Return popup
     End Function
 
