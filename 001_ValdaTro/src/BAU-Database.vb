@@ -62,12 +62,14 @@ Public Class DBFile
 			If Not STR.AllSet Then Exit Try
 			Dim Values As New DBFields
 			Dim Filename As String = System.IO.Path.GetFileName(FilePath)
-			Dim FI As New FileStream(FilePath, FileMode.Open, FileAccess.Read)
-			Dim BR As New BinaryReader(FI)
-			' Convert.ToInt32 throws for files of 2 GB or more; the Catch turns that into False.
-			Dim FileData As Byte() = BR.ReadBytes(Convert.ToInt32(FI.Length))
-			BR.Close()
-			FI.Close()
+			Dim FileData As Byte()
+			Using FI As New FileStream(FilePath, FileMode.Open, FileAccess.Read)
+				Dim BR As New BinaryReader(FI)
+				' Convert.ToInt32 throws for files of 2 GB or more; the Catch turns that into False.
+				FileData = BR.ReadBytes(Convert.ToInt32(FI.Length))
+				BR.Close()
+				FI.Close()
+			End Using
 			If MD5Checksum = "" Then MD5Checksum = GetMD5Checksum(FilePath)
 			' An empty string here means GetMD5Checksum failed.
 			If MD5Checksum.Length = 0 Then Exit Try
@@ -124,9 +126,9 @@ Public Class DBFile
 			' changes on the next call.
 			SFS.Clear()
 
-			' The selected column names are fixed as ID, FileName and ContentType and do not
-			' follow the configured field names.
-			SQL = "SELECT ID, FileName, ContentType FROM " & STR.TableName & " WHERE " & STR.ChecksumField & " = '" & Checksum & "'"
+			' The selected columns follow the configured field names and are read back as ID,
+			' FileName and ContentType.
+			SQL = "SELECT " & STR.IDField & " AS ID, " & STR.NameField & " AS FileName, " & STR.ContentTypeField & " AS ContentType FROM " & STR.TableName & " WHERE " & STR.ChecksumField & " = '" & Checksum & "'"
 			ExecuteSelect.ExecuteSelect(DT, SQL, True)
 			If Not IsNothing(DT) AndAlso DT.Rows.Count > 0 Then
 				For Each dr As DataRow In DT.Rows
@@ -252,7 +254,7 @@ Public Class DBTable
 							Case DBTableField.FieldType.sInt
 								Fields &= "int "
 							Case DBTableField.FieldType.sLong
-								Fields &= "long "
+								Fields &= "bigint "
 							Case DBTableField.FieldType.sBigInt
 								Fields &= "bigint "
 							Case DBTableField.FieldType.sSmallint
@@ -368,7 +370,7 @@ Public Class DBTable
 										Case DBTableField.FieldType.sInt
 											Fields &= "int "
 										Case DBTableField.FieldType.sLong
-											Fields &= "long "
+											Fields &= "bigint "
 										Case DBTableField.FieldType.sBigInt
 											Fields &= "bigint "
 										Case DBTableField.FieldType.sSmallint
@@ -461,7 +463,7 @@ Public Class DBTable
 				Erg = "ERROR Checking Table"
 			End If
 
-			If IndexFields.Count > 0 Then
+			If Not TestOnly AndAlso IndexFields.Count > 0 Then
 				SQL = ""
 				SQL &= "SELECT a.name AS Index_Name, OBJECT_NAME(a.object_id) AS Tabelle, COL_NAME(b.object_id,b.column_id) AS Spalte "
 				SQL &= "  FROM sys.indexes AS a INNER JOIN  sys.index_columns AS b ON a.object_id = b.object_id AND a.index_id = b.index_id "

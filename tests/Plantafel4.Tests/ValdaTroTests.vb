@@ -327,6 +327,11 @@ Public Class ValdaTroTests
         Assert.Equal("ALTER TABLE TestTabelle ADD " & vbNewLine & "Menge float DEFAULT(0) ", Tabelle.CreateTableInDatabase(DB, True))
         Assert.Equal(0.0, CDbl(TestDb.Scalar("SELECT Menge FROM TestTabelle WHERE ID = 1")))
         Assert.Equal("", Tabelle.CreateTableInDatabase(DB, True))
+
+        ' A long field becomes a bigint column.
+        Tabelle.AddField(New DBTableField("Anzahl", DBTableField.FieldType.sLong, 0, True, False, Nothing))
+        Tabelle.CreateTableInDatabase(DB, True)
+        Assert.Equal("bigint", CStr(TestDb.Scalar("SELECT DATA_TYPE FROM INFORMATION_SCHEMA.COLUMNS WHERE TABLE_NAME = 'TestTabelle' AND COLUMN_NAME = 'Anzahl'")))
     End Sub
 
     <Fact>
