@@ -315,9 +315,13 @@ Public Class DBFields
                         End If
                     Next
 
+                    If SQLString.EndsWith(", ") Then
+                        SQLString = SQLString.Substring(0, SQLString.Length - 2)
+                    End If
+
                     'WHERE-Condition anfügen
                     If WhereConditionForUpdate.Length > 0 Then
-                        If Trim(WhereConditionForUpdate).StartsWith("WHERE") = False Then
+                        If Trim(WhereConditionForUpdate).StartsWith("WHERE", StringComparison.OrdinalIgnoreCase) = False Then
                             SQLString &= " WHERE "
                         Else
                             SQLString &= " "
@@ -384,7 +388,9 @@ Public Class DBFields
                             Case DBFieldArray.DatenTyp.ZahlDBL
                                 SQLString &= NIND(FieldArray(i).FieldValue).ToString.Replace(",", ".")
                             Case DBFieldArray.DatenTyp.Datum
-                                If DatabaseType = Universal4.Database.EnumConnectionType.ACCESS_ODBC Then
+                                If Not IsDate(FieldArray(i).FieldValue) OrElse CType(FieldArray(i).FieldValue, Date).Year < 1800 Then
+                                    SQLString &= "NULL"
+                                ElseIf DatabaseType = Universal4.Database.EnumConnectionType.ACCESS_ODBC Then
                                     SQLString &= "#" & CType(FieldArray(i).FieldValue, Date).Month.ToString.PadLeft(2, "0") & "/" _
                                               & CType(FieldArray(i).FieldValue, Date).Day.ToString.PadLeft(2, "0") & "/" _
                                               & CType(FieldArray(i).FieldValue, Date).Year & " " _
@@ -454,12 +460,22 @@ Public Class DBFields
                                         End If
                                     Else
                                         DateNotSaved = True
+                                        SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & " IS NULL"
+                                        first = False
                                     End If
                                 Else
                                     DateNotSaved = True
+                                    SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & " IS NULL"
+                                    first = False
                                 End If
                             Case DBFieldArray.DatenTyp.Subselect
                                 SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & "= ( " & NINS(FieldArray(i).FieldValue) & " ) "
+                                first = False
+                            Case DBFieldArray.DatenTyp.NText, DBFieldArray.DatenTyp.NTextMemo
+                                SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & "= N'" & NINS(FieldArray(i).FieldValue).Replace("'", "''") & "'"
+                                first = False
+                            Case DBFieldArray.DatenTyp.Binary
+                                SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & "='" & NINS(FieldArray(i).FieldValue).Replace("'", "''") & "'"
                                 first = False
                         End Select
 
@@ -512,7 +528,11 @@ Public Class DBFields
             SQLString &= ") "
 
             'MaxID-Feld-Condition
-            SQLString &= "SELECT MAX(" & IDField & ") + 1, "
+            If DatabaseType = Universal4.Database.EnumConnectionType.ACCESS_ODBC Then
+                SQLString &= "SELECT IIF(MAX(" & IDField & ") IS NULL, 0, MAX(" & IDField & ")) + 1, "
+            Else
+                SQLString &= "SELECT ISNULL(MAX(" & IDField & "), 0) + 1, "
+            End If
 
             'Felder selektieren
             For i = 0 To FieldArray.Count - 1
@@ -538,6 +558,10 @@ Public Class DBFields
                                               & CType(FieldArray(i).FieldValue, Date).Minute.ToString.PadLeft(2, "0") & ":" _
                                               & CType(FieldArray(i).FieldValue, Date).Second.ToString.PadLeft(2, "0") & "'"
                         End If
+                    Case DBFieldArray.DatenTyp.NText, DBFieldArray.DatenTyp.NTextMemo
+                        SQLString &= "N'" & NINS(FieldArray(i).FieldValue).Replace("'", "''") & "'"
+                    Case DBFieldArray.DatenTyp.Binary
+                        SQLString &= "'" & NINS(FieldArray(i).FieldValue).Replace("'", "''") & "'"
                 End Select
 
                 If i <> FieldArray.Count - 1 Then
@@ -597,6 +621,12 @@ Public Class DBFields
                                               & CType(FieldArray(i).FieldValue, Date).Minute.ToString.PadLeft(2, "0") & ":" _
                                               & CType(FieldArray(i).FieldValue, Date).Second.ToString.PadLeft(2, "0") & "'"
                         End If
+                    Case DBFieldArray.DatenTyp.NText, DBFieldArray.DatenTyp.NTextMemo
+                        SQLString &= "N'" & NINS(FieldArray(i).FieldValue).Replace("'", "''") & "'"
+                    Case DBFieldArray.DatenTyp.Binary
+                        SQLString &= "'" & NINS(FieldArray(i).FieldValue).Replace("'", "''") & "'"
+                    Case DBFieldArray.DatenTyp.Subselect
+                        SQLString &= " ( " & NINS(FieldArray(i).FieldValue) & " ) "
                 End Select
 
                 If i <> FieldArray.Count - 1 Then
@@ -677,11 +707,21 @@ Public Class DBFields
                                       & CType((FieldArray(i).FieldValue), Date).Second.ToString.PadLeft(2, "0") & "'"
                                     first = False
                                 End If
+                            Else
+                                SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & " IS NULL"
+                                first = False
                             End If
+                        Else
+                            SQLString &= IIf(first = False, " AND ", "") & NINS(FieldArray(i).FieldName) & " IS NULL"
+                            first = False
                         End If
                 End Select
 
             Next
+
+            If first Then
+                Return ""
+            End If
 
             Return SQLString
 

@@ -170,6 +170,14 @@ Public Class ValdaTroTests
         Assert.Equal("DELETE FROM TestDBFields WHERE Name='O''Bri'  AND Menge=4", SQL)
         Assert.Equal(1, DBSExecute(SQL))
         Assert.Equal(0, CInt(TestDb.Scalar("SELECT COUNT(*) FROM TestDBFields")))
+
+        ' An empty date is left out of an UPDATE and stands for NULL in a DELETE's condition.
+        TestDb.Exec("INSERT INTO TestDBFields (Name, Menge, Datum) VALUES ('A', 1, '2024-05-06'), ('A', 1, NULL)")
+        Felder = New DBFields From {{"Menge", 2, DBFieldArray.DatenTyp.ZahlINT}, {"Datum", Nothing, DBFieldArray.DatenTyp.Datum}}
+        Assert.Equal(2, DBSExecute(Felder.CreateQuery(DBFields.QueryType.UPDATE, DBSConnectionType, "TestDBFields", "Name = 'A'")))
+        Felder = New DBFields From {{"Name", "A", DBFieldArray.DatenTyp.Text}, {"Datum", Nothing, DBFieldArray.DatenTyp.Datum}}
+        Assert.Equal(1, DBSExecute(Felder.CreateQuery(DBFields.QueryType.DELETE, DBSConnectionType, "TestDBFields")))
+        Assert.Equal(1, CInt(TestDb.Scalar("SELECT COUNT(*) FROM TestDBFields WHERE Menge = 2")))
     End Sub
 
     <Fact>
