@@ -44,6 +44,7 @@ Public Class Execute
 							ConnectionString = "Server=" & CType(DBConnectionParameter(0), DBConnectionParameterData).Server & ";database= " & CType(DBConnectionParameter(0), DBConnectionParameterData).Database & " ;User ID =" & CType(DBConnectionParameter(0), DBConnectionParameterData).User & ";Application Name=" & My.Application.Info.AssemblyName
 						End If
 						' A new connection replaces the shared field on every call.
+						If cn IsNot Nothing AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
 						cn = New SqlClient.SqlConnection(ConnectionString)
 						If cn.State = ConnectionState.Closed Then cn.Open()
 						Dim cm As New SqlCommand(sqlstr, cn)
@@ -299,10 +300,9 @@ Public Class Execute
 						Parameter.ValueList &= ",?"
 						If InsertBrackets = True Then
 							Parameter.ParameterList &= ", " & MakeBrackets(Curri.ParameterName)
-							' This tests the absolute index, not x. Only a range that starts at
-							' index 0 gets the SET and WHERE keywords. Any later IndexStart gives
-							' a SetList starting with ", " and a WhereList starting with " AND ".
-							If i = 0 Then
+							' This tests x, the first index of the range, so that item gets the
+							' SET and WHERE keywords.
+							If i = x Then
 								Parameter.SetList &= "SET " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.WhereList &= "WHERE " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.RealWhereList &= "SET " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
@@ -313,7 +313,7 @@ Public Class Execute
 							End If
 						Else
 							Parameter.ParameterList &= ", " & Curri.ParameterName
-							If i = 0 Then
+							If i = x Then
 								Parameter.SetList &= "SET " & Curri.ParameterName & "=?"
 								Parameter.WhereList &= "WHERE " & Curri.ParameterName & "=?"
 								Parameter.RealWhereList &= "SET " & Curri.ParameterName & "=" & MakeRealValue(Curri)
@@ -329,7 +329,7 @@ Public Class Execute
 						Parameter.ValueList &= ",?"
 						If InsertBrackets = True Then
 							Parameter.ParameterList &= ", " & MakeBrackets(Curri.ParameterName)
-							If i = 0 Then
+							If i = x Then
 								Parameter.SetList &= "SET " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.WhereList &= "WHERE " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.RealWhereList &= "SET " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
@@ -340,7 +340,7 @@ Public Class Execute
 							End If
 						Else
 							Parameter.ParameterList &= ", " & Curri.ParameterName
-							If i = 0 Then
+							If i = x Then
 								Parameter.SetList &= "SET " & Curri.ParameterName & "=?"
 								Parameter.WhereList &= "WHERE " & Curri.ParameterName & "=?"
 								Parameter.RealWhereList &= "SET " & Curri.ParameterName & "=" & MakeRealValue(Curri)
@@ -388,8 +388,8 @@ Public Class Execute
 	''' </summary>
 	Private Shared Function MakeRealValue(DBParameterItem As IDataParameter) As String
 		Try
-			' Only Nothing gives NULL; DBNull.Value goes on to the type branches.
-			If DBParameterItem.Value IsNot Nothing Then
+			' Nothing and DBNull.Value give NULL.
+			If DBParameterItem.Value IsNot Nothing AndAlso Not IsDBNull(DBParameterItem.Value) Then
 				Select Case DBParameterItem.DbType
 					Case DbType.AnsiString, DbType.AnsiStringFixedLength, DbType.String, DbType.StringFixedLength
 						' Quotes are doubled so the literal stays closed: it's becomes 'it''s'.
@@ -438,7 +438,7 @@ Public Class Execute
 				Return CStr(ReturnResult)
 			Catch ex As Exception
 				WriteErrorLog(ex)
-				Return False
+				Return Nothing
 			Finally
 				' Close is also called on a connection the caller had opened.
 				If AutoCloseConnection = True Then sc.Close()
@@ -486,7 +486,7 @@ Public Class Execute
 						' Nothing signals failure, while "" means no value.
 						Return Nothing
 					Finally
-						If AutoCloseConnection = True And Not IsNothing(sc) Then sc.Close()
+						If Not IsNothing(sc) Then sc.Close()
 					End Try
 			End Select
 			' Connection types other than SQL Server return "" without running Query.
@@ -550,17 +550,19 @@ Public Class Execute
 						If AutoAddReturnString = True Then
 							' SCOPE_IDENTITY() gives the identity made by the INSERT in this same
 							' batch, as a decimal, so an identity of 42 comes back as "42". On a
-							' table without an identity column it yields DBNull, CStr fails on it,
-							' and the method returns Nothing although the row was inserted.
+							' table without an identity column it yields DBNull, and the method
+							' returns "" for the inserted row.
 							cm.CommandText &= "; SELECT SCOPE_IDENTITY()"
 						End If
 						If sc.State = ConnectionState.Closed Then sc.Open()
-						Return CStr(cm.ExecuteScalar)
+						Dim Result As Object = cm.ExecuteScalar
+						If IsDBNull(Result) Then Return ""
+						Return CStr(Result)
 					Catch ex As Exception
 						WriteErrorLog(ex)
 						Return Nothing
 					Finally
-						If AutoCloseConnection = True And Not IsNothing(sc) Then sc.Close()
+						If Not IsNothing(sc) Then sc.Close()
 					End Try
 			End Select
 			' Connection types other than SQL Server insert nothing and return "".
