@@ -38,6 +38,7 @@ Public Class ExecuteSelect
 								   ";Application Name=" & My.Application.Info.AssemblyName
 						End If
 
+						If cn IsNot Nothing AndAlso cn.State <> ConnectionState.Closed Then cn.Close()
 						cn = New SqlClient.SqlConnection(ConnectionString)
 
 						If cn.State = ConnectionState.Closed Then cn.Open()
@@ -60,6 +61,7 @@ Public Class ExecuteSelect
 					End Try
 				Case EnumConnectionType.MsAccess
 					Try
+						If AccCn IsNot Nothing AndAlso AccCn.State <> ConnectionState.Closed Then AccCn.Close()
 						AccCn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0; Data Source=" & ConParam.Database & ";")
 						If AccCn.State = ConnectionState.Closed Then AccCn.Open()
 
@@ -292,7 +294,7 @@ Public Class ExecuteSelect
 						WriteErrorLog(ex, Nothing, False, "ERROR.LOG", False)
 						Return 0
 					Finally
-						If AutoCloseConnection Then cn.Close()
+						If Not IsNothing(cn) Then cn.Close()
 					End Try
 				Case Else
 					Return -999 'Functions is only available by MS SQl-Server
