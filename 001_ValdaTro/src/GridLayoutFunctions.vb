@@ -477,7 +477,7 @@ Friend Class GridLayoutFunctions
 #Region "INTERNE FUNKTIONEN"
     ''' <summary>
     ''' Nothing or empty gives the base folder. A value with ":" as its second character, or one
-    ''' starting with "//", is used as is. Anything else is appended to the base folder. For
+    ''' starting with "//" or "\\", is used as is. Anything else is appended to the base folder. For
     ''' example, "Archive" becomes "&lt;StartupPath&gt;\Layout\Archive\" and "D:\Lay" becomes
     ''' "D:\Lay\".
     ''' </summary>
@@ -488,7 +488,7 @@ Friend Class GridLayoutFunctions
             If String.IsNullOrEmpty(Path) Then
                 sPath = LayoutBasePath
             Else
-                If Path.IndexOf(":") = 1 Or Path.StartsWith("//") Then
+                If Path.IndexOf(":") = 1 Or Path.StartsWith("//") Or Path.StartsWith("\\") Then
                     sPath = Path
                 Else
                     sPath = LayoutBasePath & Path
