@@ -125,6 +125,8 @@ Public Class Transaction
 						RetErr = ex
 						trx.Rollback()
 						Return False
+					Finally
+						cn.Close()
 					End Try
 				Case Else
 					Return False
