@@ -68,7 +68,9 @@ Module modFrameworkCheck
             ' whether the key exists is tested, not its values.
             Dim framework_regkey As String = "SOFTWARE\Microsoft\NET Framework Setup\NDP\v" & FrameworkVersion.ToString & "\Full"
 
-            If IsNothing(Registry.LocalMachine.OpenSubKey(framework_regkey)) = False Then Return True
+            Using framework_key As RegistryKey = Registry.LocalMachine.OpenSubKey(framework_regkey)
+                If IsNothing(framework_key) = False Then Return True
+            End Using
 
 
             Return False
@@ -88,8 +90,8 @@ Module modFrameworkCheck
                         Case 0
                             Return "Windows 95"
                         Case 10
-                            ServicePack = Environment.OSVersion.Version.Revision
-                            If ServicePack.ToString() = "2222A" Then
+                            ServicePack = Environment.OSVersion.Version.Build
+                            If ServicePack = 2222 Then
                                 Return "Windows 98 - Second Edition"
                             Else
                                 Return "Windows 98"
@@ -152,14 +154,16 @@ Module modFrameworkCheck
     End Function
     Public Function getOsArchitecture() As String
         Try
-            Dim Query As New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_ComputerSystem")
-            Dim WMI_Result As System.Management.ManagementObjectCollection = Query.Get
-            Dim ResultStr As String = "Unbekannt"
-            ' With several results the last one wins; with none the result stays "Unbekannt".
-            For Each Obj As System.Management.ManagementObject In WMI_Result
-                ResultStr = Obj("systemtype").ToString
-            Next
-            Return ResultStr
+            Using Query As New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_ComputerSystem")
+                Using WMI_Result As System.Management.ManagementObjectCollection = Query.Get
+                    Dim ResultStr As String = "Unbekannt"
+                    ' With several results the last one wins; with none the result stays "Unbekannt".
+                    For Each Obj As System.Management.ManagementObject In WMI_Result
+                        ResultStr = Obj("systemtype").ToString
+                    Next
+                    Return ResultStr
+                End Using
+            End Using
         Catch ex As Exception
             Return "Unbekannt"
         End Try
