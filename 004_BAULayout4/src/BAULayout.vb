@@ -615,7 +615,7 @@ Public Class BAULayout
             Dim dbt As New DataTable
 
             sqlstring = "SELECT LayoutName FROM GridLayouts "
-            sqlstring = sqlstring & "WHERE LayoutID = " & GetLastLayoutID(UserID, ProgrammName, FormularName, GridControlName)
+            sqlstring = sqlstring & "WHERE LayoutID = " & GetLastLayoutID(dbc, UserID, ProgrammName, FormularName, GridControlName)
 
             If Database.DBRead(dbc, dbt, sqlstring) AndAlso dbt IsNot Nothing Then
                 If dbt.Rows.Count > 0 Then
@@ -650,7 +650,7 @@ Public Class BAULayout
             Dim newlayoutid As String = String.Empty
             Dim dbt As New DataTable
 
-            sqlstring = "SELECT LayoutID FROM GridLayouts WHERE [UserID] = " & UserID
+            sqlstring = "SELECT LayoutID FROM GridLayouts WHERE [UserID] = " & UserID & " "
             sqlstring = sqlstring & "AND [ProgrammName] = '" & SqlText(ProgrammName) & "' "
             sqlstring = sqlstring & "AND [FormularName] = '" & SqlText(FormularName) & "' "
             sqlstring = sqlstring & "AND [GridControlName] = '" & SqlText(GridControl.Name) & "' "
@@ -725,7 +725,7 @@ Public Class BAULayout
             Dim newlayoutid As String = String.Empty
             Dim dbt As New DataTable
 
-            sqlstring = "SELECT LayoutID FROM GridLayouts WHERE [UserID] = " & UserID
+            sqlstring = "SELECT LayoutID FROM GridLayouts WHERE [UserID] = " & UserID & " "
             sqlstring = sqlstring & "AND [ProgrammName] = '" & SqlText(ProgrammName) & "' "
             sqlstring = sqlstring & "AND [FormularName] = '" & SqlText(FormularName) & "' "
             sqlstring = sqlstring & "AND [GridControlName] = '" & SqlText(GridControl.Name) & "' "
@@ -882,12 +882,11 @@ Public Class BAULayout
                 If dbt.Rows.Count > 0 Then
                     Status = Database.NINI(dbt.Rows(0)("Sichtbar"), 0, 0)
                     Größe = Database.NINI(dbt.Rows(0)("Groesse"), 120, 0)
-                    ' CType of a DBNull to Integer throws before NINB runs. The exception is
-                    ' logged; Status and Größe keep the values already assigned, and the remaining
-                    ' flags keep the caller's values.
-                    ZusätzlicheFilterAnzeigen = Database.NINB(CType(dbt.Rows(0)("ZusaetzlicheFilter"), Integer), True)
-                    SpaltenbeschriftungAnzeigen = Database.NINB(CType(dbt.Rows(0)("Spaltenbeschriftung"), Integer), True)
-                    GelöschteAdressenAnzeigen = Database.NINB(CType(dbt.Rows(0)("Geloeschte"), Integer), True)
+                    ' The raw column value goes to NINB, which applies its default to a DBNull
+                    ' flag.
+                    ZusätzlicheFilterAnzeigen = Database.NINB(dbt.Rows(0)("ZusaetzlicheFilter"), True)
+                    SpaltenbeschriftungAnzeigen = Database.NINB(dbt.Rows(0)("Spaltenbeschriftung"), True)
+                    GelöschteAdressenAnzeigen = Database.NINB(dbt.Rows(0)("Geloeschte"), True)
                 End If
             End If
         Catch ex As Exception
@@ -926,11 +925,10 @@ Public Class BAULayout
                 If dbt.Rows.Count > 0 Then
                     Status = Database.NINI(dbt.Rows(0)("Sichtbar"), 0, 0)
                     Größe = Database.NINI(dbt.Rows(0)("Groesse"), 120, 0)
-                    ' A DBNull flag column throws in CType and leaves the later outputs unchanged,
-                    ' while the values assigned above remain.
-                    ZusätzlicheFilterAnzeigen = Database.NINB(CType(dbt.Rows(0)("ZusaetzlicheFilter"), Integer), True)
-                    SpaltenbeschriftungAnzeigen = Database.NINB(CType(dbt.Rows(0)("Spaltenbeschriftung"), Integer), True)
-                    GelöschteAdressenAnzeigen = Database.NINB(CType(dbt.Rows(0)("Geloeschte"), Integer), True)
+                    ' A DBNull flag column is passed to NINB as is and receives its default.
+                    ZusätzlicheFilterAnzeigen = Database.NINB(dbt.Rows(0)("ZusaetzlicheFilter"), True)
+                    SpaltenbeschriftungAnzeigen = Database.NINB(dbt.Rows(0)("Spaltenbeschriftung"), True)
+                    GelöschteAdressenAnzeigen = Database.NINB(dbt.Rows(0)("Geloeschte"), True)
                 End If
             End If
         Catch ex As Exception
