@@ -164,16 +164,18 @@ Public Class SP_Anwendung
         Dim retVal As Image = Nothing
         Try
             'Programm Icon als Bitmap aus exe-Datei auslesen
-            Dim ico As Icon = Icon.ExtractAssociatedIcon(Pfad)
-            'Kopie des Icons in ein neues Bild zeichen, denn Icon.ToBitmap liefert scheinbar ein 16-Farben-Bild
-            Dim b As New Bitmap(ico.Width, ico.Height)
-            Using g As Graphics = Graphics.FromImage(b)
-                g.Clear(Color.Transparent)
-                g.DrawIcon(ico, 0, 0)
-            End Using
+            Using ico As Icon = Icon.ExtractAssociatedIcon(Pfad)
+                'Kopie des Icons in ein neues Bild zeichen, denn Icon.ToBitmap liefert scheinbar ein 16-Farben-Bild
+                Using b As New Bitmap(ico.Width, ico.Height)
+                    Using g As Graphics = Graphics.FromImage(b)
+                        g.Clear(Color.Transparent)
+                        g.DrawIcon(ico, 0, 0)
+                    End Using
 
-            ' Scales to the requested size, e.g. a 32x32 icon becomes 16x16 with the defaults.
-            retVal = (New Bitmap(b, IconSize.Width, IconSize.Height))
+                    ' Scales to the requested size, e.g. a 32x32 icon becomes 16x16 with the defaults.
+                    retVal = (New Bitmap(b, IconSize.Width, IconSize.Height))
+                End Using
+            End Using
         Catch ex As Exception
             retVal = Nothing
         End Try
@@ -252,24 +254,26 @@ Public Class SP_Anwendung
     ''' </summary>
     Public Shared Function GetRegInstallationspfad() As SortedList(Of Integer, String)
         Try
-            Dim InstanzenKey As Microsoft.Win32.RegistryKey
-            InstanzenKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\OBVOZA Software", False)
+            Using InstanzenKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\OBVOZA Software", False)
 
-            Dim InstanzenKey2 As Microsoft.Win32.RegistryKey
-            Dim Pfad As String = ""
-            Dim Pfade As New SortedList(Of Integer, String)
-            For Each InstanzenName As String In InstanzenKey.GetSubKeyNames
-                InstanzenKey2 = InstanzenKey.OpenSubKey(InstanzenName)
-                Try
-                    Pfad = IO.Path.Combine(CStr(InstanzenKey2.GetValue("InstallPfad")), CStr(InstanzenKey2.GetValue("StartDatei")))
-                    ' Paths not ending in ".exe" get ".exe" appended, e.g. "Start" becomes
-                    ' "Start.exe".
-                    If Not Pfad.EndsWith(".exe") Then Pfad = Pfad + ".exe"
-                    Pfade.Add(CInt(InstanzenKey2.GetValue("ProgrammID")), Pfad)
-                Catch ex As Exception
-                End Try
-            Next
-            Return Pfade
+                Dim InstanzenKey2 As Microsoft.Win32.RegistryKey
+                Dim Pfad As String = ""
+                Dim Pfade As New SortedList(Of Integer, String)
+                For Each InstanzenName As String In InstanzenKey.GetSubKeyNames
+                    InstanzenKey2 = InstanzenKey.OpenSubKey(InstanzenName)
+                    Try
+                        Pfad = IO.Path.Combine(CStr(InstanzenKey2.GetValue("InstallPfad")), CStr(InstanzenKey2.GetValue("StartDatei")))
+                        ' Paths not ending in ".exe" get ".exe" appended, e.g. "Start" becomes
+                        ' "Start.exe".
+                        If Not Pfad.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Pfad = Pfad + ".exe"
+                        Pfade.Add(CInt(InstanzenKey2.GetValue("ProgrammID")), Pfad)
+                    Catch ex As Exception
+                    Finally
+                        If InstanzenKey2 IsNot Nothing Then InstanzenKey2.Close()
+                    End Try
+                Next
+                Return Pfade
+            End Using
         Catch ex As Exception
             Return Nothing
         End Try
@@ -281,23 +285,25 @@ Public Class SP_Anwendung
     ''' </summary>
     Public Shared Function GetRegInstallationspfad(ByVal AnwendungID As Integer) As String
         Try
-            Dim InstanzenKey As Microsoft.Win32.RegistryKey
-            InstanzenKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\OBVOZA Software", False)
+            Using InstanzenKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software\OBVOZA Software", False)
 
-            Dim InstanzenKey2 As Microsoft.Win32.RegistryKey
-            Dim Pfad As String = ""
-            For Each InstanzenName As String In InstanzenKey.GetSubKeyNames
-                InstanzenKey2 = InstanzenKey.OpenSubKey(InstanzenName)
-                Try
-                    If AnwendungID = CInt(InstanzenKey2.GetValue("ProgrammID")) Then
-                        Pfad = IO.Path.Combine(CStr(InstanzenKey2.GetValue("InstallPfad")), CStr(InstanzenKey2.GetValue("StartDatei")))
-                        If Not Pfad.EndsWith(".exe") Then Pfad = Pfad + ".exe"
-                        Exit For
-                    End If
-                Catch ex As Exception
-                End Try
-            Next
-            Return Pfad
+                Dim InstanzenKey2 As Microsoft.Win32.RegistryKey
+                Dim Pfad As String = ""
+                For Each InstanzenName As String In InstanzenKey.GetSubKeyNames
+                    InstanzenKey2 = InstanzenKey.OpenSubKey(InstanzenName)
+                    Try
+                        If AnwendungID = CInt(InstanzenKey2.GetValue("ProgrammID")) Then
+                            Pfad = IO.Path.Combine(CStr(InstanzenKey2.GetValue("InstallPfad")), CStr(InstanzenKey2.GetValue("StartDatei")))
+                            If Not Pfad.EndsWith(".exe", StringComparison.OrdinalIgnoreCase) Then Pfad = Pfad + ".exe"
+                            Exit For
+                        End If
+                    Catch ex As Exception
+                    Finally
+                        If InstanzenKey2 IsNot Nothing Then InstanzenKey2.Close()
+                    End Try
+                Next
+                Return Pfad
+            End Using
         Catch ex As Exception
             Return ""
         End Try
@@ -315,9 +321,12 @@ Public Class SP_Anwendung
             ' The timeout is in milliseconds, so this is 20 seconds.
             req.Timeout = 20000
 
-            Dim webResponse = req.GetResponse
-            Dim responseReader As New StreamReader(webResponse.GetResponseStream)
-            Dim readed = responseReader.ReadToEnd
+            Dim readed As String
+            Using webResponse = req.GetResponse
+                Using responseReader As New StreamReader(webResponse.GetResponseStream)
+                    readed = responseReader.ReadToEnd
+                End Using
+            End Using
 
             Dim js = New JavaScriptSerializer
             Dim ob As Object = js.DeserializeObject(readed)
