@@ -123,14 +123,21 @@ Public Class SP_Parameter
                     String.Format("-sp_winauth=@@@{0}", If(_WinAuth, "1", "0"))
                 }
 
-                Return String.Format("{0} {1}", String.Join(" ", _ZusaetzlicheParameter), String.Join(" ", LoginParams))
+                Return String.Format("{0} {1}", String.Join(" ", _ZusaetzlicheParameter.Select(AddressOf ArgumentQuoten)), String.Join(" ", LoginParams))
             Case Else
-                Return String.Join(" ", _ZusaetzlicheParameter)
+                Return String.Join(" ", _ZusaetzlicheParameter.Select(AddressOf ArgumentQuoten))
         End Select
     End Function
 
     Public Overrides Function ToString() As String
         Return ParameterErstellen()
+    End Function
+
+    Public Shared Function ArgumentQuoten(s As String) As String
+        If s Is Nothing OrElse s.IndexOfAny({" "c, ControlChars.Tab, """"c}) < 0 Then Return s
+        Dim t = Regex.Replace(s, "(\\*)""", "$1$1\""")
+        t = Regex.Replace(t, "(\\+)$", "$1$1")
+        Return """" & t & """"
     End Function
 
     Public Shared Function ParameterAuslesen(args As String()) As SP_Parameter
