@@ -661,10 +661,9 @@ Public Class Grid
                     DBSParameterAdd(Daten, BooleanToByte(ZusätzlicheFilterAnzeigen, 0), "[ZusaetzlicheFilter]", OleDbType.TinyInt, 0, False)
                     DBSParameterAdd(Daten, BooleanToByte(SpaltenbeschriftungAnzeigen, 0), "[Spaltenbeschriftung]", OleDbType.TinyInt, 0, False)
                     DBSParameterAdd(Daten, BooleanToByte(GelöschteAdressenAnzeigen, 0), "[Geloeschte]", OleDbType.TinyInt, 0, False)
-                    ' The last used layout is stored only when the list box has items. If it has
-                    ' items but none is selected, SelectedItem is Nothing and the call throws
-                    ' after the old row has already been deleted.
-                    If ListBoxControl IsNot Nothing AndAlso ListBoxControl.Items.Count > 0 Then
+                    ' The last used layout is stored only when the list box has items and one of
+                    ' them is selected.
+                    If ListBoxControl IsNot Nothing AndAlso ListBoxControl.Items.Count > 0 AndAlso ListBoxControl.SelectedItem IsNot Nothing Then
                         DBSParameterAdd(Daten, NINI(ListBoxControl.SelectedItem.ToString.Split("|"c)(1), 0, 0), "[LastUsedLayoutID]", OleDbType.Integer, 0, False)
                     End If
                     DBSInsert("[GridLayoutStatus]", Daten, False, False)
@@ -915,9 +914,8 @@ Public Class Grid
                 Custombuttons = GridControl.EmbeddedNavigator.Buttons.CustomButtons
                 For CustombuttonsCount As Integer = 0 To Custombuttons.Count - 1
                     ' The first button whose tag text equals Tag wins. A button without a tag
-                    ' makes ToString throw, so ReturnValueIfError is returned even if a later
-                    ' button would match.
-                    If Custombuttons(CustombuttonsCount).Tag.ToString = Tag Then
+                    ' is skipped.
+                    If Custombuttons(CustombuttonsCount).Tag IsNot Nothing AndAlso Custombuttons(CustombuttonsCount).Tag.ToString = Tag Then
                         Return (CustombuttonsCount)
                     End If
                 Next
