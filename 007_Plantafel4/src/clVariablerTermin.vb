@@ -71,7 +71,7 @@ Public Class clVariablerTermin
             For Each R As DataRow In Me.dtTermine.Rows
                 ' Basis 1 uses the passed delivery date and Basis 0 uses today. Any other value
                 ' keeps the BasisDatum the row already had.
-                Select Case R("Basis")
+                Select Case NINI(R("Basis"), -1)
                     Case 1
                         R("BasisDatum") = xLiefertermin
                     Case 0
@@ -108,8 +108,10 @@ Public Class clVariablerTermin
             ' Both files must exist, or the table stays empty.
             If My.Computer.FileSystem.FileExists(Application.StartupPath & "\Termine.xml") Then
                 If My.Computer.FileSystem.FileExists(Application.StartupPath & "\TermineSchema.xml") Then
-                    Me.dtTermine.ReadXml(Application.StartupPath & "\Termine.xml")
-                    Me.dtTermine.ReadXmlSchema(Application.StartupPath & "\TermineSchema.xml")
+                    Dim xTable As New DataTable
+                    xTable.ReadXmlSchema(Application.StartupPath & "\TermineSchema.xml")
+                    xTable.ReadXml(Application.StartupPath & "\Termine.xml")
+                    Me.dtTermine = xTable
                 End If
             End If
         Catch ex As Exception
@@ -125,18 +127,20 @@ Public Class clVariablerTermin
             ' dialog opens.
             init()
             load()
-            With New frmVariableTermine
-                With .gTermine
-                    .DataSource = Me.dtTermine
-                    .RepositoryItems.Add(GetTypesAsRepItem)
+            Using xForm As New frmVariableTermine
+                With xForm
+                    With .gTermine
+                        .DataSource = Me.dtTermine
+                        .RepositoryItems.Add(GetTypesAsRepItem)
+                    End With
+                    ' The lookup name must match the Name set in GetTypesAsRepItem.
+                    .gcol_Typ.ColumnEdit = .gTermine.RepositoryItems("repType")
+                    ' The rules are written to disk only when the dialog closes with OK.
+                    If .ShowDialog = DialogResult.OK Then
+                        save()
+                    End If
                 End With
-                ' The lookup name must match the Name set in GetTypesAsRepItem.
-                .gcol_Typ.ColumnEdit = .gTermine.RepositoryItems("repType")
-                ' The rules are written to disk only when the dialog closes with OK.
-                If .ShowDialog = DialogResult.OK Then
-                    save()
-                End If
-            End With
+            End Using
         Catch ex As Exception
             Universal4.FileIO.WriteErrorLog(ex)
         End Try
@@ -291,10 +295,10 @@ Public Class clVariablerTermin
                     .ApplyToRow = False
                     .Column = gvTermine.Columns("field" & NINS(tcol("Bezeichnung")))
                     .Condition = DevExpress.XtraGrid.FormatConditionEnum.Greater
-                    ' (DayOfWeek - 1) * -1 moves back to this week's Monday, and on a Sunday (0)
-                    ' it moves forward to next Monday. On a Wednesday, Monday is today - 2. Green
-                    ' marks dates after next week's Sunday (Monday + 13).
-                    .Value1 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(6).AddDays(1).AddDays(6)
+                    ' (DayOfWeek + 6) Mod 7 days back is this week's Monday, also on a Sunday (0).
+                    ' On a Wednesday, Monday is today - 2. Green marks dates after next week's
+                    ' Sunday (Monday + 13).
+                    .Value1 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(6).AddDays(1).AddDays(6)
                 End With
                 With fcPast                                                            'blau
                     .Appearance.Options.UseBackColor = True
@@ -305,8 +309,8 @@ Public Class clVariablerTermin
                     .Column = gvTermine.Columns("field" & NINS(tcol("Bezeichnung")))
                     .Condition = DevExpress.XtraGrid.FormatConditionEnum.Between
                     ' Blue spans this week's Sunday (Monday + 6) to Monday + 14.
-                    .Value1 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(6)
-                    .Value2 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(6).AddDays(1).AddDays(7)
+                    .Value1 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(6)
+                    .Value2 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(6).AddDays(1).AddDays(7)
                 End With
                 With fcPasttoThisWeek                          'gelb
                     .Appearance.Options.UseBackColor = True
@@ -318,7 +322,7 @@ Public Class clVariablerTermin
                     .Condition = DevExpress.XtraGrid.FormatConditionEnum.Between
                     ' Yellow spans yesterday to next Monday (Monday + 7).
                     .Value1 = Now.Date.AddDays(-1)
-                    .Value2 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(7)
+                    .Value2 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(7)
                 End With
 
                 With fcStartToThisWeek                          'rot
@@ -332,6 +336,14 @@ Public Class clVariablerTermin
                     ' Red marks dates before today.
                     .Value1 = Now.Date
                 End With
+                Dim xColumn As GridColumn = gvTermine.Columns("field" & NINS(tcol("Bezeichnung")))
+                If xColumn IsNot Nothing Then
+                    For j As Integer = gvTermine.FormatConditions.Count - 1 To 0 Step -1
+                        If gvTermine.FormatConditions(j).Column Is xColumn Then
+                            gvTermine.FormatConditions.RemoveAt(j)
+                        End If
+                    Next
+                End If
                 If Not gvTermine.FormatConditions.Contains(fcNow) Then
                     gvTermine.FormatConditions.Add(fcNow)
                 End If

@@ -267,6 +267,12 @@ Public Class NebenfensterTests
         ' the board shows the rule's date for the order
         Assert.Equal(New Date(2024, 6, 4), CDate(Tafel.gvPlantafel.GetRowCellValue(0, "fieldMaterial da")))
         Assert.Equal("Material da", Tafel.gvPlantafel.Columns("fieldMaterial da").Caption)
+
+        ' a rule whose base was never picked keeps the others' dates from being computed
+        Dim Termine As New clVariablerTermin
+        Termine.dtTermine.Rows.InsertAt(Termine.dtTermine.NewRow, 0)
+        Termine.calc(New Date(2024, 6, 14))
+        Assert.Equal(New Date(2024, 6, 4), CDate(Termine.dtTermine.Rows(1)("ErgebnisDatum")))
     End Sub
 #End Region
 
