@@ -336,6 +336,7 @@ Partial Class frmDetail
         'gcolBestVerk_BTerminKW
         '
         Me.gcolBestVerk_BTerminKW.Caption = "bestätigter Termin (KW)"
+        Me.gcolBestVerk_BTerminKW.FieldName = "BTerminKW"
         Me.gcolBestVerk_BTerminKW.Name = "gcolBestVerk_BTerminKW"
         Me.gcolBestVerk_BTerminKW.OptionsColumn.AllowEdit = False
         Me.gcolBestVerk_BTerminKW.OptionsColumn.ReadOnly = True
