@@ -337,6 +337,7 @@ Partial Public Class frmDetail
         'gcolFS_Auftragsnummer
         '
         Me.gcolFS_Auftragsnummer.Caption = "Auftragsnummer"
+        Me.gcolFS_Auftragsnummer.FieldName = "Auftragsnummer"
         Me.gcolFS_Auftragsnummer.Name = "gcolFS_Auftragsnummer"
         Me.gcolFS_Auftragsnummer.OptionsColumn.AllowEdit = False
         Me.gcolFS_Auftragsnummer.OptionsColumn.ReadOnly = True
