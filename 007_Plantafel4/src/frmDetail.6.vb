@@ -21,7 +21,7 @@ Partial Public Class frmDetail
         ' keep their previous files. The error goes to ERROR.LOG and is not rethrown.
         Try
 
-            ' SaveMyLayout has no such check and writes into this same folder.
+            ' SaveMyLayout makes the same check and writes into this same folder.
             If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Layouts") Then
                 My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\Layouts")
             End If
@@ -112,6 +112,8 @@ Partial Public Class frmDetail
     ''' </summary>
     Private Sub SaveMyLayout()
         Try
+            IO.Directory.CreateDirectory(Application.StartupPath & "\Layouts")
+
             Dim XMLName As String = String.Empty
             Dim MY As String = "_MY"
 
