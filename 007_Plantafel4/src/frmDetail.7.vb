@@ -54,7 +54,7 @@ Partial Public Class frmDetail
          strSQL &= " R.Auftragsnummer,R.Auftragsposition,R.Position,R.Artikelnummer,'' AS MyKey,"
          strSQL &= " R.Bezeichnung1,R.Bezeichnung2,R.Bezeichnung3,R.Bezeichnung4,A.Bezeichnung_Englisch,A.Bezeichnung_Französisch,"
          strSQL &= " R.Art,A.Artikelgruppe,A.Artikeleinheit,R.Zeichnungsnummer,A.Durchlaufteil,"
-         strSQL &= " 0 AS A_Menge,0 AS Produziert,0 AS Verbraucht,0 AS Kommissioniert, 0 AS Benötigt"
+         strSQL &= " CAST(0 AS FLOAT) AS A_Menge,CAST(0 AS FLOAT) AS Produziert,CAST(0 AS FLOAT) AS Verbraucht,CAST(0 AS FLOAT) AS Kommissioniert, CAST(0 AS FLOAT) AS Benötigt"
          strSQL &= " FROM"
          strSQL &= " Reservierungen AS R INNER JOIN Artikelstamm AS A"
          strSQL &= " ON R.Artikelnummer = A.Artikelnummer"
@@ -187,7 +187,7 @@ Partial Public Class frmDetail
          strSQL &= " '' AS MyKey,R.Auftragsnummer,R.Auftragsposition,R.Position,R.Ebene,R.Artikelnummer,"
          strSQL &= " R.Artikelnummer,R.Bezeichnung1,R.Bezeichnung2,R.Bezeichnung3,R.Bezeichnung4,A.Bezeichnung_Englisch,A.Bezeichnung_Französisch,"
          strSQL &= " R.Art,A.Artikelgruppe,A.Artikeleinheit,R.Zeichnungsnummer,A.Durchlaufteil,"
-         strSQL &= " 0 AS A_Menge,0 AS Produziert,0 AS Verbraucht,0 AS Kommissioniert, 0 AS Benötigt"
+         strSQL &= " CAST(0 AS FLOAT) AS A_Menge,CAST(0 AS FLOAT) AS Produziert,CAST(0 AS FLOAT) AS Verbraucht,CAST(0 AS FLOAT) AS Kommissioniert, CAST(0 AS FLOAT) AS Benötigt"
          strSQL &= " FROM"
          strSQL &= " Reservierungen AS R INNER JOIN Artikelstamm AS A"
          strSQL &= " ON R.Artikelnummer = A.Artikelnummer"
@@ -201,7 +201,7 @@ Partial Public Class frmDetail
             strSQL &= " AND R.Auftragsmenge <> 0"
          End If
          If Not _Setting_KanbanAnzeigen Then
-            strSQL &= " AND A.KeinLager <> 1"
+            strSQL &= " AND (A.KeinLager <> 1 OR A.KeinLager IS NULL)"
          End If
          strSQL &= " ORDER BY R.Position"
 

@@ -98,6 +98,8 @@ Public Class DetailTests
     Public Sub P7_95_Einstellungen_KANBAN_Menge_Null_und_Basiswert_wirken_und_bleiben()
         Anmelden()
         Auftragszeile()
+        ' K-1's flag left unset: an ordinary part, also listed while KANBAN parts are hidden
+        TestDb.Exec("UPDATE Artikelstamm SET KeinLager = NULL WHERE Artikelnummer = 'K-1'")
         Einstellungen(True, True, False)
         Try
             Using f = Detailansicht()
