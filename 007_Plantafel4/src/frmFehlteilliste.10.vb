@@ -167,6 +167,7 @@ Partial Public Class frmFehlteilliste
                     .Show()
                 Else
                     .ShowDialog()
+                    .Dispose()
                 End If
             End With
             frmDruck = Nothing
@@ -268,6 +269,7 @@ Partial Public Class frmFehlteilliste
         Try
             Dim frm As New frmAbteilungen
             frm.ShowDialog()
+            frm.Dispose()
             frm = Nothing
         Catch ex As Exception
             WriteErrorLog(ex, Nothing, True, "ERROR.LOG", False)
