@@ -909,8 +909,8 @@ Partial Public Class frmFehlteilliste
                   ' On the row's own delivery date, only keys that sort before this row's
                   ' Auftragsnummer/Auftragsposition/Position key count. This lets earlier rows in
                   ' the list claim stock first.
-                  If dtZukTermin = dtTermin AndAlso sZukKey >= sFTKey Then    ' liegt auf oder hinter Position
-                    Exit For
+                  If dtZukTermin = dtTermin AndAlso FTKeyVergleich(sZukKey, sFTKey) >= 0 Then    ' liegt auf oder hinter Position
+                    Continue For
                   End If
 
                   For Each drRes As DataRow In slZukunft_Reservierungen(sKey)(dtZukTermin)(sZukKey)
@@ -1081,5 +1081,19 @@ Partial Public Class frmFehlteilliste
       Me.Cursor = Cursors.Default
     End Try
   End Sub
+
+  ''' <summary>
+  ''' Compares two Auftragsnummer/Auftragsposition/Position keys, the order number as text and
+  ''' both positions as numbers.
+  ''' </summary>
+  Private Shared Function FTKeyVergleich(ByVal sKey1 As String, ByVal sKey2 As String) As Integer
+    Dim a1 As String() = sKey1.Split("/"c)
+    Dim a2 As String() = sKey2.Split("/"c)
+    Dim iVgl As Integer = StrComp(String.Join("/", a1, 0, a1.Length - 2), String.Join("/", a2, 0, a2.Length - 2), CompareMethod.Text)
+    If iVgl <> 0 Then Return iVgl
+    iVgl = CInt(a1(a1.Length - 2)).CompareTo(CInt(a2(a2.Length - 2)))
+    If iVgl <> 0 Then Return iVgl
+    Return CInt(a1(a1.Length - 1)).CompareTo(CInt(a2(a2.Length - 1)))
+  End Function
 
 End Class
