@@ -104,14 +104,15 @@ Partial Public Class frmFehlteilliste
                     'Rekursiv
                     Call BerechneKommStatus(Rows(i))
                     Select Case kom
-                        ' Starting from the row's own status, a child with 1 or 2 is taken over.
+                        ' Starting from the row's own status, a child with 1 is taken over, a child
+                        ' with 2 only if it is the first subrow, otherwise it gives 1.
                         ' Example: own 0 with children 2, 2 gives 2. Own 0 with children 2, 0
                         ' gives 1.
                         Case 0 '= nicht kommissioniert
                             If NINI(Rows(i).Item("KommStatus")) = 1 Then
                                 kom = 1
                             ElseIf NINI(Rows(i).Item("KommStatus")) = 2 Then
-                                kom = 2
+                                kom = If(i = 0, 2, 1)
                             End If
                         ' Once partial, the result cannot change, so the loop stops. The remaining
                         ' subrows are then not recursed and keep their stored KommStatus.
