@@ -389,6 +389,7 @@ Partial Public Class frmFehlteilliste
                     .Show()
                 Else
                     .ShowDialog()
+                    .Dispose()
                 End If
             End With
 
