@@ -256,7 +256,9 @@ Partial Public Class frmKommissionierplan
                 ' The relation needs a GID column in the parts list and a PGID column in the
                 ' bookings. Both tables only get columns when the storage location was registered
                 ' above.
-                .Relations.Add(New DataRelation("Fehlteilbuchungen", .Tables("Auftragsstückliste").Columns("GID"), .Tables("Buchungen").Columns("PGID")))
+                If KommissionslagerHinterlegt Then
+                    .Relations.Add(New DataRelation("Fehlteilbuchungen", .Tables("Auftragsstückliste").Columns("GID"), .Tables("Buchungen").Columns("PGID")))
+                End If
                 gcKommissionsplan.DataSource = _Kommissionsplan.Tables("Auftragsstückliste")
             End With
         Catch ex As Exception
