@@ -86,7 +86,7 @@ Partial Public Class frmKommissionierplan
 				For Each Buchungszeile As DataRow In _Buchungen.Rows
 
 					' If a single insert fails, it is logged and the loop carries on with the next
-					' row. The return value does not change.
+					' row. The function then returns False.
 					Try
 						' The new version is also written back into _Buchungen, which replaces the
 						' -1 set when the row was added.
@@ -111,6 +111,7 @@ Partial Public Class frmKommissionierplan
 
 					Catch ex As Exception
 						WriteErrorLog(ex)
+						bAlles_io = False
 					End Try
 
 				Next
@@ -151,7 +152,7 @@ Partial Public Class frmKommissionierplan
 				' Rows are matched on Auftragsnummer, KP_Version, Artikelnummer, von_Lager and
 				' Chargennummer, and nach_Lager is not compared. For example, article A from bin
 				' L1 batch C with 5 and 3 becomes one row with 8.
-				drVorhandeneBuchungen = dtBuchungenNeu.Select("Auftragsnummer = '" & NINS(drBuchungszeile.Item("Auftragsnummer")) & "' AND KP_Version = " & NIND(drBuchungszeile.Item("KP_Version")) & " AND Artikelnummer = '" & NINS(drBuchungszeile.Item("Artikelnummer")) & "' AND von_Lager = '" & NINS(drBuchungszeile.Item("von_Lager")) & "' AND Chargennummer = '" & NINS(drBuchungszeile.Item("Chargennummer")) & "' ")
+				drVorhandeneBuchungen = dtBuchungenNeu.Select("Auftragsnummer = '" & Replace(NINS(drBuchungszeile.Item("Auftragsnummer")), "'", "''") & "' AND KP_Version = " & NIND(drBuchungszeile.Item("KP_Version")) & " AND Artikelnummer = '" & Replace(NINS(drBuchungszeile.Item("Artikelnummer")), "'", "''") & "' AND von_Lager = '" & Replace(NINS(drBuchungszeile.Item("von_Lager")), "'", "''") & "' AND Chargennummer = '" & Replace(NINS(drBuchungszeile.Item("Chargennummer")), "'", "''") & "' ")
 				If drVorhandeneBuchungen.Length = 0 Then
 					'Noch nicht vorhanden, als neue Zeile übertragen
 					Dim drNeu As DataRow = dtBuchungenNeu.NewRow
@@ -306,7 +307,8 @@ Partial Public Class frmKommissionierplan
 						'Kommissionslagerort löschen
 						sSQL = "SELECT ISNULL(SUM(Menge),0) AS Lagermenge " &
 							  "  FROM Lagerverwaltung " &
-							  " WHERE Lagerort = '" & Replace(sKommissionslager, "'", "''") & "'"
+							  " WHERE Lagerort = '" & Replace(sKommissionslager, "'", "''") & "'" &
+							  " HAVING COUNT(*) > 0"
 						Call DBSRead(dtMengen, sSQL)
 						'Nur löschen, wenn keine Menge drauf ist
 						If Not dtMengen Is Nothing AndAlso dtMengen.Rows.Count > 0 Then
@@ -473,7 +475,7 @@ Partial Public Class frmKommissionierplan
 			'KommplanNummer ergänzen
 			dsKomplan.Tables(0).Columns.Add("KommplanNr")
 			For Each drZeile As DataRow In dsKomplan.Tables(0).Rows
-				drZeile.Item("KommplanNr") = "KP-" & _Kommissionsplan_Nr & "-" & _Kommissionsplan_Version
+				drZeile.Item("KommplanNr") = "KP-" & _Kommissionsplan_Nr & "-" & If(Alte_Versionsnummer > 0, Alte_Versionsnummer, _Kommissionsplan_Version)
 			Next
 
 			Select Case Designer
