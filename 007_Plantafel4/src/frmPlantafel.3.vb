@@ -95,7 +95,7 @@ Partial Public Class frmPlantafel
 				.Condition = FormatConditionEnum.Greater
 				' Monday of this week plus 13 days is the Sunday of next week. If Monday is the
 				' 8th, green starts after the 21st.
-				.Value1 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(6).AddDays(1).AddDays(6)
+				.Value1 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(6).AddDays(1).AddDays(6)
 			End With
 
 			With scBlauWunsch
@@ -135,8 +135,8 @@ Partial Public Class frmPlantafel
 				.Condition = FormatConditionEnum.Between
 				' Blue runs from this week's Sunday to the Monday after next. If Monday is the
 				' 8th, that is the 14th to the 22nd, which overlaps green and yellow at the ends.
-				.Value1 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(6)
-				.Value2 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(6).AddDays(1).AddDays(7)
+				.Value1 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(6)
+				.Value2 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(6).AddDays(1).AddDays(7)
 			End With
 
 			With scGelbWunsch
@@ -179,7 +179,7 @@ Partial Public Class frmPlantafel
 				.Value1 = Now.Date.AddDays(-1)
 				' Yellow runs from yesterday to next Monday. If today is Wednesday the 10th, that
 				' is the 9th to the 15th, and yesterday is also red.
-				.Value2 = Now.Date.AddDays((Now.DayOfWeek - 1) * -1).AddDays(7)
+				.Value2 = Now.Date.AddDays(((Now.DayOfWeek + 6) Mod 7) * -1).AddDays(7)
 			End With
 
 			With scRotWunsch
