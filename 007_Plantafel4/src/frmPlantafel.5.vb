@@ -121,30 +121,32 @@ Partial Public Class frmPlantafel
 
                 'Programmdaten erstellen
                 Dim ProgXData As New ProcessStartInfo(PPPPfad)
-                Dim ProgX As New Process
+                Using ProgX As New Process
 
-                ' The password argument is added only when the stored password is non-empty.
-                If ValdaTro.DatabaseConnection.GetSettings.Password.Length > 0 Then
+                    ' The password argument is added only when the stored password is non-empty.
+                    If ValdaTro.DatabaseConnection.GetSettings.Password.Length > 0 Then
 
-                    ProgXData.Arguments = " /Login=" & ValdaTro.DatabaseConnection.GetSettings.User & " /Passwort=" & ValdaTro.DatabaseConnection.GetSettings.Password & " /Benutzername=" & LoginData.Name
+                        ProgXData.Arguments = " /Login=" & EVVOVIA.SP_Parameter.ArgumentQuoten(ValdaTro.DatabaseConnection.GetSettings.User) & " /Passwort=" & EVVOVIA.SP_Parameter.ArgumentQuoten(ValdaTro.DatabaseConnection.GetSettings.Password) & " /Benutzername=" & EVVOVIA.SP_Parameter.ArgumentQuoten(LoginData.Name)
 
-                Else
+                    Else
 
-                    ProgXData.Arguments = " /Login=" & ValdaTro.DatabaseConnection.GetSettings.User & " /Benutzername=" & LoginData.Name
+                        ProgXData.Arguments = " /Login=" & EVVOVIA.SP_Parameter.ArgumentQuoten(ValdaTro.DatabaseConnection.GetSettings.User) & " /Benutzername=" & EVVOVIA.SP_Parameter.ArgumentQuoten(LoginData.Name)
 
-                End If
+                    End If
 
-                ProgXData.WindowStyle = ProcessWindowStyle.Hidden
+                    ProgXData.WindowStyle = ProcessWindowStyle.Hidden
 
-                ProgXData.CreateNoWindow = True
+                    ProgXData.CreateNoWindow = True
 
-                ProgX.StartInfo = ProgXData
+                    ProgX.StartInfo = ProgXData
 
-                'Programm starten
-                ProgX.Start()
+                    'Programm starten
+                    ProgX.Start()
 
-                'Warten bis Programm beendet wurde
-                ProgX.WaitForExit()
+                    'Warten bis Programm beendet wurde
+                    ProgX.WaitForExit()
+
+                End Using
 
                 Zeitmessung("PPP", "Ende")
 
