@@ -242,7 +242,7 @@ Partial Public Class frmPlantafel
                                 dtRowNew("Auftragsposition") = dtSheme_Row("Auftragsposition")
 
                                 For j As Int32 = 0 To drsTemp.Length - 1
-                                    If Not dtDauer.Columns(NINS(drsTemp(j).Item("FS_Bezeichnung"), String.Empty, String.Empty)) Is Nothing Then
+                                    If Not dtDauer.Columns(NINS(drsTemp(j).Item("FS_Bezeichnung"), String.Empty, String.Empty).Trim) Is Nothing Then
                                         dtRowNew(NINS(drsTemp(j).Item("FS_Bezeichnung"), String.Empty, String.Empty).Trim) = drsTemp(j).Item("geplant")
                                         ' Gesamt sums all planned steps. Rest sums only those
                                         ' whose department status in dtSheme is not 3, so finished
@@ -263,7 +263,11 @@ Partial Public Class frmPlantafel
 
                                 ' This is the share of planned work already done. For example,
                                 ' Gesamt 10 and Rest 4 give 60.
-                                dtSheme_Row("Prozent") = ((geplant - rest) / geplant) * 100
+                                If geplant > 0 Then
+                                    dtSheme_Row("Prozent") = ((geplant - rest) / geplant) * 100
+                                Else
+                                    dtSheme_Row("Prozent") = 0
+                                End If
 
                                 ' Loads the calendar from today onward with the date, end time and
                                 ' duration fields. The code below reads Datum, Bis, Minuten and
@@ -287,7 +291,9 @@ Partial Public Class frmPlantafel
                                                     If NINI(TempTime(1), 0, 0) >= 0 AndAlso NINI(TempTime(1), 0, 0) <= 59 Then
                                                         tTempTime = NINI(TempTime(0), 0, 0) * 60 + NINI(TempTime(1), 0, 0)
                                                         tNow = (Now.Hour * 60) + Now.Minute
-                                                        rest -= tTempTime - tNow
+                                                        If tTempTime > tNow Then
+                                                            rest -= tTempTime - tNow
+                                                        End If
                                                         i += 1
                                                     End If
                                                 End If
@@ -315,7 +321,7 @@ Partial Public Class frmPlantafel
                                     ' Rows(i - 1) is the last day visited. If minutes are still
                                     ' left, the calendar was too short, and Date.MaxValue marks
                                     ' the order as having no reachable date.
-                                    If Not dtKalender.Rows(i - 1).Item("Datum") Is DBNull.Value Then
+                                    If i > 0 AndAlso Not dtKalender.Rows(i - 1).Item("Datum") Is DBNull.Value Then
                                         If rest > 0 Then
                                             dtSheme_Row("Fertigstellung") = Date.MaxValue
                                         Else

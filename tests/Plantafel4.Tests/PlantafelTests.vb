@@ -223,6 +223,12 @@ Public Class PlantafelTests
         Assert.Equal(100, CInt(Wert("T700000002", "Material")))
         Assert.Equal(50.0, CDbl(Wert("T700000001", "Prozent")))
         Assert.Equal(Today.AddDays(1), CDate(Wert("T700000001", "Fertigstellung")))
+
+        ' with every planned department of T1 done it shows 100 %, and the orders after it are still planned
+        TestDb.Exec("DELETE FROM Leitstand WHERE FS_Bezeichnung = 'Montage'")
+        Aktualisieren()
+        Assert.Equal(100.0, CDbl(Wert("T700000001", "Prozent")))
+        Assert.Equal(0.0, CDbl(Wert("T700000002", "Prozent")))
     End Sub
 #End Region
 
