@@ -260,6 +260,7 @@ Partial Public Class frmPlantafel
                 BearbeitungAn(Nothing, Nothing)
                 frm_Schein.ShowDialog()
                 BearbeitungAus()
+                frm_Schein.Dispose()
                 Return
             End If
             ' The grid's DataSource must be a DataTable. Otherwise CType throws and the error is
@@ -269,6 +270,7 @@ Partial Public Class frmPlantafel
             BearbeitungAn(Nothing, Nothing)
             frm_Paletten.ShowDialog()
             BearbeitungAus()
+            frm_Paletten.Dispose()
         Catch ex As Exception
             WriteErrorLog(ex, Nothing, True, "ERROR.LOG", False)    '#Fehlerprotokoll#
         End Try
@@ -299,10 +301,11 @@ Partial Public Class frmPlantafel
         Try
             Dim frm_BVS As New frmBestellungShortView
 
-            frm_BVS.Belegnummer = CType(e.CellValue, String)
+            frm_BVS.Belegnummer = CType(repViewBestellungen.GetRowCellValue(e.RowHandle, "Belegnummer"), String)
             BearbeitungAn(Nothing, Nothing)
             frm_BVS.ShowDialog()
             BearbeitungAus()
+            frm_BVS.Dispose()
         Catch ex As Exception
             WriteErrorLog(ex, Nothing, True, "ERROR.LOG", False)    '#Fehlerprotokoll#
         End Try
