@@ -737,7 +737,7 @@ Partial Class frmPlantafel
         Me.sePort.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton()})
         Me.sePort.Properties.IsFloatValue = False
         Me.sePort.Properties.Mask.EditMask = "N00"
-        Me.sePort.Properties.MaxValue = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.sePort.Properties.MaxValue = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.sePort.Properties.MinValue = New Decimal(New Integer() {1, 0, 0, 0})
         Me.sePort.Size = New System.Drawing.Size(56, 20)
         Me.sePort.TabIndex = 1
