@@ -153,11 +153,10 @@ Public Class frmStatus
         Try
             Dim q As String = String.Empty
 
-            ' Moving the focus makes the grid post a cell still being edited into dtStatus before
-            ' the loop reads it. Two different targets ensure the focus really leaves the edited
-            ' row.
-            gvStatus.FocusedRowHandle = gvStatus.RowCount - 1
-            gvStatus.FocusedRowHandle = 1
+            ' Posting the active editor and the current row puts a cell still being edited into
+            ' dtStatus before the loop reads it, however many rows the grid has.
+            gvStatus.PostEditor()
+            gvStatus.UpdateCurrentRow()
 
             For i As Integer = 0 To dtStatus.Rows.Count - 1
                 ' Single quotes are doubled so a name containing an apostrophe stays inside the

@@ -357,6 +357,15 @@ Public Class NebenfensterTests
         Assert.Equal("1=Material's da", Status())
         Assert.Equal(1, CInt(TestDb.Scalar("SELECT COUNT(*) FROM pl_AuftragsStatus")))
         Assert.Equal({"Material's da"}, Werte(v, "Status"))
+
+        ' a name still being typed into the last row is saved too
+        v.FocusedColumn = v.Columns("Status")
+        Dim Tabelle = f.gcStatus.Controls.OfType(Of DataGridView).First(Function(t) t.Visible)
+        Assert.True(Tabelle.BeginEdit(True))
+        Tabelle.EditingControl.Text = "Material ist da"
+        OffenerDialog.Beantworten("Speichern", "OK")
+        f.btnSpeichern.PerformClick()
+        Assert.Equal("1=Material ist da", Status())
     End Sub
 #End Region
 
