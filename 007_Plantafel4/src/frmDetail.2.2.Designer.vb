@@ -1,3 +1,0 @@
-Partial Class frmDetail
-    Inherits DevExpress.XtraEditors.XtraForm
-End Class

@@ -1,4 +1,0 @@
-Partial Class frmFehlteilliste
-    Inherits DevExpress.XtraEditors.XtraForm
-
-End Class
