@@ -21,7 +21,7 @@ Partial Public Class frmDetail
         ' keep their previous files. The error goes to ERROR.LOG and is not rethrown.
         Try
 
-            ' SaveMyLayout makes the same check and writes into this same folder.
+            ' SaveMyLayout creates this folder too and writes into it.
             If Not My.Computer.FileSystem.DirectoryExists(Application.StartupPath & "\Layouts") Then
                 My.Computer.FileSystem.CreateDirectory(Application.StartupPath & "\Layouts")
             End If
