@@ -104,9 +104,6 @@ Partial Public Class frmKommissionierplan
 						dbfFelder.Add("Auftragsmenge", NIND(Buchungszeile.Item("Auftragsmenge")))
 						dbfFelder.Add("Buchungsstatus", NINI(Buchungszeile.Item("Buchungsstatus")))
 						sSQL = dbfFelder.CreateQueryMaxID(DBSConnectionType, "Scanner_Kommplan", "ID")
-						' On an empty table MAX(ID) is NULL. IsNull turns it into 0, so the first
-						' insert still gets an ID.
-						sSQL = sSQL.Replace("MAX(ID)", "IsNull(MAX(ID),0)")
 						Call DBSExecute(sSQL)
 
 					Catch ex As Exception
