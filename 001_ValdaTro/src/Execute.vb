@@ -305,22 +305,22 @@ Public Class Execute
 							If i = x Then
 								Parameter.SetList &= "SET " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.WhereList &= "WHERE " & MakeBrackets(Curri.ParameterName) & "=?"
-								Parameter.RealWhereList &= "SET " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= "WHERE " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
 							Else
 								Parameter.SetList &= ", " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.WhereList &= " AND " & MakeBrackets(Curri.ParameterName) & "=?"
-								Parameter.RealWhereList &= ", " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= " AND " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
 							End If
 						Else
 							Parameter.ParameterList &= ", " & Curri.ParameterName
 							If i = x Then
 								Parameter.SetList &= "SET " & Curri.ParameterName & "=?"
 								Parameter.WhereList &= "WHERE " & Curri.ParameterName & "=?"
-								Parameter.RealWhereList &= "SET " & Curri.ParameterName & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= "WHERE " & Curri.ParameterName & "=" & MakeRealValue(Curri)
 							Else
 								Parameter.SetList &= ", " & Curri.ParameterName & "=?"
 								Parameter.WhereList &= " AND " & Curri.ParameterName & "=?"
-								Parameter.RealWhereList &= ", " & Curri.ParameterName & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= " AND " & Curri.ParameterName & "=" & MakeRealValue(Curri)
 							End If
 						End If
 						Parameter.RealValueList &= "," & MakeRealValue(Curri)
@@ -332,22 +332,22 @@ Public Class Execute
 							If i = x Then
 								Parameter.SetList &= "SET " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.WhereList &= "WHERE " & MakeBrackets(Curri.ParameterName) & "=?"
-								Parameter.RealWhereList &= "SET " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= "WHERE " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
 							Else
 								Parameter.SetList &= ", " & MakeBrackets(Curri.ParameterName) & "=?"
 								Parameter.WhereList &= " AND " & MakeBrackets(Curri.ParameterName) & "=?"
-								Parameter.RealWhereList &= ", " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= " AND " & MakeBrackets(Curri.ParameterName) & "=" & MakeRealValue(Curri)
 							End If
 						Else
 							Parameter.ParameterList &= ", " & Curri.ParameterName
 							If i = x Then
 								Parameter.SetList &= "SET " & Curri.ParameterName & "=?"
 								Parameter.WhereList &= "WHERE " & Curri.ParameterName & "=?"
-								Parameter.RealWhereList &= "SET " & Curri.ParameterName & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= "WHERE " & Curri.ParameterName & "=" & MakeRealValue(Curri)
 							Else
 								Parameter.SetList &= ", " & Curri.ParameterName & "=?"
 								Parameter.WhereList &= " AND " & Curri.ParameterName & "=?"
-								Parameter.RealWhereList &= ", " & Curri.ParameterName & "=" & MakeRealValue(Curri)
+								Parameter.RealWhereList &= " AND " & Curri.ParameterName & "=" & MakeRealValue(Curri)
 							End If
 						End If
 						Parameter.RealValueList &= "," & MakeRealValue(Curri)

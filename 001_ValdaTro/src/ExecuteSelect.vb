@@ -254,7 +254,7 @@ Public Class ExecuteSelect
 		Try
 
 			Dim cn As SqlClient.SqlConnection = Nothing
-			Dim sqlstr As String = "SELECT @@Identity FROM " & TableName
+			Dim sqlstr As String = "SELECT IDENT_CURRENT(@TableName)"
 			Dim ConParam As DBConnectionParameterData
 			Dim ident As String = ""
 
@@ -279,6 +279,7 @@ Public Class ExecuteSelect
 						cn = New SqlClient.SqlConnection(ConnectionString)
 						Dim cmd As New SqlClient.SqlCommand(sqlstr, cn)
 						cmd.CommandText = sqlstr
+						cmd.Parameters.AddWithValue("@TableName", TableName)
 
 						If cn.State = ConnectionState.Closed Then cn.Open()
 

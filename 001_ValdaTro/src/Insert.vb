@@ -85,8 +85,8 @@ Public Class Insert
 			Next
 			TerminalCommand = TerminalCommand.Substring(0, TerminalCommand.Length - 2)
 			TerminalCommand = TerminalCommand & ")"
-			Execute.ExecuteNonQuery(TerminalCommand, RetErrStr, 0, True)
-			SqlAffectedRows = AffectRows ''Keine Datensätz betroffen
+			Execute.ExecuteNonQuery(TerminalCommand, RetErrStr, AffectRows, True)
+			SqlAffectedRows = AffectRows
 		Catch ex As Exception
 			RetErrStr = RetErrStr & ex.ToString
 		End Try

@@ -32,7 +32,7 @@ Public Class Tools
 				" WITH NOFORMAT, INIT, SKIP, NOREWIND, NOUNLOAD, STATS = 10"
 			cn = New SqlConnection(ConnString)
 			If cn.State = ConnectionState.Closed Then cn.Open()
-			Dim sqlcmd As New SqlCommand(SQLString, cn)
+			Dim sqlcmd As New SqlCommand(SQLString, cn) With {.CommandTimeout = 600}
 			sqlcmd.Parameters.AddWithValue("@DBName", DBName)
 			sqlcmd.Parameters.AddWithValue("@Filepath", Filepath)
 			sqlcmd.ExecuteNonQuery()
@@ -174,9 +174,9 @@ Public Class Tools
 			Dim sDBParam = DBConnectionParameter(0)
 			Dim DBParam As Universal4.Database.DBConnectionParameterData = If(sDBParam Is Nothing, Nothing, DirectCast(sDBParam, Universal4.Database.DBConnectionParameterData))
 			If DBParam.Password.Length > 0 Then
-				SQLString = "Server=" & DBParam.Server & ";database= " & DBParam.Database & " ;User ID =" & DBParam.User & ";Pwd=" & DBParam.Password & ";Application Name=" & My.Application.Info.AssemblyName
+				SQLString = "Server=" & DBParam.Server & ";database= " & DBName & " ;User ID =" & DBParam.User & ";Pwd=" & DBParam.Password & ";Application Name=" & My.Application.Info.AssemblyName
 			Else
-				SQLString = "Server=" & DBParam.Server & ";database= " & DBParam.Database & " ;User ID =" & DBParam.User & ";Application Name=" & My.Application.Info.AssemblyName
+				SQLString = "Server=" & DBParam.Server & ";database= " & DBName & " ;User ID =" & DBParam.User & ";Application Name=" & My.Application.Info.AssemblyName
 			End If
 			cn = New SqlConnection(SQLString)
 			If cn.State = ConnectionState.Closed Then cn.Open()

@@ -275,7 +275,7 @@ Public Module TSql
         t(i + 2).Space = True
     End Sub
 
-    ''' <summary>Function calls: ISNULL, GETDATE, LEN, SCOPE_IDENTITY, DATENAME, OBJECT_NAME, COL_NAME, DB_ID,
+    ''' <summary>Function calls: ISNULL, GETDATE, LEN, SCOPE_IDENTITY, DATENAME, OBJECT_NAME, COL_NAME, DB_ID, IDENT_CURRENT,
     ''' CONVERT, CAST. Returns True when tsql_bit was used.</summary>
     Private Function Functions(t As List(Of Tok), i As Integer) As Boolean
         Dim open = i + 1, close = MatchParen(t, open)
@@ -306,6 +306,10 @@ Public Module TSql
                 If commas.Count = 1 Then f.Text = "" : Drop(t, open + 1, commas(0))
             Case "DB_ID"
                 If close = open + 1 Then f.Text = "DATABASE"
+            Case "IDENT_CURRENT"
+                ' the table's last identity from any session: its next AUTO_INCREMENT less one
+                f.Text = "(SELECT CAST(AUTO_INCREMENT - 1 AS DECIMAL(38,0)) FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = "
+                t(close).After = ")"
             Case "CONVERT"
                 ' CONVERT(type, x[, style]) → CAST(x AS type)
                 Dim commas = ArgCommas(t, open, close)

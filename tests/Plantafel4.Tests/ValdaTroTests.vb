@@ -189,6 +189,7 @@ Public Class ValdaTroTests
         Dim Fehler As String = ""
         Assert.Equal(-1, Execute.ExecuteSQL(DB, "INSERT INTO TestExecute (ID, Name) VALUES (@ID, @Name)", Parameter, False, True, Nothing, Fehler))
         Assert.Equal("", Fehler)
+        Assert.Equal("WHERE ID=5 AND Name='Fünf'", Execute.Parameter(Parameter).RealWhereList)
 
         Dim dt As DataTable = Nothing
         Assert.True(ExecuteSelect.ExecuteSelect(dt, "SELECT ID, Name FROM TestExecute", True))
@@ -198,6 +199,15 @@ Public Class ValdaTroTests
         ' A failing statement gives 0 (False) and the error text.
         Assert.Equal(0, Execute.ExecuteSQL(DB, "INSERT INTO TestExecuteFehlt (ID) VALUES (1)", Nothing, False, True, Nothing, Fehler))
         Assert.NotEqual("", Fehler)
+    End Sub
+
+    <Fact>
+    Public Sub P1_13_Letzte_ID_einer_Zeile_aus_einer_anderen_Verbindung()
+        Anmelden()
+        TestDb.Exec("DROP TABLE IF EXISTS TestIdentitaet")
+        TestDb.Exec("CREATE TABLE TestIdentitaet (ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, Name nvarchar(50) NULL)")
+        TestDb.Exec("INSERT INTO TestIdentitaet (Name) VALUES ('a'), ('b')")
+        Assert.Equal(2, ExecuteSelect.GetLastInsertedID_SQLScalar("TestIdentitaet"))
     End Sub
 
     <Fact>
@@ -216,15 +226,16 @@ Public Class ValdaTroTests
         ' Users run under de-DE, where 12.5 reads "12,5".
         Dim Kultur = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Dim Fehler As String = "", Zeilen As Integer
+        Dim Fehler As String = "", Zeilen As Integer, EineZeile As Integer
         Try
             Insert.InsertDT(dt, "TestInsert", Fehler, Zeilen)
-            Insert.InsertDR(Zeile, "TestInsert", Fehler)
+            Insert.InsertDR(Zeile, "TestInsert", Fehler, EineZeile)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Kultur
         End Try
         Assert.Equal("", Fehler)
         Assert.Equal(2, Zeilen)
+        Assert.Equal(1, EineZeile)
         Assert.Equal("O'Neil", TestDb.Scalar("SELECT Name FROM TestInsert WHERE ID = 1"))
         Assert.Equal(DBNull.Value, TestDb.Scalar("SELECT Name FROM TestInsert WHERE ID = 2"))
         Assert.Equal(15.75, CDbl(TestDb.Scalar("SELECT SUM(Menge) FROM TestInsert")))
@@ -351,6 +362,8 @@ Public Class ValdaTroTests
         Assert.True(Tools.LogAbschneidenDB(Verbindung, TestDb.Database, LogFehler), LogFehler)
         Verbindung.Close()
         Assert.True(Tools.LogAbschneidenDB(TestDb.Database))
+        ' The name given is the database shrunk: one that does not exist is not the default's log.
+        Assert.False(Tools.LogAbschneidenDB(TestDb.Database & "_fehlt"))
         Dim Datei = Path.Combine(Path.GetTempPath, "ValdaTroTest_" & Guid.NewGuid.ToString("N") & ".bak")
         Try
             Dim Fehler As String = ""
