@@ -399,7 +399,7 @@ Public Class Report
       _Report.CreateDocument()
       With _ReportPrintTool
         If Dialog Then
-          Return .PrintDialog
+          Return If(.PrintDialog, DialogResult.OK, DialogResult.Cancel)
         ElseIf Druckername.Length > 0 Then
           .Print(Druckername)
           ' Ignore means the job was sent without a dialog, so it is not a user answer. Abort is

@@ -114,6 +114,16 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub P3_04_PrintDialog_gibt_die_Antwort_des_Benutzers()
+        Dim Datei = Drucker()
+        OffenerDialog.Beantworten("Drucken", "OK", Sub(f) f.Controls("cbDrucker").Text = Datei)
+        Assert.Equal(DialogResult.OK, Report.PrintDialog(Kommissionsplan(), "Kommissionsplan_Buchungen"))
+        Assert.Contains("SCHRAUBE-M8", File.ReadAllText(Datei))
+        OffenerDialog.Beantworten("Drucken", "Abbrechen")
+        Assert.Equal(DialogResult.Cancel, Report.PrintDialog(Kommissionsplan(), "Kommissionsplan_Buchungen"))
+    End Sub
+
+    <Fact>
     Public Sub Ohne_Layoutdatei_nur_die_Meldung()
         Dim Name = "P346_" & Guid.NewGuid.ToString("N")
         Dim Log = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ERROR.LOG")
