@@ -234,9 +234,9 @@ Public Class SP_Anwendung
         Dim L As New List(Of SP_Anwendung)
         For Each dr As Data.DataRow In dt.Rows
             Try
-                ' An empty or unreadable ImageSmall makes Image.FromStream throw, so that row is
-                ' skipped without any message.
-                Dim Neu As SP_Anwendung = New SP_Anwendung(NINI(dr.Item("ID"), 0, 0), NINS(dr.Item("Bezeichnung"), "", ""), NINI(dr.Item("Anmeldung"), 0, 0), NINS(dr.Item("Parameter"), "", ""), Image.FromStream(New MemoryStream(Convert.FromBase64String(NINS(dr.Item("ImageSmall"), "", ""))))) With {._Pfad = NINS(dr.Item("Pfad"), "", "")}
+                ' An empty ImageSmall leaves the image Nothing. An unreadable one makes
+                ' Image.FromStream throw, so that row is skipped without any message.
+                Dim Neu As SP_Anwendung = New SP_Anwendung(NINI(dr.Item("ID"), 0, 0), NINS(dr.Item("Bezeichnung"), "", ""), NINI(dr.Item("Anmeldung"), 0, 0), NINS(dr.Item("Parameter"), "", ""), If(NINS(dr.Item("ImageSmall"), "", "").Length > 0, Image.FromStream(New MemoryStream(Convert.FromBase64String(NINS(dr.Item("ImageSmall"), "", "")))), Nothing)) With {._Pfad = NINS(dr.Item("Pfad"), "", "")}
 
                 L.Add(Neu)
             Catch ex As Exception

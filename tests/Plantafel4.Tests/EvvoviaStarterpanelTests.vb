@@ -39,11 +39,11 @@ Public Class EvvoviaStarterpanelTests
     End Sub
 
     <Fact>
-    Public Sub P5_04_Laden_nur_sichtbare_mit_Bild()
+    Public Sub P5_04_Laden_alle_sichtbaren_auch_ohne_Bild()
         Anlegen()
         Dim Liste = SP_Anwendung.Laden().Where(Function(a) a.ID >= 9001 AndAlso a.ID <= 9009).ToList
-        Assert.Equal({9001}, Liste.Select(Function(a) a.ID))
-        Assert.Equal("/opt/obvoza/Plantafel4.exe", Liste(0).Pfad)
+        Assert.Equal({9003, 9001}, Liste.Select(Function(a) a.ID))
+        Assert.Equal("/opt/obvoza/Plantafel4.exe", Liste(1).Pfad)
     End Sub
 
     <Fact>
