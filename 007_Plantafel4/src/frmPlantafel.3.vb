@@ -23,8 +23,7 @@ Partial Public Class frmPlantafel
 #Region "gvPlantafel"
 
 	''' <summary>
-	''' KW must be set and at least five characters long before this runs. Otherwise Substring
-	''' throws, the error is logged and False is returned with no conditions applied.
+	''' KW must be set before this runs: the yellow and red weeks are compared with it.
 	''' </summary>
 	Private Function CreateStyleConditions() As Boolean
 		Try
@@ -65,10 +64,9 @@ Partial Public Class frmPlantafel
 
 				.Column = gvPlantafel.Columns.Item("WunschKW")
 				.Condition = FormatConditionEnum.Greater
-				' Keeps the first five characters of KW and adds one to the number after them,
-				' padded to two digits. A rest of 07 becomes 08, and a rest of 52 becomes 53 with
-				' the prefix unchanged.
-				.Value1 = KW.Substring(0, 5) & (Database.NINI(KW.Remove(0, 5), 0, 0) + 1).ToString("00")
+				' Next week in the form of KW, so the last week of a year is followed by week 01 of
+				' the next year.
+				.Value1 = Database.DBKW(Today.AddDays(7)).Insert(4, ".")
 			End With
 
 			With scGrünLiefer
@@ -81,7 +79,7 @@ Partial Public Class frmPlantafel
 
 				.Column = gvPlantafel.Columns.Item("LieferKW")
 				.Condition = FormatConditionEnum.Greater
-				.Value1 = KW.Substring(0, 5) & (Database.NINI(KW.Remove(0, 5), 0, 0) + 1).ToString("00")
+				.Value1 = Database.DBKW(Today.AddDays(7)).Insert(4, ".")
 			End With
 			With scGrünLieferT
 				.Appearance.Options.UseBackColor = True
@@ -108,7 +106,7 @@ Partial Public Class frmPlantafel
 
 				.Column = gvPlantafel.Columns.Item("WunschKW")
 				.Condition = FormatConditionEnum.Equal
-				.Value1 = KW.Substring(0, 5) & (Database.NINI(KW.Remove(0, 5), 0, 0) + 1).ToString("00")
+				.Value1 = Database.DBKW(Today.AddDays(7)).Insert(4, ".")
 			End With
 
 			With scBlauLiefer
@@ -121,7 +119,7 @@ Partial Public Class frmPlantafel
 
 				.Column = gvPlantafel.Columns.Item("LieferKW")
 				.Condition = FormatConditionEnum.Equal
-				.Value1 = KW.Substring(0, 5) & (Database.NINI(KW.Remove(0, 5), 0, 0) + 1).ToString("00")
+				.Value1 = Database.DBKW(Today.AddDays(7)).Insert(4, ".")
 			End With
 			With scBlauLieferT
 				.Appearance.Options.UseBackColor = True
